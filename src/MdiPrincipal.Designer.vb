@@ -1,0 +1,97 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class MdiPrincipal
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.MenuPrincipal = New System.Windows.Forms.MenuStrip()
+        Me.MnuArchivo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuAlmacen = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
+        Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
+        Me.MenuPrincipal.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'MenuPrincipal
+        '
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
+        Me.MenuPrincipal.Name = "MenuPrincipal"
+        Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
+        Me.MenuPrincipal.TabIndex = 0
+        '
+        'MnuArchivo
+        '
+        Me.MnuArchivo.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuSalir})
+        Me.MnuArchivo.Name = "MnuArchivo"
+        Me.MnuArchivo.Text = "&Archivo"
+        '
+        'MnuSalir
+        '
+        Me.MnuSalir.Name = "MnuSalir"
+        Me.MnuSalir.Text = "&Salir"
+        '
+        'MnuAlmacen
+        '
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores})
+        Me.MnuAlmacen.Name = "MnuAlmacen"
+        Me.MnuAlmacen.Text = "A&lmacén"
+        '
+        'MnuPartesContenidores
+        '
+        Me.MnuPartesContenidores.Name = "MnuPartesContenidores"
+        Me.MnuPartesContenidores.Text = "Partes y Contenidores"
+        '
+        'LblEmpresa
+        '
+        Me.LblEmpresa.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.LblEmpresa.Name = "LblEmpresa"
+        Me.LblEmpresa.Text = "Empresa"
+        '
+        'CboEmpresas
+        '
+        Me.CboEmpresas.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
+        Me.CboEmpresas.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CboEmpresas.Name = "CboEmpresas"
+        Me.CboEmpresas.Size = New System.Drawing.Size(140, 23)
+        '
+        'MdiPrincipal
+        '
+        Me.ClientSize = New System.Drawing.Size(1024, 700)
+        Me.Controls.Add(Me.MenuPrincipal)
+        Me.IsMdiContainer = True
+        Me.MainMenuStrip = Me.MenuPrincipal
+        Me.Name = "MdiPrincipal"
+        Me.Text = "calvaTix"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.MenuPrincipal.ResumeLayout(False)
+        Me.MenuPrincipal.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+
+    Friend WithEvents MenuPrincipal As System.Windows.Forms.MenuStrip
+    Friend WithEvents MnuArchivo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuAlmacen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
+End Class
