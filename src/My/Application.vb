@@ -13,11 +13,17 @@ Namespace My
         End Sub
 
         Protected Overrides Function OnStartup(ByVal e As Global.Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) As Boolean
+            Return Acceder() AndAlso MyBase.OnStartup(e)
+        End Function
+
+        ''' <summary>Shows Login; after a good login the user's globals are set.</summary>
+        Friend Shared Function Acceder() As Boolean
             CoreOficina.ModeloLogin.Conexion = Function() Glb_cnnServer
-            Dim Acceso As New Login
-            If Acceso.ShowDialog() <> DialogResult.OK Then Return False
-            CargaDatosUsuario(Acceso.Usuario)
-            Return MyBase.OnStartup(e)
+            Using Acceso As New Login
+                If Acceso.ShowDialog() <> DialogResult.OK Then Return False
+                CargaDatosUsuario(Acceso.Usuario)
+            End Using
+            Return True
         End Function
 
         Protected Overrides Sub OnCreateMainForm()

@@ -1,0 +1,67 @@
+#!/usr/bin/env bash
+# calvaTix: build, test and start.
+#   bash run.sh test    builds everything and runs every test (with PostgreSQL, the SQL Server stand-in and Xvfb)
+#   bash run.sh start   builds and starts the program with PostgreSQL and the SQL Server stand-in
+set -euo pipefail
+cd "$(dirname "$0")"
+ROOT=$PWD
+export MONO_IOMAP=all
+export CALVATIX_PG="Host=127.0.0.1;Port=5432;Database=calvatix;Username=calvatix;Password=calvatix"
+PIDS=()
+
+stop_all() { for p in "${PIDS[@]:-}"; do [ -n "$p" ] && kill "$p" 2>/dev/null || true; done; }
+trap stop_all EXIT
+
+wait_port() { for _ in $(seq 1 120); do (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null && return 0; sleep 0.5; done; echo "port $1 did not open" >&2; return 1; }
+
+build() {
+  dotnet build stubs/SqlServer/SqlServer.vbproj -c Release -v q -nologo
+  dotnet build tests/calvaTix.Tests/calvaTix.Tests.vbproj -v q -nologo
+}
+
+database() {
+  # PostgreSQL: start the cluster, then a new database with the schema and the seed data.
+  local cluster; cluster=$(pg_lsclusters -h | awk 'NR==1 {print $1, $2}')
+  [ -n "$cluster" ] || { pg_createcluster 15 main >/dev/null; cluster="15 main"; }
+  pg_ctlcluster $cluster start 2>/dev/null || true
+  wait_port 5432
+  su postgres -c "psql -q -c \"DO \\\$\\\$ BEGIN IF NOT EXISTS (SELECT FROM pg_roles WHERE rolname = 'calvatix') THEN CREATE ROLE calvatix LOGIN PASSWORD 'calvatix'; END IF; END \\\$\\\$\"" >/dev/null
+  su postgres -c "dropdb --if-exists calvatix && createdb -O calvatix calvatix"
+  for f in db/*.sql; do
+    PGPASSWORD=calvatix psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -U calvatix -d calvatix -f "$f" >/dev/null
+  done
+}
+
+services() {
+  database
+  dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port 1433 > /tmp/calvatix-sqlserver.log 2>&1 &
+  PIDS+=($!)
+  wait_port 1433
+}
+
+display() {
+  if [ -z "${DISPLAY:-}" ]; then
+    Xvfb :77 -screen 0 1280x800x24 >/dev/null 2>&1 &
+    PIDS+=($!)
+    export DISPLAY=:77
+    sleep 1
+  fi
+}
+
+case "${1:-}" in
+  test)
+    build
+    services
+    display
+    runner=$(find "$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3" -name xunit.console.exe -path '*net472*' | head -1)
+    mono "$runner" tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll -parallel none -noshadow
+    ;;
+  start)
+    build
+    services
+    display
+    cd src/bin/Debug/net48 && mono calvaTix.exe
+    ;;
+  *)
+    echo "usage: bash run.sh test|start" >&2; exit 2 ;;
+esac
