@@ -6,7 +6,10 @@ set -euo pipefail
 cd "$(dirname "$0")"
 ROOT=$PWD
 export MONO_IOMAP=all
-export CALVATIX_PG="Host=127.0.0.1;Port=5432;Database=calvatix;Username=calvatix;Password=calvatix"
+# CALVATIX_PORT and CALVATIX_DB let several copies run side by side (default 1433 and calvatix).
+PORT=${CALVATIX_PORT:-1433}
+DB=${CALVATIX_DB:-calvatix}
+export CALVATIX_PG="Host=127.0.0.1;Port=5432;Database=$DB;Username=calvatix;Password=calvatix"
 PIDS=()
 
 stop_all() { for p in "${PIDS[@]:-}"; do [ -n "$p" ] && kill "$p" 2>/dev/null || true; done; }
@@ -17,26 +20,27 @@ wait_port() { for _ in $(seq 1 120); do (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev
 build() {
   dotnet build stubs/SqlServer/SqlServer.vbproj -c Release -v q -nologo
   dotnet build tests/calvaTix.Tests/calvaTix.Tests.vbproj -v q -nologo
+  sed -i "s/127.0.0.1,[0-9]*;Initial Catalog=[a-z0-9_]*;/127.0.0.1,$PORT;Initial Catalog=$DB;/" src/bin/Debug/net48/calvaTix.exe.config tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll.config
 }
 
 database() {
   # PostgreSQL: start the cluster, then a new database with the schema and the seed data.
   local cluster; cluster=$(pg_lsclusters -h | awk 'NR==1 {print $1, $2}')
   [ -n "$cluster" ] || { pg_createcluster 15 main >/dev/null; cluster="15 main"; }
-  pg_ctlcluster $cluster start 2>/dev/null || true
+  pg_ctlcluster $cluster start >/dev/null 2>&1 || true
   wait_port 5432
   su postgres -c "psql -q -c \"DO \\\$\\\$ BEGIN IF NOT EXISTS (SELECT FROM pg_roles WHERE rolname = 'calvatix') THEN CREATE ROLE calvatix LOGIN PASSWORD 'calvatix'; END IF; END \\\$\\\$\"" >/dev/null
-  su postgres -c "dropdb --if-exists calvatix && createdb -O calvatix calvatix"
+  su postgres -c "dropdb --if-exists $DB && createdb -O calvatix $DB"
   for f in db/*.sql; do
-    PGPASSWORD=calvatix psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -U calvatix -d calvatix -f "$f" >/dev/null
+    PGPASSWORD=calvatix psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -U calvatix -d "$DB" -f "$f" >/dev/null
   done
 }
 
 services() {
   database
-  dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port 1433 > /tmp/calvatix-sqlserver.log 2>&1 &
+  dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port "$PORT" > "/tmp/calvatix-sqlserver-$PORT.log" 2>&1 &
   PIDS+=($!)
-  wait_port 1433
+  wait_port "$PORT"
 }
 
 display() {

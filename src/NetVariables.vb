@@ -18,6 +18,8 @@ Public Module NetVariables
     Public Glb_Rfc_Empresa As String = ""
     Public Glb_TelefonoEmpresa As String = ""
     Public Glb_TipoSucursales_Clientes As Object = ""
+    ' Branch types (cve_Tipo) of the warehouse screens' branch lists; empty: every type.
+    Public Glb_TipoSucursales_Almacen As Object = ""
 
     ' Reports.
     Public GlbRutaAccesoReportes As Object = ""
@@ -42,5 +44,22 @@ Public Module NetVariables
     Public NumPedido As String = ""
     Public RefrescaEstatusImpresionPedidoNew As Boolean
     Public RefrescaEstatusPedidoNew As Boolean
+
+    ' The article that Conexiones.TraeArticulo looked up last, or that frmSelArticulo /
+    ' FrmSelArtTaldedex returned ("" when none).
+    Public Glb_Articulo As String = ""
+    Public Glb_NombreArticulo As String = ""
+    Public Glb_EstatusArticulo As String = ""
+    Public Glb_DivisionArt As String = ""
+    Public Glb_DeptoArt As String = ""
+    Public Glb_FamiliaArt As String = ""
+    Public Glb_UnidadVtaArticulo As String = ""
+    Public Glb_CostoPromArt As String = ""
+    Public Glb_ExistenciaArt As String = ""
+
+    ' frmSupervisor: "SI" once a supervisor's user and password were accepted (the screens put
+    ' it back to "NO" after use), and that supervisor's user.
+    Public Supervisor As String = "NO"
+    Public Glb_Reg_Supervisor As String = ""
 
 End Module

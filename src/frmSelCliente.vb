@@ -1,0 +1,65 @@
+Imports System.Data.SqlClient
+
+''' <summary>
+''' Picks a customer by code, name or RFC. Aceptar or a double click leaves it in Glb_IdCliente
+''' and Glb_NombreCliente; Cancelar leaves both empty.
+''' </summary>
+Public Class frmSelCliente
+
+    Private bAceptado As Boolean
+
+    Private Sub frmSelCliente_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.VisibleChanged
+        If Not Visible Then Exit Sub
+        bAceptado = False
+        Buscar()
+        ActiveControl = txtBuscar
+    End Sub
+
+    Private Sub Buscar()
+        Dim Cmd As New SqlCommand("Select Id_Cliente, Nombre, Rfc, Ciudad From Clientes Where Id_Cliente Like @Buscar Or Nombre Like @Buscar Or Rfc Like @Buscar Order By Nombre", Glb_cnnServer)
+        Cmd.Parameters.AddWithValue("@Buscar", "%" & txtBuscar.Text.Trim & "%")
+        Dim Dt As New DataTable
+        Using Da As New SqlDataAdapter(Cmd)
+            Da.Fill(Dt)
+        End Using
+        Grid.DataSource = Dt
+    End Sub
+
+    Private Sub CmdBuscar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdBuscar.Click
+        Buscar()
+    End Sub
+
+    Private Sub txtBuscar_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtBuscar.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            e.SuppressKeyPress = True
+            Buscar()
+        End If
+    End Sub
+
+    Private Sub CmdAceptar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdAceptar.Click
+        If Grid.CurrentRow Is Nothing Then
+            MsgBox("Selecciona un Cliente de la lista", MsgBoxStyle.Exclamation, "Seleccion de Cliente")
+            Exit Sub
+        End If
+        Glb_IdCliente = Grid.CurrentRow.Cells(0).Value.ToString.Trim
+        Glb_NombreCliente = Grid.CurrentRow.Cells(1).Value.ToString.Trim
+        bAceptado = True
+        Close()
+    End Sub
+
+    Private Sub Grid_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Grid.CellDoubleClick
+        If e.RowIndex >= 0 Then CmdAceptar.PerformClick()
+    End Sub
+
+    Private Sub CmdCancelar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdCancelar.Click
+        Close()
+    End Sub
+
+    Private Sub frmSelCliente_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If Not bAceptado Then
+            Glb_IdCliente = ""
+            Glb_NombreCliente = ""
+        End If
+    End Sub
+
+End Class
