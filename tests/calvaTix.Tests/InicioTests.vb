@@ -7,7 +7,7 @@ Public Class InicioTests
                    Pantalla.Control(Of TextBox)(f, "txtUsuario").Text = Usuario
                    Pantalla.Control(Of TextBox)(f, "txtPassword").Text = Password
                    Pantalla.Control(Of Button)(f, "btnVerificar").PerformClick()
-                   If f.Visible Then Pantalla.Control(Of Button)(f, "btnSalir").PerformClick()
+                   If f.DialogResult = DialogResult.None Then Pantalla.Control(Of Button)(f, "btnSalir").PerformClick()
                End Sub
     End Function
 

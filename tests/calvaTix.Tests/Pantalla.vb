@@ -40,10 +40,11 @@ Public Class Pantalla
                 Dim Botones = CType(Campo("buttons"), Button()).Where(Function(b) b IsNot Nothing).ToList()
                 Dim Boton = Botones.FirstOrDefault(Function(b) b.DialogResult = Respuesta)
                 If Boton Is Nothing Then Boton = Botones(0)
-                Boton.PerformClick()
+                f.BeginInvoke(New MethodInvoker(AddressOf Boton.PerformClick))
             ElseIf f.Modal AndAlso Pasos.Count > 0 Then
                 Vistos.Add(f)
-                Pasos.Dequeue()(f)
+                Dim Paso As Action(Of Form) = Pasos.Dequeue()
+                f.BeginInvoke(New MethodInvoker(Sub() Paso(f)))
             End If
         Next
     End Sub
