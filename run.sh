@@ -58,7 +58,12 @@ case "${1:-}" in
     services
     display
     runner=$(find "$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3" -name xunit.console.exe -path '*net472*' | head -1)
-    mono "$runner" tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll -parallel none -noshadow
+    rc=0
+    mono "$runner" tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll -parallel none -noshadow "${@:2}" | tee "/tmp/calvatix-tests-$PORT.log" || rc=$?
+    # The plain closing line: N passed, N failed.
+    sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' "/tmp/calvatix-tests-$PORT.log" |
+      awk '{print $1-$2-$3-$4 " passed, " $2+$3 " failed, " $4 " skipped"}'
+    exit $rc
     ;;
   start)
     build
