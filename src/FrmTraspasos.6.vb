@@ -101,10 +101,10 @@ Partial Public Class FrmTraspasos
         End If
     End Sub
     ''' <summary>
-    ''' This has no Handles clause. The tab buttons call TabActual themselves after changing
+    ''' Runs on every tab change; the tab buttons also call TabActual themselves after changing
     ''' SelectedTab.
     ''' </summary>
-    Private Sub SSTab_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub SSTab_SelectedIndexChanged(sender As Object, e As EventArgs) Handles SSTab.SelectedIndexChanged
         TabActual()
     End Sub
 

@@ -391,7 +391,7 @@ Error_:
 
     End Sub
 
-    Private Sub CmbCantidad_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmbCantidad_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbCantidad.TextChanged
         If IsNumeric(CmbCantidad.Text) Then
             CalcularTotalArticulo()
         End If

@@ -35,7 +35,7 @@ Partial Public Class FrmTraspasosTodoTipoSuc
         End If
     End Sub
 
-    Private Sub SSTab_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SSTab_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles SSTab.SelectedIndexChanged
         TabActual()
     End Sub
 

@@ -31,6 +31,10 @@ Public Class MdiPrincipal
         Abrir(PartesContenidores)
     End Sub
 
+    Private Sub MnuTraspasosTodoTipoSuc_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosTodoTipoSuc.Click
+        Abrir(FrmTraspasosTodoTipoSuc)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub
