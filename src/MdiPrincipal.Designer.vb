@@ -24,6 +24,9 @@ Partial Class MdiPrincipal
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuAlmacen = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuOrdenesReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuPeriodosEntrega = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -31,7 +34,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuReparto, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -58,6 +61,22 @@ Partial Class MdiPrincipal
         '
         Me.MnuPartesContenidores.Name = "MnuPartesContenidores"
         Me.MnuPartesContenidores.Text = "Partes y Contenidores"
+        '
+        'MnuReparto
+        '
+        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuOrdenesReparto, Me.MnuPeriodosEntrega})
+        Me.MnuReparto.Name = "MnuReparto"
+        Me.MnuReparto.Text = "&Reparto"
+        '
+        'MnuOrdenesReparto
+        '
+        Me.MnuOrdenesReparto.Name = "MnuOrdenesReparto"
+        Me.MnuOrdenesReparto.Text = "Ordenes de Reparto"
+        '
+        'MnuPeriodosEntrega
+        '
+        Me.MnuPeriodosEntrega.Name = "MnuPeriodosEntrega"
+        Me.MnuPeriodosEntrega.Text = "Reporte de Periodos de Entrega"
         '
         'LblEmpresa
         '
@@ -92,6 +111,9 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuAlmacen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuOrdenesReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPeriodosEntrega As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class

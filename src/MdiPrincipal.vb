@@ -31,6 +31,14 @@ Public Class MdiPrincipal
         Abrir(PartesContenidores)
     End Sub
 
+    Private Sub MnuOrdenesReparto_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuOrdenesReparto.Click
+        Abrir(frmOrdenReparto)
+    End Sub
+
+    Private Sub MnuPeriodosEntrega_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuPeriodosEntrega.Click
+        Abrir(frmReportePeriodosEntrega)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub
