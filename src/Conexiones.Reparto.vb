@@ -68,7 +68,7 @@ Partial Public Module Conexiones
         Dim Cmd As New SqlCommand("ALM_SP_ImprimeOrdenReparto", Glb_cnnServer)
         Cmd.CommandType = CommandType.StoredProcedure
         Cmd.Parameters.AddWithValue("@Id_Empresa", Trim(Glb_Id_Empresa))
-        Cmd.Parameters.AddWithValue("@Orden", Trim(sOrden))
+        Cmd.Parameters.AddWithValue("@OrdenReparto", Trim(sOrden))
         Return Cmd.ExecuteReader()
     End Function
 
