@@ -6,6 +6,8 @@ set -euo pipefail
 cd "$(dirname "$0")"
 ROOT=$PWD
 export MONO_IOMAP=all
+# The program is written for Mexican Spanish settings (dates as dd/MM/yyyy): Mono takes its culture from LANG.
+MONO_LANG=es_MX.UTF-8
 # CALVATIX_PORT and CALVATIX_DB let several copies run side by side (default 1433 and calvatix).
 PORT=${CALVATIX_PORT:-1433}
 DB=${CALVATIX_DB:-calvatix}
@@ -59,7 +61,7 @@ case "${1:-}" in
     display
     runner=$(find "$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3" -name xunit.console.exe -path '*net472*' | head -1)
     rc=0
-    mono "$runner" tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll -parallel none -noshadow "${@:2}" | tee "/tmp/calvatix-tests-$PORT.log" || rc=$?
+    LANG=$MONO_LANG mono "$runner" tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll -parallel none -noshadow "${@:2}" | tee "/tmp/calvatix-tests-$PORT.log" || rc=$?
     # The plain closing line: N passed, N failed.
     sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' "/tmp/calvatix-tests-$PORT.log" |
       awk '{print $1-$2-$3-$4 " passed, " $2+$3 " failed, " $4 " skipped"}'
@@ -69,7 +71,7 @@ case "${1:-}" in
     build
     services
     display
-    cd src/bin/Debug/net48 && mono calvaTix.exe
+    cd src/bin/Debug/net48 && LANG=$MONO_LANG mono calvaTix.exe
     ;;
   *)
     echo "usage: bash run.sh test|start" >&2; exit 2 ;;

@@ -139,7 +139,7 @@ Partial Class frmOrdenReparto
         Me.FrameAcciones.Controls.Add(Me.cmdNuevo)
         Me.FrameAcciones.Location = New System.Drawing.Point(3, 0)
         Me.FrameAcciones.Name = "FrameAcciones"
-        Me.FrameAcciones.Size = New System.Drawing.Size(1174, 56)
+        Me.FrameAcciones.Size = New System.Drawing.Size(994, 56)
         Me.FrameAcciones.TabIndex = 0
         '
         'cmdNuevo
@@ -210,7 +210,7 @@ Partial Class frmOrdenReparto
         'CmdSalir
         '
         Me.CmdSalir.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.CmdSalir.Location = New System.Drawing.Point(1076, 16)
+        Me.CmdSalir.Location = New System.Drawing.Point(896, 16)
         Me.CmdSalir.Name = "CmdSalir"
         Me.CmdSalir.Size = New System.Drawing.Size(90, 30)
         Me.CmdSalir.TabIndex = 7
@@ -225,7 +225,7 @@ Partial Class frmOrdenReparto
         Me.SSTab.Location = New System.Drawing.Point(3, 58)
         Me.SSTab.Name = "SSTab"
         Me.SSTab.SelectedIndex = 0
-        Me.SSTab.Size = New System.Drawing.Size(1174, 660)
+        Me.SSTab.Size = New System.Drawing.Size(994, 540)
         Me.SSTab.TabIndex = 1
         '
         'TabConsulta
@@ -235,7 +235,7 @@ Partial Class frmOrdenReparto
         Me.TabConsulta.Location = New System.Drawing.Point(4, 22)
         Me.TabConsulta.Name = "TabConsulta"
         Me.TabConsulta.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabConsulta.Size = New System.Drawing.Size(1166, 634)
+        Me.TabConsulta.Size = New System.Drawing.Size(986, 514)
         Me.TabConsulta.TabIndex = 0
         Me.TabConsulta.Text = "Consulta"
         Me.TabConsulta.UseVisualStyleBackColor = True
@@ -247,7 +247,7 @@ Partial Class frmOrdenReparto
         Me.TabCaptura.Location = New System.Drawing.Point(4, 22)
         Me.TabCaptura.Name = "TabCaptura"
         Me.TabCaptura.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabCaptura.Size = New System.Drawing.Size(1166, 634)
+        Me.TabCaptura.Size = New System.Drawing.Size(986, 514)
         Me.TabCaptura.TabIndex = 1
         Me.TabCaptura.Text = "Captura"
         Me.TabCaptura.UseVisualStyleBackColor = True
@@ -280,7 +280,7 @@ Partial Class frmOrdenReparto
         Me.FrameConsultas.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.FrameConsultas.Location = New System.Drawing.Point(3, 3)
         Me.FrameConsultas.Name = "FrameConsultas"
-        Me.FrameConsultas.Size = New System.Drawing.Size(1158, 110)
+        Me.FrameConsultas.Size = New System.Drawing.Size(978, 110)
         Me.FrameConsultas.TabIndex = 0
         Me.FrameConsultas.Text = "Filtros"
         '
@@ -386,12 +386,12 @@ Partial Class frmOrdenReparto
         '
         Me.TxtClienteConsulta.Location = New System.Drawing.Point(52, 50)
         Me.TxtClienteConsulta.Name = "TxtClienteConsulta"
-        Me.TxtClienteConsulta.Size = New System.Drawing.Size(80, 20)
+        Me.TxtClienteConsulta.Size = New System.Drawing.Size(70, 20)
         Me.TxtClienteConsulta.TabIndex = 11
         '
         'BtnBuscaClienteConsulta
         '
-        Me.BtnBuscaClienteConsulta.Location = New System.Drawing.Point(134, 49)
+        Me.BtnBuscaClienteConsulta.Location = New System.Drawing.Point(124, 49)
         Me.BtnBuscaClienteConsulta.Name = "BtnBuscaClienteConsulta"
         Me.BtnBuscaClienteConsulta.Size = New System.Drawing.Size(30, 22)
         Me.BtnBuscaClienteConsulta.TabIndex = 12
@@ -400,16 +400,16 @@ Partial Class frmOrdenReparto
         '
         'TxtNombreClienteConsulta
         '
-        Me.TxtNombreClienteConsulta.Location = New System.Drawing.Point(166, 50)
+        Me.TxtNombreClienteConsulta.Location = New System.Drawing.Point(156, 50)
         Me.TxtNombreClienteConsulta.Name = "TxtNombreClienteConsulta"
         Me.TxtNombreClienteConsulta.ReadOnly = True
-        Me.TxtNombreClienteConsulta.Size = New System.Drawing.Size(270, 20)
+        Me.TxtNombreClienteConsulta.Size = New System.Drawing.Size(220, 20)
         Me.TxtNombreClienteConsulta.TabIndex = 13
         '
         'Label2
         '
         Me.Label2.AutoSize = True
-        Me.Label2.Location = New System.Drawing.Point(448, 53)
+        Me.Label2.Location = New System.Drawing.Point(386, 53)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(55, 13)
         Me.Label2.TabIndex = 14
@@ -419,15 +419,15 @@ Partial Class frmOrdenReparto
         '
         Me.CboVendedorC.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.CboVendedorC.FormattingEnabled = True
-        Me.CboVendedorC.Location = New System.Drawing.Point(506, 50)
+        Me.CboVendedorC.Location = New System.Drawing.Point(444, 50)
         Me.CboVendedorC.Name = "CboVendedorC"
-        Me.CboVendedorC.Size = New System.Drawing.Size(200, 21)
+        Me.CboVendedorC.Size = New System.Drawing.Size(180, 21)
         Me.CboVendedorC.TabIndex = 15
         '
         'Label10
         '
         Me.Label10.AutoSize = True
-        Me.Label10.Location = New System.Drawing.Point(718, 53)
+        Me.Label10.Location = New System.Drawing.Point(634, 53)
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(38, 13)
         Me.Label10.TabIndex = 16
@@ -435,15 +435,15 @@ Partial Class frmOrdenReparto
         '
         'txtOrdenC
         '
-        Me.txtOrdenC.Location = New System.Drawing.Point(758, 50)
+        Me.txtOrdenC.Location = New System.Drawing.Point(674, 50)
         Me.txtOrdenC.Name = "txtOrdenC"
-        Me.txtOrdenC.Size = New System.Drawing.Size(90, 20)
+        Me.txtOrdenC.Size = New System.Drawing.Size(80, 20)
         Me.txtOrdenC.TabIndex = 17
         '
         'Label11
         '
         Me.Label11.AutoSize = True
-        Me.Label11.Location = New System.Drawing.Point(858, 53)
+        Me.Label11.Location = New System.Drawing.Point(764, 53)
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(45, 13)
         Me.Label11.TabIndex = 18
@@ -451,9 +451,9 @@ Partial Class frmOrdenReparto
         '
         'txtFactuaC
         '
-        Me.txtFactuaC.Location = New System.Drawing.Point(906, 50)
+        Me.txtFactuaC.Location = New System.Drawing.Point(812, 50)
         Me.txtFactuaC.Name = "txtFactuaC"
-        Me.txtFactuaC.Size = New System.Drawing.Size(90, 20)
+        Me.txtFactuaC.Size = New System.Drawing.Size(80, 20)
         Me.txtFactuaC.TabIndex = 19
         '
         'cmdRefrescar
@@ -494,7 +494,7 @@ Partial Class frmOrdenReparto
         Me.GridGral.ReadOnly = True
         Me.GridGral.RowHeadersVisible = False
         Me.GridGral.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.GridGral.Size = New System.Drawing.Size(1158, 500)
+        Me.GridGral.Size = New System.Drawing.Size(978, 390)
         Me.GridGral.TabIndex = 1
         '
         'FrameVenta
@@ -911,7 +911,7 @@ Partial Class frmOrdenReparto
         Me.GridMO.ReadOnly = True
         Me.GridMO.RowHeadersVisible = False
         Me.GridMO.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.GridMO.Size = New System.Drawing.Size(712, 380)
+        Me.GridMO.Size = New System.Drawing.Size(530, 380)
         Me.GridMO.TabIndex = 1
         '
         'ColAccion
@@ -1115,7 +1115,7 @@ Partial Class frmOrdenReparto
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1180, 720)
+        Me.ClientSize = New System.Drawing.Size(1000, 600)
         Me.Controls.Add(Me.SSTab)
         Me.Controls.Add(Me.FrameAcciones)
         Me.Name = "frmOrdenReparto"

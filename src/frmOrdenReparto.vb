@@ -67,7 +67,7 @@ Partial Public Class frmOrdenReparto
         GridMO.Columns("ColTotalDet").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
 
-        GridGral.Columns("Colestatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        GridGral.Columns("ColEstatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
 
         GridGral.DefaultCellStyle.Font = New Font("Arial", 8.25, FontStyle.Regular)
