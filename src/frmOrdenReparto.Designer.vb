@@ -574,7 +574,7 @@ Partial Class frmOrdenReparto
         '
         'cboSucursal
         '
-        Me.cboSucursal.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDown
+        Me.cboSucursal.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboSucursal.FormattingEnabled = True
         Me.cboSucursal.Location = New System.Drawing.Point(80, 43)
         Me.cboSucursal.Name = "cboSucursal"
@@ -611,7 +611,7 @@ Partial Class frmOrdenReparto
         '
         'cboRepartidor
         '
-        Me.cboRepartidor.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDown
+        Me.cboRepartidor.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboRepartidor.FormattingEnabled = True
         Me.cboRepartidor.Location = New System.Drawing.Point(80, 69)
         Me.cboRepartidor.Name = "cboRepartidor"
