@@ -24,6 +24,10 @@ Partial Class MdiPrincipal
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuAlmacen = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuConfiguracionReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuConfiguracionEntrega = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRenta = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -31,7 +35,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuReparto, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -58,6 +62,27 @@ Partial Class MdiPrincipal
         '
         Me.MnuPartesContenidores.Name = "MnuPartesContenidores"
         Me.MnuPartesContenidores.Text = "Partes y Contenidores"
+        '
+        'MnuReparto
+        '
+        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuConfiguracionReparto, Me.MnuConfiguracionEntrega, Me.MnuVehiculoRenta})
+        Me.MnuReparto.Name = "MnuReparto"
+        Me.MnuReparto.Text = "&Reparto"
+        '
+        'MnuConfiguracionReparto
+        '
+        Me.MnuConfiguracionReparto.Name = "MnuConfiguracionReparto"
+        Me.MnuConfiguracionReparto.Text = "Configuración de reparto"
+        '
+        'MnuConfiguracionEntrega
+        '
+        Me.MnuConfiguracionEntrega.Name = "MnuConfiguracionEntrega"
+        Me.MnuConfiguracionEntrega.Text = "Configuración de una entrega..."
+        '
+        'MnuVehiculoRenta
+        '
+        Me.MnuVehiculoRenta.Name = "MnuVehiculoRenta"
+        Me.MnuVehiculoRenta.Text = "Vehículo de renta..."
         '
         'LblEmpresa
         '
@@ -92,6 +117,10 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuAlmacen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuConfiguracionReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuConfiguracionEntrega As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRenta As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class

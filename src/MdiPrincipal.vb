@@ -31,6 +31,26 @@ Public Class MdiPrincipal
         Abrir(PartesContenidores)
     End Sub
 
+    Private Sub MnuConfiguracionReparto_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuConfiguracionReparto.Click
+        Abrir(New frmConfiguracionOpciones)
+    End Sub
+
+    ' The day's deliveries and the vehicles list open these two with their record; until those
+    ' screens exist, the record is asked for here.
+    Private Sub MnuConfiguracionEntrega_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuConfiguracionEntrega.Click
+        Dim Solicitud As String = InputBox("Solicitud:", "Configuración de una entrega").Trim
+        If Solicitud = "" Then Exit Sub
+        Dim Entrega As String = InputBox("Entrega:", "Configuración de una entrega", "1")
+        If Not IsNumeric(Entrega) Then Exit Sub
+        Abrir(New frmConfiguracionEntregas(CInt(Entrega), Solicitud))
+    End Sub
+
+    Private Sub MnuVehiculoRenta_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuVehiculoRenta.Click
+        Dim Id As String = InputBox("Id del vehículo (0: uno nuevo):", "Vehículo de renta", "0")
+        If Not IsNumeric(Id) Then Exit Sub
+        Abrir(New frmVehiculosRentaDetalle(CInt(Id)))
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub
