@@ -86,10 +86,10 @@ Public Class frmConfiguracionOpciones
         Dim mostrarInactivos = cbxInactivos.Checked
         Dim lista As DataTable
         If TabMedidasSkill.SelectedTab Is TabMedida Then
-            lista = _controller.AbcSkillsMedidas("MEDIDA", String.Empty, False)
+            lista = _controller.AbcSkillsMedidas("MEDIDA", codigoLike, mostrarInactivos)
             BindGridMedidas(lista)
         Else
-            lista = _controller.AbcSkillsMedidas("SKILL", String.Empty, False)
+            lista = _controller.AbcSkillsMedidas("SKILL", codigoLike, mostrarInactivos)
             BindGridSkills(lista)
         End If
 
