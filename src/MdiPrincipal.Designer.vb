@@ -28,6 +28,11 @@ Partial Class MdiPrincipal
         Me.MnuConfiguracionReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionEntrega = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRenta = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaAbrir = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaGuardar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaActivar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaDesactivar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaCerrar = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -81,8 +86,34 @@ Partial Class MdiPrincipal
         '
         'MnuVehiculoRenta
         '
+        Me.MnuVehiculoRenta.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuVehiculoRentaAbrir, Me.MnuVehiculoRentaGuardar, Me.MnuVehiculoRentaActivar, Me.MnuVehiculoRentaDesactivar, Me.MnuVehiculoRentaCerrar})
         Me.MnuVehiculoRenta.Name = "MnuVehiculoRenta"
-        Me.MnuVehiculoRenta.Text = "Vehículo de renta..."
+        Me.MnuVehiculoRenta.Text = "Vehículo de renta"
+        '
+        'MnuVehiculoRentaAbrir
+        '
+        Me.MnuVehiculoRentaAbrir.Name = "MnuVehiculoRentaAbrir"
+        Me.MnuVehiculoRentaAbrir.Text = "Abrir..."
+        '
+        'MnuVehiculoRentaGuardar
+        '
+        Me.MnuVehiculoRentaGuardar.Name = "MnuVehiculoRentaGuardar"
+        Me.MnuVehiculoRentaGuardar.Text = "Guardar"
+        '
+        'MnuVehiculoRentaActivar
+        '
+        Me.MnuVehiculoRentaActivar.Name = "MnuVehiculoRentaActivar"
+        Me.MnuVehiculoRentaActivar.Text = "Activar renta..."
+        '
+        'MnuVehiculoRentaDesactivar
+        '
+        Me.MnuVehiculoRentaDesactivar.Name = "MnuVehiculoRentaDesactivar"
+        Me.MnuVehiculoRentaDesactivar.Text = "Desactivar renta..."
+        '
+        'MnuVehiculoRentaCerrar
+        '
+        Me.MnuVehiculoRentaCerrar.Name = "MnuVehiculoRentaCerrar"
+        Me.MnuVehiculoRentaCerrar.Text = "Cerrar"
         '
         'LblEmpresa
         '
@@ -121,6 +152,11 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuConfiguracionReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionEntrega As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRenta As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaAbrir As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaGuardar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaActivar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaDesactivar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaCerrar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class

@@ -45,10 +45,27 @@ Public Class MdiPrincipal
         Abrir(New frmConfiguracionEntregas(CInt(Entrega), Solicitud))
     End Sub
 
-    Private Sub MnuVehiculoRenta_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuVehiculoRenta.Click
+    Private Sub MnuVehiculoRentaAbrir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuVehiculoRentaAbrir.Click
         Dim Id As String = InputBox("Id del vehículo (0: uno nuevo):", "Vehículo de renta", "0")
         If Not IsNumeric(Id) Then Exit Sub
-        Abrir(New frmVehiculosRentaDetalle(CInt(Id)))
+        Dim Vehiculo As New frmVehiculosRentaDetalle(CInt(Id))
+        Try
+            Abrir(Vehiculo)
+        Catch ex As Exception
+            Vehiculo.Dispose()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Vehículo de renta")
+        End Try
+    End Sub
+
+    ' The vehicle detail is a borderless form with no buttons for these: the screen that hosts it
+    ' calls them. Until a vehicles screen exists, this menu does it for the open vehicle.
+    Private Sub MnuVehiculoRentaAccion_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuVehiculoRentaGuardar.Click, MnuVehiculoRentaActivar.Click, MnuVehiculoRentaDesactivar.Click, MnuVehiculoRentaCerrar.Click
+        Dim Vehiculo As frmVehiculosRentaDetalle = TryCast(ActiveMdiChild, frmVehiculosRentaDetalle)
+        If Vehiculo Is Nothing Then Exit Sub
+        If sender Is MnuVehiculoRentaGuardar Then Vehiculo.Guardar()
+        If sender Is MnuVehiculoRentaActivar Then Vehiculo.ActivarVehiculo()
+        If sender Is MnuVehiculoRentaDesactivar Then Vehiculo.DesactivarVehiculo()
+        If sender Is MnuVehiculoRentaCerrar Then Vehiculo.Close()
     End Sub
 
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click

@@ -243,14 +243,6 @@ Public Class frmVehiculosRentaDetalle
     End Sub
 
     ''' <summary>
-    ''' The form has no save button of its own: what the user captured is stored when the user
-    ''' closes it (a screen that hosts it may call Guardar at any time).
-    ''' </summary>
-    Private Sub frmVehiculosRentaDetalle_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If e.CloseReason = CloseReason.UserClosing Then Guardar()
-    End Sub
-
-    ''' <summary>
     ''' Activation needs a saved, inactive vehicle. The capture form receives the vehicle id and, on
     ''' success, raises OperacionExitosa to reload this screen.
     ''' </summary>
