@@ -176,10 +176,7 @@ Public Class ConfiguracionController
         Dim ds As DataSet = _conexion.ObtenDataSet()
         Dim r As DataRow = ds.Tables(0).Rows(0)
         Dim v As New VehiculoRenta With {.Id = r("id"), .Sucursal = r("sucursal"), .Placas = r("placas"), .IdProveedor = r("id_proveedor"),
-                                         .IdEmpleado = r("id_empleado"), .Activo = r("activo")}
-        For Each s As DataRow In ds.Tables(1).Rows
-            v.Skills.Add(New Skill With {.Renglon = s("renglon"), .Nombre = s("nombre"), .Activo = s("activo")})
-        Next
+                                         .IdEmpleado = r("id_empleado"), .Activo = r("activo"), .Skills = ListaSkills(ds.Tables(1))}
         For Each m As DataRow In ds.Tables(2).Rows
             v.Medidas.Add(New Medida With {.Renglon = m("renglon"), .Nombre = m("nombre"), .ValorMaximo = m("valormaximo")})
         Next
@@ -195,12 +192,6 @@ Public Class ConfiguracionController
     ''' Adds (Id 0) or changes a vehicle with its skills and measure values; id gets its Id.
     ''' </summary>
     Public Function VehiculoRentaInsertaActualiza(vehiculo As VehiculoRenta, ByRef id As Integer, ByRef mensaje As String) As Boolean
-        Dim skills As New DataTable
-        skills.Columns.Add("renglon", GetType(Integer))
-        skills.Columns.Add("activo", GetType(Boolean))
-        For Each s As Skill In vehiculo.Skills
-            skills.Rows.Add(s.Renglon, s.Activo)
-        Next
         Dim medidas As New DataTable
         medidas.Columns.Add("renglon", GetType(Integer))
         medidas.Columns.Add("valormaximo", GetType(Decimal))
@@ -215,7 +206,7 @@ Public Class ConfiguracionController
             .AddWithValue("@ParIntProveedor", vehiculo.IdProveedor)
             .AddWithValue("@ParCadEmpleado", vehiculo.IdEmpleado)
             .AddWithValue("@ParCadUsuario", NetVariables.Glb_Usuario)
-            .AddWithValue("@ParTabSkills", skills)
+            .AddWithValue("@ParTabSkills", TablaSkills(vehiculo.Skills))
             .AddWithValue("@ParTabMedidas", medidas)
             .Add("@ParIntIdGenerado", SqlDbType.Int).Direction = ParameterDirection.Output
         End With

@@ -1,4 +1,3 @@
-Imports calvaTix.RegistroReparto.Configuracion
 Imports calvaTix.RegistroReparto.Factura
 
 Namespace RegistroReparto.Optimizacion
@@ -21,10 +20,7 @@ Public Class OptimizacionController
         Dim r As DataRow = ds.Tables(0).Rows(0)
         Dim f As New FacturaRepartoConfiguracion With {.IdSolicitud = r("idsolicitud"), .Entrega = r("entrega"), .NombreCliente = r("nombrecliente"),
                                                        .Direccion = r("direccion"), .Service = r("service"), .Setup = r("setup"),
-                                                       .EsEntregaParcial = r("esentregaparcial")}
-        For Each s As DataRow In ds.Tables(1).Rows
-            f.Necesidades.Add(New Skill With {.Renglon = s("renglon"), .Nombre = s("nombre"), .Activo = s("activo")})
-        Next
+                                                       .EsEntregaParcial = r("esentregaparcial"), .Necesidades = ListaSkills(ds.Tables(1))}
         For Each a As DataRow In ds.Tables(2).Rows
             f.Articulos.Add(New EntregaParcial With {.IdMovimiento = a("idmovimiento"), .RenglonArticulo = a("renglonarticulo"), .Articulo = a("articulo"),
                                                      .Nombre = a("nombre"), .Unidad = a("unidad"), .CantidadDisponible = a("cantidaddisponible"),
@@ -35,12 +31,6 @@ Public Class OptimizacionController
 
     ''' <summary>Stores a delivery's minutes, skills and partial quantities.</summary>
     Public Function SolicitudDiariaConfiguracionActualiza(factura As FacturaRepartoConfiguracion, ByRef mensaje As String) As Boolean
-        Dim necesidades As New DataTable
-        necesidades.Columns.Add("renglon", GetType(Integer))
-        necesidades.Columns.Add("activo", GetType(Boolean))
-        For Each s As Skill In factura.Necesidades
-            necesidades.Rows.Add(s.Renglon, s.Activo)
-        Next
         Dim articulos As New DataTable
         articulos.Columns.Add("idmovimiento", GetType(String))
         articulos.Columns.Add("renglonarticulo", GetType(Integer))
@@ -56,7 +46,7 @@ Public Class OptimizacionController
             .AddWithValue("@ParIntSetup", factura.Setup)
             .AddWithValue("@ParBitEntregaParcial", factura.EsEntregaParcial)
             .AddWithValue("@ParCadUsuario", NetVariables.Glb_Usuario)
-            .AddWithValue("@ParTabNecesidades", necesidades)
+            .AddWithValue("@ParTabNecesidades", TablaSkills(factura.Necesidades))
             .AddWithValue("@ParTabArticulos", articulos)
         End With
         Return EjecutaOperacion(_conexion, mensaje)
