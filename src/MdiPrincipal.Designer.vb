@@ -24,6 +24,10 @@ Partial Class MdiPrincipal
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuAlmacen = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -31,7 +35,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuInventarios, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -50,7 +54,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -58,6 +62,27 @@ Partial Class MdiPrincipal
         '
         Me.MnuPartesContenidores.Name = "MnuPartesContenidores"
         Me.MnuPartesContenidores.Text = "Partes y Contenidores"
+        '
+        'MnuSeguimientoPedidos
+        '
+        Me.MnuSeguimientoPedidos.Name = "MnuSeguimientoPedidos"
+        Me.MnuSeguimientoPedidos.Text = "Seguimiento de Pedidos de Compra"
+        '
+        'MnuPedidosVtaBackOrder
+        '
+        Me.MnuPedidosVtaBackOrder.Name = "MnuPedidosVtaBackOrder"
+        Me.MnuPedidosVtaBackOrder.Text = "Pedidos de Venta en Back Order"
+        '
+        'MnuInventarios
+        '
+        Me.MnuInventarios.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuExistenciasvsObjetivo})
+        Me.MnuInventarios.Name = "MnuInventarios"
+        Me.MnuInventarios.Text = "&Inventarios"
+        '
+        'MnuExistenciasvsObjetivo
+        '
+        Me.MnuExistenciasvsObjetivo.Name = "MnuExistenciasvsObjetivo"
+        Me.MnuExistenciasvsObjetivo.Text = "Existencias vs Objetivo"
         '
         'LblEmpresa
         '
@@ -92,6 +117,10 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuAlmacen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSeguimientoPedidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class

@@ -31,6 +31,18 @@ Public Class MdiPrincipal
         Abrir(PartesContenidores)
     End Sub
 
+    Private Sub MnuSeguimientoPedidos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSeguimientoPedidos.Click
+        Abrir(FrmSeguimiento_Pedidos)
+    End Sub
+
+    Private Sub MnuPedidosVtaBackOrder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuPedidosVtaBackOrder.Click
+        Abrir(frmPedidosVtaEnBackOrder)
+    End Sub
+
+    Private Sub MnuExistenciasvsObjetivo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuExistenciasvsObjetivo.Click
+        Abrir(FrmExistenciasvsObjetivo)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub
