@@ -3,9 +3,8 @@ Imports System.Reflection
 Imports Excel = Microsoft.Office.Interop.Excel
 
 ''' <summary>
-''' The supply screens: stock against target (through GeneralNivelesInventario, the class the
-''' screen queries with: its Chart cannot be made under Mono), purchase-order tracking and sales
-''' orders in back order, opened from MdiPrincipal's menu after logging in as ROOT.
+''' The supply screens: stock against target, purchase-order tracking and sales orders in back
+''' order, opened from MdiPrincipal's menu after logging in as ROOT.
 ''' </summary>
 <Collection("Pantallas")>
 Public Class AbastoTests
@@ -67,16 +66,21 @@ Public Class AbastoTests
 
     <Fact>
     Public Sub ExistenciasDeDosSucursalesBajoYSobreElObjetivoYLosSkuDeUna()
-        Dim Sucursales As DataTable = Niveles("A", "-", "NA")
-        Assert.Equal({"GDL", "MTY"}, Sucursales.Rows.Cast(Of DataRow).Select(Function(r) r("Sucursal").ToString).ToArray())
-        Assert.Equal(300D, CDec(Sucursales.Rows(0)("% Critico")))
-        Assert.Equal(50D, CDec(Sucursales.Rows(1)("% Critico")))
-        Assert.Equal(25D, CDec(Sucursales.Rows(1)("% Sugerido")))
+        Dim F As FrmExistenciasvsObjetivo = Abrir(Of FrmExistenciasvsObjetivo)(Principal.MnuExistenciasvsObjetivo)
+        F.dtp_Semana.Value = #7/2/2025#
+        Assert.Equal(#7/5/2025#, F.dtp_Semana.Value.Date)
+        F.chk_A.Checked = True
+        Clic(F, "btnBuscar")
+        Assert.Equal({"GDL", "MTY"}, Columna(F.dgv_Sucursales, "Sucursal"))
+        Assert.Equal({300D, 50D}, Columna(F.dgv_Sucursales, "% Critico").Select(Function(v) CDec(v)).ToArray())
+        Assert.Equal(2, F.chart_DashBorad.Series("Existencias").Points.Count)
 
-        Dim Skus As DataTable = Niveles("A", "-", "MTY")
-        Assert.Equal({"100001", "100002"}, Skus.Rows.Cast(Of DataRow).Select(Function(r) r("SKU").ToString).ToArray())
-        Assert.Equal(5D, CDec(Skus.Rows(0)("Existencias")))
-        Assert.Equal(10D, CDec(Skus.Rows(0)("Inventario Critico")))
+        Celda(F.dgv_Sucursales, "CellDoubleClick", 1)
+        Assert.Equal({"100001", "100002"}, Columna(F.dgv_Sucursales, "SKU"))
+        Assert.Equal(5D, CDec(F.dgv_Sucursales.Rows(0).Cells("Existencias").Value))
+        Assert.Equal("100001", F.chart_DashBorad.Series("Inv Critico").Points(0).AxisLabel)
+        Assert.Equal(10.0, F.chart_DashBorad.Series("Inv Critico").Points(0).YValues(0))
+        F.Close()
     End Sub
 
     <Fact>
