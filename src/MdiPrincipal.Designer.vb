@@ -24,6 +24,10 @@ Partial Class MdiPrincipal
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuAlmacen = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionEntrega = New System.Windows.Forms.ToolStripMenuItem()
@@ -40,7 +44,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuReparto, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuInventarios, Me.MnuReparto, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -59,7 +63,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -67,6 +71,27 @@ Partial Class MdiPrincipal
         '
         Me.MnuPartesContenidores.Name = "MnuPartesContenidores"
         Me.MnuPartesContenidores.Text = "Partes y Contenidores"
+        '
+        'MnuSeguimientoPedidos
+        '
+        Me.MnuSeguimientoPedidos.Name = "MnuSeguimientoPedidos"
+        Me.MnuSeguimientoPedidos.Text = "Seguimiento de Pedidos de Compra"
+        '
+        'MnuPedidosVtaBackOrder
+        '
+        Me.MnuPedidosVtaBackOrder.Name = "MnuPedidosVtaBackOrder"
+        Me.MnuPedidosVtaBackOrder.Text = "Pedidos de Venta en Back Order"
+        '
+        'MnuInventarios
+        '
+        Me.MnuInventarios.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuExistenciasvsObjetivo})
+        Me.MnuInventarios.Name = "MnuInventarios"
+        Me.MnuInventarios.Text = "&Inventarios"
+        '
+        'MnuExistenciasvsObjetivo
+        '
+        Me.MnuExistenciasvsObjetivo.Name = "MnuExistenciasvsObjetivo"
+        Me.MnuExistenciasvsObjetivo.Text = "Existencias vs Objetivo"
         '
         'MnuReparto
         '
@@ -148,6 +173,10 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuAlmacen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSeguimientoPedidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionEntrega As System.Windows.Forms.ToolStripMenuItem
