@@ -6,14 +6,37 @@ Imports System.Data.SqlClient
 ''' </summary>
 <Collection("Pantallas")>
 Public Class RepartoConfiguracionTests
+    Implements IDisposable
+
+    ''' <summary>The dialogs the steps answered; the screens close them but never dispose them.</summary>
+    Private Shared ReadOnly Dialogos As New List(Of Form)
+
+    ''' <summary>
+    ''' Under Mono a dialog left undisposed is finalized when the test domain unloads, after its
+    ''' owner, and that fails the run: they are disposed after each test.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each Dialogo In Dialogos
+            Dialogo.Dispose()
+        Next
+        Dialogos.Clear()
+    End Sub
+
+    ''' <summary>A step of Pantalla on a dialog, which is disposed after the test.</summary>
+    Private Shared Function Paso(ByVal Accion As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   Dialogos.Add(f)
+                   Accion(f)
+               End Sub
+    End Function
 
     ''' <summary>Logs in as ROOT and shows the main window.</summary>
     Private Shared Function Principal() As MdiPrincipal
-        Dim P As New Pantalla(Sub(f)
-                                  Pantalla.Control(Of TextBox)(f, "txtUsuario").Text = "ROOT"
-                                  Pantalla.Control(Of TextBox)(f, "txtPassword").Text = "A"
-                                  Pantalla.Control(Of Button)(f, "btnVerificar").PerformClick()
-                              End Sub)
+        Dim P As New Pantalla(Paso(Sub(f)
+                                       Pantalla.Control(Of TextBox)(f, "txtUsuario").Text = "ROOT"
+                                       Pantalla.Control(Of TextBox)(f, "txtPassword").Text = "A"
+                                       Pantalla.Control(Of Button)(f, "btnVerificar").PerformClick()
+                                   End Sub))
         P.Correr(Sub() Assert.True(Global.calvaTix.My.MyApplication.Acceder()))
         Dim Mdi As New MdiPrincipal
         Mdi.Show()
@@ -22,10 +45,10 @@ Public Class RepartoConfiguracionTests
 
     ''' <summary>Answers an InputBox with a text.</summary>
     Private Shared Function Responder(ByVal Texto As String) As Action(Of Form)
-        Return Sub(f)
-                   Todos(Of TextBox)(f).First().Text = Texto
-                   Todos(Of Button)(f).First(Function(b) b.DialogResult = DialogResult.OK).PerformClick()
-               End Sub
+        Return Paso(Sub(f)
+                        Todos(Of TextBox)(f).First().Text = Texto
+                        Todos(Of Button)(f).First(Function(b) b.DialogResult = DialogResult.OK).PerformClick()
+                    End Sub)
     End Function
 
     Private Shared Function Todos(Of T As Control)(ByVal Padre As Control) As IEnumerable(Of T)
@@ -49,11 +72,11 @@ Public Class RepartoConfiguracionTests
 
     ''' <summary>A dialog step: the name (and description) of a measure or skill, then Guardar.</summary>
     Private Shared Function Captura(ByVal Nombre As String) As Action(Of Form)
-        Return Sub(f)
-                   Pantalla.Control(Of TextBox)(f, "txtNombre").Text = Nombre
-                   Pantalla.Control(Of TextBox)(f, "txtDescripcion").Text = "Prueba " & Nombre
-                   Pantalla.Control(Of Button)(f, "btnGuardar").PerformClick()
-               End Sub
+        Return Paso(Sub(f)
+                        Pantalla.Control(Of TextBox)(f, "txtNombre").Text = Nombre
+                        Pantalla.Control(Of TextBox)(f, "txtDescripcion").Text = "Prueba " & Nombre
+                        Pantalla.Control(Of Button)(f, "btnGuardar").PerformClick()
+                    End Sub)
     End Function
 
     <Fact>
@@ -100,7 +123,7 @@ Public Class RepartoConfiguracionTests
                         Captura("PESO")(f)
                         Pantalla.Control(Of Button)(f, "btnCancelar").PerformClick()
                     End Sub
-        Dim P As New Pantalla(Vacio)
+        Dim P As New Pantalla(Paso(Vacio))
         P.Correr(Sub()
                      Mdi.MnuConfiguracionReparto.PerformClick()
                      Mdi.MdiChildren.OfType(Of frmConfiguracionOpciones)().Single().btnNuevo.PerformClick()
@@ -197,7 +220,7 @@ Public Class RepartoConfiguracionTests
                         Pantalla.Control(Of Button)(f, "btnBuscar").PerformClick()
                         Pantalla.Control(Of Button)(f, "btnAceptar").PerformClick()
                     End Sub
-        Dim P As New Pantalla(Responder("0"), Busca)
+        Dim P As New Pantalla(Responder("0"), Paso(Busca))
         P.Correr(Sub()
                      Mdi.MnuVehiculoRentaAbrir.PerformClick()
                      Dim V = Mdi.MdiChildren.OfType(Of frmVehiculosRentaDetalle)().Single()
@@ -235,7 +258,7 @@ Public Class RepartoConfiguracionTests
                             Pantalla.Control(Of Button)(f, "btnAceptar").PerformClick()
                         End Sub
         Dim V As frmVehiculosRentaDetalle = Nothing
-        Dim P As New Pantalla(Responder("1"), Activa, Desactiva)
+        Dim P As New Pantalla(Responder("1"), Paso(Activa), Paso(Desactiva))
         P.Correr(Sub()
                      Mdi.MnuVehiculoRentaAbrir.PerformClick()
                      V = Mdi.MdiChildren.OfType(Of frmVehiculosRentaDetalle)().Single()
