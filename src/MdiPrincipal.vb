@@ -48,13 +48,15 @@ Public Class MdiPrincipal
     End Sub
 
     ' The day's deliveries and the vehicles list open these two with their record; until those
-    ' screens exist, the record is asked for here.
+    ' screens exist, the record is asked for here. The delivery's configuration is a dialog.
     Private Sub MnuConfiguracionEntrega_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuConfiguracionEntrega.Click
         Dim Solicitud As String = InputBox("Solicitud:", "Configuración de una entrega").Trim
         If Solicitud = "" Then Exit Sub
         Dim Entrega As String = InputBox("Entrega:", "Configuración de una entrega", "1")
         If Not IsNumeric(Entrega) Then Exit Sub
-        Abrir(New frmConfiguracionEntregas(CInt(Entrega), Solicitud))
+        Using Configuracion As New frmConfiguracionEntregas(CInt(Entrega), Solicitud)
+            Configuracion.ShowDialog()
+        End Using
     End Sub
 
     Private Sub MnuVehiculoRentaAbrir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuVehiculoRentaAbrir.Click

@@ -157,34 +157,32 @@ Public Class RepartoConfiguracionTests
         Mdi.Close()
     End Sub
 
-    ''' <summary>Opens the configuration of a delivery of today's request from the menu.</summary>
-    Private Shared Function Entrega(ByVal Mdi As MdiPrincipal, ByVal P As Pantalla) As frmConfiguracionEntregas
-        Dim F As frmConfiguracionEntregas = Nothing
-        P.Correr(Sub()
-                     Mdi.MnuConfiguracionEntrega.PerformClick()
-                     F = Mdi.MdiChildren.OfType(Of frmConfiguracionEntregas)().Single()
-                 End Sub)
-        Return F
+    ''' <summary>
+    ''' The configuration of delivery Entrega of today's request, opened from the menu: Accion is done
+    ''' on the dialog.
+    ''' </summary>
+    Private Shared Function Entrega(ByVal Mdi As MdiPrincipal, ByVal Numero As String, ByVal Accion As Action(Of frmConfiguracionEntregas)) As Pantalla
+        Dim P As New Pantalla(Responder("SOL-000001"), Responder(Numero), Paso(Sub(f) Accion(CType(f, frmConfiguracionEntregas))))
+        P.Correr(Sub() Mdi.MnuConfiguracionEntrega.PerformClick())
+        Return P
     End Function
 
     <Fact>
     Public Sub UnaFacturaSeConfiguraParaEntregaParcial()
         Dim Mdi = Principal()
-        Dim F = Entrega(Mdi, New Pantalla(Responder("SOL-000001"), Responder("1")))
-        Assert.Equal("CONSTRUCTORA REGIOMONTANA SA DE CV", F.lblCliente.Text)
-        Assert.Equal("15", F.txtService.Text)
-        Dim P As New Pantalla()
-        P.Correr(Sub()
-                     F.txtService.Text = "25"
-                     F.txtSetup.Text = "12"
-                     Selecciona(F.dgvSkillsFactura, "DgvSkillNombre", "RAMPA")
-                     F.btnActivarSkill.PerformClick()
-                     F.cbxEntregasParciales.Checked = True
-                     F.dgvEntregasParciales.Rows(0).Cells("DgvEPCantidadProgramada").Value = 6D
-                     F.btnGuardar.PerformClick()
-                 End Sub)
+        Dim Leido As String = ""
+        Dim P = Entrega(Mdi, "1", Sub(F)
+                                      Leido = F.lblCliente.Text & " " & F.txtService.Text
+                                      F.txtService.Text = "25"
+                                      F.txtSetup.Text = "12"
+                                      Selecciona(F.dgvSkillsFactura, "DgvSkillNombre", "RAMPA")
+                                      F.btnActivarSkill.PerformClick()
+                                      F.cbxEntregasParciales.Checked = True
+                                      F.dgvEntregasParciales.Rows(0).Cells("DgvEPCantidadProgramada").Value = 6D
+                                      F.btnGuardar.PerformClick()
+                                  End Sub)
+        Assert.Equal("CONSTRUCTORA REGIOMONTANA SA DE CV 15", Leido)
         Assert.Equal({"Se guardó la configuración de la entrega 1."}, P.Mensajes)
-        Assert.True(F.IsDisposed OrElse Not F.Visible)
         Assert.Equal("25 12 True", CStr(Valor("Select service || ' ' || setup || ' ' || CASE WHEN esentregaparcial THEN 'True' ELSE 'False' END From regrep.solicitudesentregas Where idsolicitud = 'SOL-000001' And entrega = 1")))
         Assert.Equal(6D, CDec(Valor("Select cantidadprogramada From regrep.solicitudesentregasarticulos Where idsolicitud = 'SOL-000001' And entrega = 1 And articulo = '100001'")))
         Assert.Equal(1, CInt(Valor("Select Count(*) From regrep.solicitudesentregasnecesidades n Join regrep.skills s On s.renglon = n.renglon Where n.idsolicitud = 'SOL-000001' And n.entrega = 1 And s.nombre = 'RAMPA'")))
@@ -192,21 +190,25 @@ Public Class RepartoConfiguracionTests
     End Sub
 
     <Fact>
-    Public Sub UnaCantidadParcialMayorALaPendienteOUnTiempoNoValidoNoSeGuardan()
+    Public Sub UnaEntregaInexistenteUnaCantidadParcialMayorALaPendienteOUnTiempoNoValidoNoSeGuardan()
         Dim Mdi = Principal()
-        Dim F = Entrega(Mdi, New Pantalla(Responder("SOL-000001"), Responder("2")))
-        Dim P As New Pantalla()
-        P.Correr(Sub()
-                     F.txtService.Text = "-5"
-                     F.btnGuardar.PerformClick()
-                     F.txtService.Text = "30"
-                     F.cbxEntregasParciales.Checked = True
-                     F.dgvEntregasParciales.Rows(0).Cells("DgvEPCantidadProgramada").Value = 7D
-                     F.btnGuardar.PerformClick()
-                 End Sub)
+        Dim Inexistente As New Pantalla(Responder("SOL-999"), Responder("1"))
+        Inexistente.Correr(Sub() Mdi.MnuConfiguracionEntrega.PerformClick())
+        Assert.StartsWith("La entrega 1 de la solicitud SOL-999 no existe.", Inexistente.Mensajes.Single())
+        Dim Abierta As Boolean
+        Dim P = Entrega(Mdi, "2", Sub(F)
+                                      F.txtService.Text = "-5"
+                                      F.btnGuardar.PerformClick()
+                                      F.txtService.Text = "30"
+                                      F.cbxEntregasParciales.Checked = True
+                                      F.dgvEntregasParciales.Rows(0).Cells("DgvEPCantidadProgramada").Value = 7D
+                                      F.btnGuardar.PerformClick()
+                                      Abierta = F.Visible
+                                      F.btnCancelar.PerformClick()
+                                  End Sub)
         Assert.Equal({"Error: El dato ingresado en el campo tiempo de descarga no es válido",
                       "La cantidad programada del artículo 100002 (7) debe estar entre 0 y la pendiente de entregar (6)."}, P.Mensajes)
-        Assert.True(F.Visible)
+        Assert.True(Abierta)
         Assert.Equal(20, CInt(Valor("Select service From regrep.solicitudesentregas Where idsolicitud = 'SOL-000001' And entrega = 2")))
         Assert.Equal(6D, CDec(Valor("Select cantidadprogramada From regrep.solicitudesentregasarticulos Where idsolicitud = 'SOL-000001' And entrega = 2")))
         Mdi.Close()
