@@ -31,6 +31,10 @@ Public Class MdiPrincipal
         Abrir(PartesContenidores)
     End Sub
 
+    Private Sub MnuInvFisicos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuInvFisicos.Click
+        Abrir(frmInvFisicos)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub
