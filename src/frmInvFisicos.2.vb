@@ -374,8 +374,8 @@ Partial Public Class frmInvFisicos
                                   FormatNumber(rs("CostoTotalFisico"), 2), _
                                   FormatNumber(rs("DifCosto"), 2), _
                                   FormatNumber(rs("NumArticulos"), 2), _
-                                  FormatNumber(rs("LtosTotalSistema"), 2), _
                                   FormatNumber(rs("LtosTotalFisico"), 2), _
+                                  FormatNumber(rs("LtosTotalSistema"), 2), _
                                   FormatNumber(rs("DifLtos"), 2), _
                                   Format(rs("Fum"), "dd/MM/yyyy hh:mm:ss"), _
                                   Trim(rs("id_Usuario")))
@@ -530,10 +530,10 @@ L0:
     ''' </summary>
     Private Function ModificarColimnas(ByVal Accion As Boolean)
 
-        GridArti.Columns("faltante").ReadOnly = Accion
-        GridArti.Columns("dañado").ReadOnly = Accion
-        GridArti.Columns("obsoleto").ReadOnly = Accion
-        GridArti.Columns("sobrante").ReadOnly = Accion
+        GridArti.Columns("Faltante").ReadOnly = Accion
+        GridArti.Columns("Dañado").ReadOnly = Accion
+        GridArti.Columns("Obsoleto").ReadOnly = Accion
+        GridArti.Columns("Sobrante").ReadOnly = Accion
 
     End Function
 

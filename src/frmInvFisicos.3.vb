@@ -38,7 +38,7 @@ Partial Public Class frmInvFisicos : Inherits System.Windows.Forms.Form
                 cboSucursal.Text = Trim(Rs!id_sucursal)
                 txtMovimiento.Text = Trim(Rs!Movimiento)
                 CboEjercicio.Text = Rs!Ejercicio
-                CboMes.SelectedValue = Rs!Periodo
+                CboMes.Text = Format(Rs!Periodo, "00")
                 ' An Estatus other than 0 or 1 leaves the label unchanged.
                 If Rs!Estatus = 0 Then
                     lblEtiqueta.Text = "Registro de Inventario Fisico en Proceso"
