@@ -24,7 +24,10 @@ Partial Class MdiPrincipal
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuAlmacen = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInvFisicos = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
@@ -52,7 +55,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -61,11 +64,26 @@ Partial Class MdiPrincipal
         Me.MnuPartesContenidores.Name = "MnuPartesContenidores"
         Me.MnuPartesContenidores.Text = "Partes y Contenidores"
         '
+        'MnuSeguimientoPedidos
+        '
+        Me.MnuSeguimientoPedidos.Name = "MnuSeguimientoPedidos"
+        Me.MnuSeguimientoPedidos.Text = "Seguimiento de Pedidos de Compra"
+        '
+        'MnuPedidosVtaBackOrder
+        '
+        Me.MnuPedidosVtaBackOrder.Name = "MnuPedidosVtaBackOrder"
+        Me.MnuPedidosVtaBackOrder.Text = "Pedidos de Venta en Back Order"
+        '
         'MnuInventarios
         '
-        Me.MnuInventarios.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuInvFisicos})
+        Me.MnuInventarios.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuExistenciasvsObjetivo, Me.MnuInvFisicos})
         Me.MnuInventarios.Name = "MnuInventarios"
         Me.MnuInventarios.Text = "&Inventarios"
+        '
+        'MnuExistenciasvsObjetivo
+        '
+        Me.MnuExistenciasvsObjetivo.Name = "MnuExistenciasvsObjetivo"
+        Me.MnuExistenciasvsObjetivo.Text = "Existencias vs Objetivo"
         '
         'MnuInvFisicos
         '
@@ -105,7 +123,10 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuAlmacen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSeguimientoPedidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInvFisicos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
