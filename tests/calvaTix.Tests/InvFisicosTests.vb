@@ -24,7 +24,7 @@ Public Class InvFisicosTests
         If Principal IsNot Nothing Then Principal.Close()
         Sql("Delete From InvFisicosDet Where Movimiento In (Select Movimiento From InvFisicos Where Ejercicio = @P0 And Periodo = @P1)", Ejercicio, Periodo)
         Sql("Delete From InvFisicos Where Ejercicio = @P0 And Periodo = @P1", Ejercicio, Periodo)
-        Sql("Update Existencias Set Faltante = 0, Dañado = 0, Obsoleto = 0, Sobrante = 0")
+        Sql("Update Existencias Set Faltante = 0, Dañado = 0, Obsoleto = 0, Sobrante = 0 Where Articulo In ('100001', '100002', '200001')")
     End Sub
 
     Private Shared Function Sql(ByVal Texto As String, ByVal ParamArray Valores() As Object) As Object
@@ -61,6 +61,15 @@ Public Class InvFisicosTests
         Dim R As DataGridViewRow = F.Grid.Rows.Cast(Of DataGridViewRow)().Single(Function(x) CStr(x.Cells("ColMovimiento").Value) = Movimiento)
         F.Grid.CurrentCell = R.Cells("ColMovimiento")
         Return R.Index
+    End Function
+
+    ''' <summary>Opens the screen on a new count of 2030 from the live stock, in capture (Modificar). Gives its movement.</summary>
+    Private Function EnCaptura(ByRef F As frmInvFisicos, ByVal Sucursal As String, ByVal Mes As String) As String
+        F = Abrir()
+        Dim Movimiento As String = SP_InsertaInvFisico({"EAGLE", Sucursal, "2030", Mes, "1", Nothing})(0)
+        Fila(F, Movimiento)
+        Clic(F, "cmdModificar")
+        Return Movimiento
     End Function
 
     Private Shared Sub Capturar(ByVal F As frmInvFisicos, ByVal P As Pantalla, ByVal Articulo As String, ByVal Cantidad As String)
@@ -109,11 +118,9 @@ Public Class InvFisicosTests
     <Fact>
     Public Sub LaCapturaPorArticuloGuardaElConteoYMuestraLasDiferencias()
         Try
-            Dim F As frmInvFisicos = Abrir()
+            Dim F As frmInvFisicos = Nothing
+            Dim Movimiento As String = EnCaptura(F, "MTY", "03")
             Dim P As New Pantalla
-            Dim Movimiento As String = SP_InsertaInvFisico({"EAGLE", "MTY", "2030", "03", "1", Nothing})(0)
-            Fila(F, Movimiento)
-            Clic(F, "cmdModificar")
             Capturar(F, P, "100001", "48")
             Capturar(F, P, "100002", "12")
             Assert.Empty(P.Mensajes)
@@ -135,11 +142,9 @@ Public Class InvFisicosTests
     <Fact>
     Public Sub UnArticuloQueNoExisteNoSeCaptura()
         Try
-            Dim F As frmInvFisicos = Abrir()
+            Dim F As frmInvFisicos = Nothing
+            Dim Movimiento As String = EnCaptura(F, "GDL", "04")
             Dim P As New Pantalla
-            Dim Movimiento As String = SP_InsertaInvFisico({"EAGLE", "GDL", "2030", "04", "1", Nothing})(0)
-            Fila(F, Movimiento)
-            Clic(F, "cmdModificar")
             Capturar(F, P, "999999", "5")
             Capturar(F, P, "", "5")
             Assert.Equal({"El Registro del Articulo No Pudo Registrarse Correctamente , El articulo 999999 no existe",
@@ -174,10 +179,8 @@ Public Class InvFisicosTests
     <Fact>
     Public Sub UnLibroDeExcelCargaElConteoDeLaHojaDelMovimiento()
         Try
-            Dim F As frmInvFisicos = Abrir()
-            Dim Movimiento As String = SP_InsertaInvFisico({"EAGLE", "MTY", "2030", "05", "1", Nothing})(0)
-            Fila(F, Movimiento)
-            Clic(F, "cmdModificar")
+            Dim F As frmInvFisicos = Nothing
+            Dim Movimiento As String = EnCaptura(F, "MTY", "05")
             Dim P As Pantalla = Importar(F, Movimiento, {
                 New Object() {"100001", "ACEITE", "CUBETA", 50, 47, 3, 50, 3, 0, 0, 0},
                 New Object() {"100002", "HIDRAULICO", "TAMBOR", 10, 10, 0, 10, 0, 1, 0, 0},
@@ -195,10 +198,8 @@ Public Class InvFisicosTests
     <Fact>
     Public Sub UnLibroSinLaHojaDelMovimientoOUnArticuloFueraDelConteoNoCambianElConteo()
         Try
-            Dim F As frmInvFisicos = Abrir()
-            Dim Movimiento As String = SP_InsertaInvFisico({"EAGLE", "GDL", "2030", "06", "1", Nothing})(0)
-            Fila(F, Movimiento)
-            Clic(F, "cmdModificar")
+            Dim F As frmInvFisicos = Nothing
+            Dim Movimiento As String = EnCaptura(F, "GDL", "06")
             Dim P As Pantalla = Importar(F, "Hoja1", {New Object() {"100001", "ACEITE", "CUBETA", 20, 15}})
             Assert.Equal({"La hoja  " & Movimiento & " para el inventaro actual no existe en el Archivo de Excel"}, P.Mensajes)
             Assert.Equal(0D, CDec(Linea(F, "100001")("ExistenciaFisica").Value))
