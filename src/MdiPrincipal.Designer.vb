@@ -28,6 +28,7 @@ Partial Class MdiPrincipal
         Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInvFisicos = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -75,7 +76,7 @@ Partial Class MdiPrincipal
         '
         'MnuInventarios
         '
-        Me.MnuInventarios.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuExistenciasvsObjetivo})
+        Me.MnuInventarios.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuExistenciasvsObjetivo, Me.MnuInvFisicos})
         Me.MnuInventarios.Name = "MnuInventarios"
         Me.MnuInventarios.Text = "&Inventarios"
         '
@@ -83,6 +84,11 @@ Partial Class MdiPrincipal
         '
         Me.MnuExistenciasvsObjetivo.Name = "MnuExistenciasvsObjetivo"
         Me.MnuExistenciasvsObjetivo.Text = "Existencias vs Objetivo"
+        '
+        'MnuInvFisicos
+        '
+        Me.MnuInvFisicos.Name = "MnuInvFisicos"
+        Me.MnuInvFisicos.Text = "Inventarios Fisicos"
         '
         'LblEmpresa
         '
@@ -121,6 +127,7 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInvFisicos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class

@@ -43,6 +43,10 @@ Public Class MdiPrincipal
         Abrir(FrmExistenciasvsObjetivo)
     End Sub
 
+    Private Sub MnuInvFisicos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuInvFisicos.Click
+        Abrir(frmInvFisicos)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub
