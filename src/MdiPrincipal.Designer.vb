@@ -28,6 +28,7 @@ Partial Class MdiPrincipal
         Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInvFisicos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionEntrega = New System.Windows.Forms.ToolStripMenuItem()
@@ -84,7 +85,7 @@ Partial Class MdiPrincipal
         '
         'MnuInventarios
         '
-        Me.MnuInventarios.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuExistenciasvsObjetivo})
+        Me.MnuInventarios.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuExistenciasvsObjetivo, Me.MnuInvFisicos})
         Me.MnuInventarios.Name = "MnuInventarios"
         Me.MnuInventarios.Text = "&Inventarios"
         '
@@ -92,6 +93,11 @@ Partial Class MdiPrincipal
         '
         Me.MnuExistenciasvsObjetivo.Name = "MnuExistenciasvsObjetivo"
         Me.MnuExistenciasvsObjetivo.Text = "Existencias vs Objetivo"
+        '
+        'MnuInvFisicos
+        '
+        Me.MnuInvFisicos.Name = "MnuInvFisicos"
+        Me.MnuInvFisicos.Text = "Inventarios Fisicos"
         '
         'MnuReparto
         '
@@ -177,6 +183,7 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInvFisicos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionEntrega As System.Windows.Forms.ToolStripMenuItem
