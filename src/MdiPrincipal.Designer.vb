@@ -29,6 +29,15 @@ Partial Class MdiPrincipal
         Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInvFisicos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuConfiguracionReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuConfiguracionEntrega = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRenta = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaAbrir = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaGuardar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaActivar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaDesactivar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaCerrar = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -36,7 +45,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuInventarios, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuInventarios, Me.MnuReparto, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -90,6 +99,53 @@ Partial Class MdiPrincipal
         Me.MnuInvFisicos.Name = "MnuInvFisicos"
         Me.MnuInvFisicos.Text = "Inventarios Fisicos"
         '
+        'MnuReparto
+        '
+        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuConfiguracionReparto, Me.MnuConfiguracionEntrega, Me.MnuVehiculoRenta})
+        Me.MnuReparto.Name = "MnuReparto"
+        Me.MnuReparto.Text = "&Reparto"
+        '
+        'MnuConfiguracionReparto
+        '
+        Me.MnuConfiguracionReparto.Name = "MnuConfiguracionReparto"
+        Me.MnuConfiguracionReparto.Text = "Configuración de reparto"
+        '
+        'MnuConfiguracionEntrega
+        '
+        Me.MnuConfiguracionEntrega.Name = "MnuConfiguracionEntrega"
+        Me.MnuConfiguracionEntrega.Text = "Configuración de una entrega..."
+        '
+        'MnuVehiculoRenta
+        '
+        Me.MnuVehiculoRenta.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuVehiculoRentaAbrir, Me.MnuVehiculoRentaGuardar, Me.MnuVehiculoRentaActivar, Me.MnuVehiculoRentaDesactivar, Me.MnuVehiculoRentaCerrar})
+        Me.MnuVehiculoRenta.Name = "MnuVehiculoRenta"
+        Me.MnuVehiculoRenta.Text = "Vehículo de renta"
+        '
+        'MnuVehiculoRentaAbrir
+        '
+        Me.MnuVehiculoRentaAbrir.Name = "MnuVehiculoRentaAbrir"
+        Me.MnuVehiculoRentaAbrir.Text = "Abrir..."
+        '
+        'MnuVehiculoRentaGuardar
+        '
+        Me.MnuVehiculoRentaGuardar.Name = "MnuVehiculoRentaGuardar"
+        Me.MnuVehiculoRentaGuardar.Text = "Guardar"
+        '
+        'MnuVehiculoRentaActivar
+        '
+        Me.MnuVehiculoRentaActivar.Name = "MnuVehiculoRentaActivar"
+        Me.MnuVehiculoRentaActivar.Text = "Activar renta..."
+        '
+        'MnuVehiculoRentaDesactivar
+        '
+        Me.MnuVehiculoRentaDesactivar.Name = "MnuVehiculoRentaDesactivar"
+        Me.MnuVehiculoRentaDesactivar.Text = "Desactivar renta..."
+        '
+        'MnuVehiculoRentaCerrar
+        '
+        Me.MnuVehiculoRentaCerrar.Name = "MnuVehiculoRentaCerrar"
+        Me.MnuVehiculoRentaCerrar.Text = "Cerrar"
+        '
         'LblEmpresa
         '
         Me.LblEmpresa.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
@@ -128,6 +184,15 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInvFisicos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuConfiguracionReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuConfiguracionEntrega As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRenta As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaAbrir As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaGuardar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaActivar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaDesactivar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaCerrar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class
