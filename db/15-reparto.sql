@@ -243,9 +243,10 @@ WHERE o.id_empresa = $1 AND o.orden = $2
 ORDER BY d.movimiento
 $$;
 
--- Regions, their zones and the zone of each branch (the filters of the delivery reports), the
--- delivery period (hours from the invoice) of each company's branch, and the expenses of each
--- delivery order (GASOLINA, SALARIOS, OTROS).
+-- Regions, their zones and the zone of each branch (the filters of the delivery reports), and the
+-- expenses of each delivery order (GASOLINA, SALARIOS, OTROS). The delivery period of each
+-- company's branch is regrep.periodosentrega of 16-reparto.sql (frmConfiguracionOpciones), loaded
+-- after this file: the function that reads it is checked when it runs.
 CREATE TYPE regrep.t_val AS (val citext);
 
 CREATE TABLE regrep.regiones (
@@ -264,15 +265,6 @@ CREATE TABLE regrep.sucursaleszona (
     id_zona citext NOT NULL REFERENCES regrep.zonas
 );
 
-CREATE TABLE IF NOT EXISTS regrep.periodosentrega (
-    id_empresa citext NOT NULL,
-    id_sucursal citext NOT NULL,
-    cantidadhoras int NOT NULL,
-    usuario citext NOT NULL DEFAULT '',
-    fum timestamp NOT NULL DEFAULT LOCALTIMESTAMP,
-    PRIMARY KEY (id_empresa, id_sucursal)
-);
-
 CREATE TABLE regrep.gastosreparto (
     id_empresa citext NOT NULL,
     orden citext NOT NULL,
@@ -285,6 +277,7 @@ CREATE TABLE regrep.gastosreparto (
 -- order that carries it: due (fechaentrega) the branch's period after the invoice (24 hours when
 -- the branch has none), delivered (fechallegada) when that order was FINALIZADO, and 0/1 flags.
 -- Filtered by regions, zones and branches (an empty list: all), company and branch ('': all).
+SET check_function_bodies = off;
 CREATE FUNCTION regrep.entregasfacturas(p_inicio timestamp, p_fin timestamp, p_regiones regrep.t_val[], p_zonas regrep.t_val[],
     p_sucursales regrep.t_val[], p_empresa citext, p_sucursal citext)
 RETURNS TABLE (id_empresa citext, movimiento citext, id_sucursal citext, id_zona citext, zona citext, fecha timestamp, estado text,
@@ -317,6 +310,8 @@ FROM (SELECT f.id_empresa, f.movimiento, f.id_sucursal, z.id_zona, z.zona, f.fec
         AND (coalesce($6, '') = '' OR f.id_empresa = $6)
         AND (coalesce($7, '') = '' OR f.id_sucursal = $7)) x
 $$;
+
+SET check_function_bodies = on;
 
 -- The counters of entregasfacturas by zone (nivel 1) or by branch (nivel 2).
 CREATE FUNCTION regrep.totalesentregas(p_nivel int, p_inicio timestamp, p_fin timestamp, p_regiones regrep.t_val[], p_zonas regrep.t_val[],
@@ -470,12 +465,10 @@ INSERT INTO dbo.actfijos_vehiculo (id_empresa, id_vehiculo, marca, modelo, matri
     ('EAGLE', 'V-003', 'ISUZU', 'ELF 400', 'SMX-5678', 'MTY'),
     ('EAGLE', 'V-002', 'HINO', '300', 'JAL-4321', 'GDL');
 
--- Regions, zones and branches; the delivery period of each branch.
+-- Regions, zones and branches.
 INSERT INTO regrep.regiones (id_region, region) VALUES ('NTE', 'NORTE'), ('OCC', 'OCCIDENTE');
 INSERT INTO regrep.zonas (id_zona, zona, id_region) VALUES ('ZNE', 'NORESTE', 'NTE'), ('ZOC', 'OCCIDENTE', 'OCC');
 INSERT INTO regrep.sucursaleszona (id_sucursal, id_zona) VALUES ('MTY', 'ZNE'), ('GDL', 'ZOC');
-INSERT INTO regrep.periodosentrega (id_empresa, id_sucursal, cantidadhoras, usuario) VALUES
-    ('EAGLE', 'MTY', 24, 'ROOT'), ('EAGLE', 'GDL', 24, 'ROOT');
 
 -- Invoices pending delivery, of today: two of MTY, two of GDL.
 INSERT INTO dbo.facturas (id_empresa, movimiento, id_sucursal, fecha, id_cliente, nomfac, seriefiscal, folio, concepto, renglones, articulos,
