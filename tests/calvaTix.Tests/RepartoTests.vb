@@ -82,6 +82,15 @@ Public Class RepartoTests
                End Sub
     End Function
 
+    ''' <summary>The step that captures a mileage in frmCapturaKm (cancelled when it is refused).</summary>
+    Private Shared Function CapturaKm(ByVal Km As String) As Action(Of Form)
+        Return Sub(k)
+                   Ctl(Of TextBox)(k, "txtKm").Text = Km
+                   Ctl(Of Button)(k, "CmdAceptar").PerformClick()
+                   If k.Visible Then Ctl(Of Button)(k, "CmdCancelar").PerformClick()
+               End Sub
+    End Function
+
     ''' <summary>New order of GDL with the given invoices, through the screen; gives its number.</summary>
     Private Shared Function NuevaOrden(ByVal f As Form, ByVal P As Pantalla, ByVal ParamArray Facturas() As String) As String
         P.Correr(Sub()
@@ -116,14 +125,7 @@ Public Class RepartoTests
         Dim Grid As DataGridView = Ctl(Of DataGridView)(f, "GridGral")
         Dim Fila As Integer = FilaDe(Grid, "ColOrden", Orden)
         Assert.Equal({"ENVIAR A REPARTO", "CAPTURA", "2"}, {Grid.Rows(Fila).Cells("ColAccion").Value, Grid.Rows(Fila).Cells("ColEstatus").Value, CStr(Valor("Select Renglones From Alm_OrdenesReparto Where Orden = @p0", Orden))})
-        P = New Pantalla(Sub(k)
-                             Ctl(Of TextBox)(k, "txtKm").Text = "15200"
-                             Ctl(Of Button)(k, "CmdAceptar").PerformClick()
-                         End Sub,
-                         Sub(k)
-                             Ctl(Of TextBox)(k, "txtKm").Text = "15340"
-                             Ctl(Of Button)(k, "CmdAceptar").PerformClick()
-                         End Sub)
+        P = New Pantalla(CapturaKm("15200"), CapturaKm("15340"))
         P.Correr(Sub()
                      ClicCelda(Grid, "ColAccion", FilaDe(Grid, "ColOrden", Orden), "OnCellContentClick")
                      ClicCelda(Grid, "ColKm_Salida", FilaDe(Grid, "ColOrden", Orden), "OnCellContentClick")
@@ -141,7 +143,7 @@ Public Class RepartoTests
         P.Correr(Sub() Ctl(Of Button)(f, "CmdReporteDetallado").PerformClick())
         Dim Visor As Form = Application.OpenForms.Cast(Of Form).Last(Function(x) TypeOf x Is FrmReporte)
         Dim Datos As DataGridView = Ctl(Of DataGridView)(Visor, "GridDatos")
-        Assert.Equal({A, B}, Datos.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("movimiento").Value)).OrderBy(Function(m) m).ToArray)
+        Assert.Equal({A, B}.OrderBy(Function(m) m).ToArray, Datos.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("movimiento").Value)).OrderBy(Function(m) m).ToArray)
         Assert.Equal("Reporte: OrdenReparto_.rpt", Ctl(Of Label)(Visor, "LblReporte").Text)
         Visor.Close()
         f.Close()
@@ -212,15 +214,7 @@ Public Class RepartoTests
         Assert.Equal({"La Orden de Reparto no ha sido especificada, Verifica la informacion"}, P.Mensajes)
 
         ' With no invoice it cannot go out; its km in below the km out is refused.
-        P = New Pantalla(Sub(k)
-                             Ctl(Of TextBox)(k, "txtKm").Text = "800"
-                             Ctl(Of Button)(k, "CmdAceptar").PerformClick()
-                         End Sub,
-                         Sub(k)
-                             Ctl(Of TextBox)(k, "txtKm").Text = "799"
-                             Ctl(Of Button)(k, "CmdAceptar").PerformClick()
-                             Ctl(Of Button)(k, "CmdCancelar").PerformClick()
-                         End Sub)
+        P = New Pantalla(CapturaKm("800"), CapturaKm("799"))
         P.Correr(Sub()
                      ClicCelda(Grid, "ColAccion", FilaDe(Grid, "ColOrden", Orden), "OnCellContentClick")
                      ClicCelda(Grid, "ColKm_Salida", FilaDe(Grid, "ColOrden", Orden), "OnCellContentClick")
