@@ -30,6 +30,8 @@ Partial Class MdiPrincipal
         Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInvFisicos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuOrdenesReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuPeriodosEntrega = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionEntrega = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRenta = New System.Windows.Forms.ToolStripMenuItem()
@@ -101,9 +103,19 @@ Partial Class MdiPrincipal
         '
         'MnuReparto
         '
-        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuConfiguracionReparto, Me.MnuConfiguracionEntrega, Me.MnuVehiculoRenta})
+        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuOrdenesReparto, Me.MnuPeriodosEntrega, Me.MnuConfiguracionReparto, Me.MnuConfiguracionEntrega, Me.MnuVehiculoRenta})
         Me.MnuReparto.Name = "MnuReparto"
         Me.MnuReparto.Text = "&Reparto"
+        '
+        'MnuOrdenesReparto
+        '
+        Me.MnuOrdenesReparto.Name = "MnuOrdenesReparto"
+        Me.MnuOrdenesReparto.Text = "Ordenes de Reparto"
+        '
+        'MnuPeriodosEntrega
+        '
+        Me.MnuPeriodosEntrega.Name = "MnuPeriodosEntrega"
+        Me.MnuPeriodosEntrega.Text = "Reporte de Periodos de Entrega"
         '
         'MnuConfiguracionReparto
         '
@@ -185,6 +197,8 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInvFisicos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuOrdenesReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPeriodosEntrega As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionEntrega As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRenta As System.Windows.Forms.ToolStripMenuItem

@@ -86,6 +86,14 @@ Public Class MdiPrincipal
         If sender Is MnuVehiculoRentaCerrar Then Vehiculo.Close()
     End Sub
 
+    Private Sub MnuOrdenesReparto_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuOrdenesReparto.Click
+        Abrir(frmOrdenReparto)
+    End Sub
+
+    Private Sub MnuPeriodosEntrega_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuPeriodosEntrega.Click
+        Abrir(frmReportePeriodosEntrega)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub
