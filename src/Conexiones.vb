@@ -502,7 +502,7 @@ Public Module Conexiones
     ''' Binds a combo to the two columns (value, text) of Cmd's rows; sTodos, when given, is a
     ''' first entry of value 0 with that text.
     ''' </summary>
-    Private Sub LlenaCombo(ByVal Cbo As ComboBox, ByVal Cmd As SqlCommand, ByVal sTodos As String)
+    Friend Sub LlenaCombo(ByVal Cbo As ComboBox, ByVal Cmd As SqlCommand, ByVal sTodos As String)
         Dim Dt As New DataTable
         Using Da As New SqlDataAdapter(Cmd)
             Da.Fill(Dt)

@@ -24,6 +24,10 @@ Partial Class MdiPrincipal
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuAlmacen = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuMovtosDiariosAlmacen = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuKardexPorArticulo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuKardexPedimentoArticulo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuOperPorEstructura = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -50,7 +54,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuMovtosDiariosAlmacen, Me.MnuKardexPorArticulo, Me.MnuKardexPedimentoArticulo, Me.MnuOperPorEstructura})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -58,6 +62,26 @@ Partial Class MdiPrincipal
         '
         Me.MnuPartesContenidores.Name = "MnuPartesContenidores"
         Me.MnuPartesContenidores.Text = "Partes y Contenidores"
+        '
+        'MnuMovtosDiariosAlmacen
+        '
+        Me.MnuMovtosDiariosAlmacen.Name = "MnuMovtosDiariosAlmacen"
+        Me.MnuMovtosDiariosAlmacen.Text = "Movimientos Diarios de Almacen"
+        '
+        'MnuKardexPorArticulo
+        '
+        Me.MnuKardexPorArticulo.Name = "MnuKardexPorArticulo"
+        Me.MnuKardexPorArticulo.Text = "Kardex por Articulo"
+        '
+        'MnuKardexPedimentoArticulo
+        '
+        Me.MnuKardexPedimentoArticulo.Name = "MnuKardexPedimentoArticulo"
+        Me.MnuKardexPedimentoArticulo.Text = "Kardex por Pedimento"
+        '
+        'MnuOperPorEstructura
+        '
+        Me.MnuOperPorEstructura.Name = "MnuOperPorEstructura"
+        Me.MnuOperPorEstructura.Text = "Operaciones por Estructura"
         '
         'LblEmpresa
         '
@@ -92,6 +116,10 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuAlmacen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuMovtosDiariosAlmacen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuKardexPorArticulo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuKardexPedimentoArticulo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuOperPorEstructura As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class

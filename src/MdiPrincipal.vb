@@ -31,6 +31,22 @@ Public Class MdiPrincipal
         Abrir(PartesContenidores)
     End Sub
 
+    Private Sub MnuMovtosDiariosAlmacen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuMovtosDiariosAlmacen.Click
+        Abrir(frmMovtosDiariosAlmacen)
+    End Sub
+
+    Private Sub MnuKardexPorArticulo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuKardexPorArticulo.Click
+        Abrir(frmKardexPorArticulo)
+    End Sub
+
+    Private Sub MnuKardexPedimentoArticulo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuKardexPedimentoArticulo.Click
+        Abrir(frmKardexPedimentoArticulo)
+    End Sub
+
+    Private Sub MnuOperPorEstructura_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuOperPorEstructura.Click
+        Abrir(frmOperPorEstructura)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub

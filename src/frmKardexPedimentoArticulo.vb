@@ -322,13 +322,15 @@ L0:
 
 #Region "Kardex"
 
-    Private Sub CmbEjercicio_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CmbEjercicio_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbEjercicio.LostFocus
         If Not IsNumeric(CmbEjercicio.Text) Then
             CmbEjercicio.Text = Year(Date.Today)
         End If
     End Sub
 
-    Private Sub ChkMensual_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChkMensual_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkMensual.CheckedChanged
+        FrameRangoDeFechas.Visible = Not ChkMensual.Checked
+        FrameRangoMensual.Visible = ChkMensual.Checked
     End Sub
 
     Private Sub CmdReporte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdReporte.Click

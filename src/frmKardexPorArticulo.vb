@@ -189,7 +189,7 @@ L0:
 
             dExAnterior = DrA("Ex_Ant")
             dCostoAnt = DrA("CostoProm")
-            dCostoT = CostoT * dCostoAnt
+            dCostoT = dExAnterior * dCostoAnt
 
             dExistAct = DrA("Ex_Ant")
 
@@ -389,7 +389,7 @@ L0:
         txtNombreArticulo.Text = TraeArticulo(txt_Articulo.Text, "")
         txtArticulo_LostFocus(sender, e)
     End Sub
-    Private Sub CmbEjercicio_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub CmbEjercicio_LostFocus(sender As System.Object, e As System.EventArgs) Handles CmbEjercicio.LostFocus
         If IsNumeric(CmbEjercicio.Text) = False Then
             CmbEjercicio.Text = Year(Today)
         End If

@@ -79,6 +79,13 @@ Public Class frmMovtosDiariosAlmacen
         BtnExportarAExcel.Enabled = True
     End Sub
 
+    Private Sub Reset()
+        iPlazo = 0
+        iOpcEx1 = 0
+        dtDetalleMovtosInv.Rows.Clear()
+        dtDetalleMovtosInvTempo.Rows.Clear()
+    End Sub
+
     Private Sub ActivaOpciones()
         CmdAceptar.Enabled = True
         CmdCancela.Enabled = True
@@ -329,7 +336,7 @@ L0:
     End Sub
 
     Private Sub CmdSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSalir.Click
-        ' Reset closes any files opened with the VB FileOpen functions before the form closes.
+        ' Reset clears the movement data that the form holds before it closes.
         Reset()
         Me.Close()
     End Sub
@@ -348,13 +355,12 @@ L0:
         Dim cm As SqlClient.SqlCommand
         Dim dr As SqlClient.SqlDataReader
 
-        iRow = Grid.CurrentRow.Index
-
         If Grid.Rows.Count < 1 Then
 
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", vbInformation, "Celda Invalida")
             Exit Sub
         End If
+        iRow = Grid.CurrentRow.Index
         Dim sMovimiento As String = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColMovimiento").Value.ToString()
         Dim iMovimiento As String = CStr(Grid.Rows(iRow).Cells("ColTipoMovimiento").Value)
 

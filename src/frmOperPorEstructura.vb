@@ -1,7 +1,7 @@
 Public Class frmOperPorEstructura
     Dim Sql As String
 
-    Private Sub Cmd_Reporte_Click()
+    Private Sub Cmd_Reporte_Click() Handles Cmd_Reporte.Click
         Me.Cursor = Cursors.Default
 
         Sql = "Select MID.*,"
@@ -96,13 +96,41 @@ Public Class frmOperPorEstructura
             Exit Sub
         End If
 
+        Dim DtOperaciones As New dsAlmacen.rptOperPorEstructuraDataTable
         Do While dr.Read = True
-
+            Dim RowOperacion As DataRow = DtOperaciones.NewRow
+            RowOperacion("Id_Sucursal") = Trim(dr("Id_Sucursal").ToString)
+            RowOperacion("Movimiento") = Trim(dr("Movimiento").ToString)
+            RowOperacion("Articulo") = Trim(dr("Articulo").ToString)
+            RowOperacion("Nombre") = Trim(dr("Nombre").ToString)
+            RowOperacion("Division") = Trim(dr("Division").ToString)
+            RowOperacion("NomDivision") = Trim(dr("NomDivision").ToString)
+            RowOperacion("Depto") = Trim(dr("Depto").ToString)
+            RowOperacion("NomDepto") = Trim(dr("NomDepto").ToString)
+            RowOperacion("Familia") = Trim(dr("Familia").ToString)
+            RowOperacion("NomFamilia") = Trim(dr("NomFamilia").ToString)
+            RowOperacion("Cantidad") = FormatNumber(dr("Cantidad"), 2)
+            RowOperacion("Entrada") = FormatNumber(dr("Entrada"), 2)
+            RowOperacion("Salida") = FormatNumber(dr("Salida"), 2)
+            RowOperacion("Costo") = FormatNumber(dr("CostoNeto"), 2)
+            DtOperaciones.Rows.Add(RowOperacion)
         Loop
         dr.Close()
         dr = Nothing
         Me.Cursor = Cursors.Default
         Me.Cursor = Cursors.Default
+
+        ' The rows go to the report, with the company and the period in its heading.
+        Dim FrmVisor As New FrmReporte
+        NombreReporteCrystal = "rptOperPorEstructura.rpt"
+        Reporte.Load(GlbRutaAccesoReportes & "\" & NombreReporteCrystal)
+        Call DatosEmpresa(Trim(Cbo_id_Empresa.Text))
+        Reporte.DataDefinition.FormulaFields.Item("Empresa").Text = "'" & Trim(GLb_NombreEmpresa) & "'"
+        Reporte.DataDefinition.FormulaFields.Item("Periodo").Text = "'" & Format(DpFechaIni.Value, "dd/MM/yyyy") & " - " & Format(DpFechaFin.Value, "dd/MM/yyyy") & "'"
+        Reporte.SetDataSource(DtOperaciones)
+        FrmVisor.Visor.ReportSource = Reporte
+        FrmVisor.WindowState = FormWindowState.Maximized
+        FrmVisor.Show()
     End Sub
 
     Private Sub CmdFiltroEstructura_Click(sender As Object, e As EventArgs) Handles CmdFiltroEstructura.Click
