@@ -10,6 +10,10 @@ ALTER TABLE dbo.gob_usuarios ADD COLUMN IF NOT EXISTS alm_ver_costos citext NOT 
 ALTER TABLE dbo.movtosinvent ADD COLUMN IF NOT EXISTS autonumsuc citext;
 ALTER TABLE dbo.movtosinvent ADD COLUMN IF NOT EXISTS folio_recosteo citext;
 
+-- The daily movements read a movement's supplier as text: a movement without one (a transfer)
+-- keeps ''.
+ALTER TABLE dbo.movtosinvent ALTER COLUMN proveedor SET DEFAULT '';
+
 -- The quantities of each movement line by customs entry (pedimento) of the imported goods.
 CREATE TABLE dbo.movtosinventdetpedimento (
     id_empresa citext NOT NULL,
@@ -66,33 +70,44 @@ END
 $$ LANGUAGE plpgsql;
 
 -- Seed data.
--- A warehouse assistant: an INCLUYENTE profile that may consult the daily movements, without the
--- costs and without the cost recalculation (ACT_CTO_MOV_KDX, which ROOT holds).
-INSERT INTO dbo.gob_usuarios (usuario, password, nombre, grupo, perfil, tipoperfil, alm_ver_costos)
-VALUES ('AUXALM', 'B', 'Auxiliar de almacen', 1, 'AUXILIAR ALMACEN', 'INCLUYENTE', 'NO');
+-- A warehouse assistant: an INCLUYENTE profile that may consult the daily movements and see the
+-- costs, without the cost recalculation (ACT_CTO_MOV_KDX, which ROOT holds).
+INSERT INTO dbo.gob_usuarios (usuario, password, nombre, grupo, perfil, tipoperfil)
+VALUES ('AUXALM', 'B', 'Auxiliar de almacen', 1, 'AUXILIAR ALMACEN', 'INCLUYENTE');
 INSERT INTO dbo.gob_perfilesacciones (perfil, forma, nuevo, modificar, consultar, eliminar)
 VALUES ('AUXILIAR ALMACEN', 'frmMovtosDiariosAlmacen', 0, 0, 1, 0);
 
 -- A short history of article 100002 at GDL, posted with its average costs: January's receipt
 -- leaves 10 at 100; in February two receipts (10 at 120, 20 at 140) take the average to 110 and
 -- 125, a transfer sends 15 to MTY, and a return to the supplier is still in capture. The goods
--- came in under two customs entries.
+-- came in under two customs entries; the February receipts have their accounting entries.
 INSERT INTO dbo.movtosinvent (id_empresa, movimiento, id_sucursal, id_sucursal1, tipo, folio, estatus, fecha, coment1,
                               renglones, cantart, costo, movimiento1, tipofactura, numerofactura, pedido1, proveedor,
                               autonumsuc, fum, id_usuario) VALUES
     ('EAGLE', 'K11-0000', 'GDL', NULL, 'RECPED', '90', 'ACTUALIZAD', '2023-01-20 10:00', 'RECEPCION OC 5000', 1, 10, 1000, NULL, 'FACTURA', 'A-1000', '5000', '000101', '1', '2023-01-20 10:05', 'ROOT'),
     ('EAGLE', 'K11-0001', 'GDL', NULL, 'RECPED', '91', 'ACTUALIZAD', '2023-02-13 09:00', 'RECEPCION OC 5001', 1, 10, 1200, NULL, 'FACTURA', 'A-1001', '5001', '000101', '2', '2023-02-13 09:05', 'ROOT'),
     ('EAGLE', 'K11-0002', 'GDL', NULL, 'RECPED', '92', 'ACTUALIZAD', '2023-02-14 09:00', 'RECEPCION OC 5002', 1, 20, 2800, NULL, 'FACTURA', 'A-1002', '5002', '000101', '3', '2023-02-14 09:05', 'ROOT'),
-    ('EAGLE', 'K11-0003', 'GDL', 'MTY', 'TRAENV', '93', 'ACTUALIZAD', '2023-02-14 12:00', 'ENVIO A MONTERREY', 1, 15, 1875, NULL, NULL, NULL, NULL, NULL, '4', '2023-02-14 12:05', 'ROOT'),
+    ('EAGLE', 'K11-0003', 'GDL', 'MTY', 'TRAENV', '93', 'ACTUALIZAD', '2023-02-14 12:00', 'ENVIO A MONTERREY', 1, 15, 1875, NULL, NULL, NULL, NULL, '', '4', '2023-02-14 12:05', 'ROOT'),
     ('EAGLE', 'K11-0004', 'GDL', NULL, 'DEVPRO', '94', 'CAPTURA', '2023-02-14 16:00', 'DEVOLUCION POR DAÑO', 1, 2, 250, 'K11-0002', NULL, NULL, NULL, '000101', '5', '2023-02-14 16:05', 'ROOT');
 
 INSERT INTO dbo.movtosinventdet (id_empresa, movimiento, renglon, id_sucursal, id_sucursal1, articulo, cantidad, costoneto,
-                                 costoprom, iva, entrada, salida, fum, id_usuario) VALUES
-    ('EAGLE', 'K11-0000', 1, 'GDL', NULL, '100002', 10, 100, 100, 16, 10, 0, '2023-01-20 10:05', 'ROOT'),
-    ('EAGLE', 'K11-0001', 1, 'GDL', NULL, '100002', 10, 120, 110, 16, 10, 0, '2023-02-13 09:05', 'ROOT'),
-    ('EAGLE', 'K11-0002', 1, 'GDL', NULL, '100002', 20, 140, 125, 16, 20, 0, '2023-02-14 09:05', 'ROOT'),
-    ('EAGLE', 'K11-0003', 1, 'GDL', 'MTY', '100002', 15, 125, 125, 16, 0, 15, '2023-02-14 12:05', 'ROOT'),
-    ('EAGLE', 'K11-0004', 1, 'GDL', NULL, '100002', 2, 125, 125, 16, 0, 2, '2023-02-14 16:05', 'ROOT');
+                                 costoprom, iva, entrada, salida, poliza, fum, id_usuario) VALUES
+    ('EAGLE', 'K11-0000', 1, 'GDL', NULL, '100002', 10, 100, 100, 16, 10, 0, NULL, '2023-01-20 10:05', 'ROOT'),
+    ('EAGLE', 'K11-0001', 1, 'GDL', NULL, '100002', 10, 120, 110, 16, 10, 0, 'K11-P0001', '2023-02-13 09:05', 'ROOT'),
+    ('EAGLE', 'K11-0002', 1, 'GDL', NULL, '100002', 20, 140, 125, 16, 20, 0, 'K11-P0002', '2023-02-14 09:05', 'ROOT'),
+    ('EAGLE', 'K11-0003', 1, 'GDL', 'MTY', '100002', 15, 125, 125, 16, 0, 15, NULL, '2023-02-14 12:05', 'ROOT'),
+    ('EAGLE', 'K11-0004', 1, 'GDL', NULL, '100002', 2, 125, 125, 16, 0, 2, NULL, '2023-02-14 16:05', 'ROOT');
+
+INSERT INTO dbo.ctb_polizas (id_empresa, poliza, fecha, concepto) VALUES
+    ('EAGLE', 'K11-P0001', '2023-02-13', 'RECEPCION OC 5001 FACTURA A-1001'),
+    ('EAGLE', 'K11-P0002', '2023-02-14', 'RECEPCION OC 5002 FACTURA A-1002');
+INSERT INTO dbo.ctb_polizasdet (id_empresa, poliza, renglon, cuenta, descripcion, cargo, abono) VALUES
+    ('EAGLE', 'K11-P0001', 1, '115-001', 'INVENTARIO DE LUBRICANTES', 1200, 0),
+    ('EAGLE', 'K11-P0001', 2, '119-001', 'IVA ACREDITABLE PENDIENTE', 192, 0),
+    ('EAGLE', 'K11-P0001', 3, '201-000101', 'LUBRICANTES DEL NORTE SA DE CV', 0, 1392),
+    ('EAGLE', 'K11-P0002', 1, '115-001', 'INVENTARIO DE LUBRICANTES', 2800, 0),
+    ('EAGLE', 'K11-P0002', 2, '119-001', 'IVA ACREDITABLE PENDIENTE', 448, 0),
+    ('EAGLE', 'K11-P0002', 3, '201-000101', 'LUBRICANTES DEL NORTE SA DE CV', 0, 3248);
 
 INSERT INTO dbo.movtosinventdetpedimento (id_empresa, movimiento, renglon, id_sucursal, articulo, pedimento, entrada, salida) VALUES
     ('EAGLE', 'K11-0000', 1, 'GDL', '100002', '23 19 3001 3000101', 10, 0),

@@ -71,10 +71,9 @@ Public Class frmOperPorEstructura
         ' All ten parameters are always added, even when their clause was not appended. Unused
         ' ones are ignored, so a filter can be turned on or off without touching this list.
         Dim cmd As New SqlClient.SqlCommand(Sql, Glb_cnnServer)
-        ' Only the day part is sent as text; the picker's time of day is dropped. For example, a
-        ' value at 15:30 is sent as just that day.
+        ' The dates are sent as text, the first day from its start and the last one to its end.
         cmd.Parameters.AddWithValue("@FechaIni", Format(DpFechaIni.Value, "yyyy/MM/dd"))
-        cmd.Parameters.AddWithValue("@FechaFin", Format(DpFechaFin.Value, "yyyy/MM/dd"))
+        cmd.Parameters.AddWithValue("@FechaFin", Format(DpFechaFin.Value, "yyyy/MM/dd") & " 23:59:59")
         cmd.Parameters.AddWithValue("@Id_Empresa", Trim(Cbo_id_Empresa.Text))
         cmd.Parameters.AddWithValue("@Id_Sucursal", Cbo_Id_Sucursal.Text)
         cmd.Parameters.AddWithValue("@Tipo", Trim(Cbo_Operacion.Text))
