@@ -70,10 +70,10 @@ END
 $$ LANGUAGE plpgsql;
 
 -- Seed data.
--- A warehouse assistant: an INCLUYENTE profile that may consult the daily movements and see the
--- costs, without the cost recalculation (ACT_CTO_MOV_KDX, which ROOT holds).
-INSERT INTO dbo.gob_usuarios (usuario, password, nombre, grupo, perfil, tipoperfil)
-VALUES ('AUXALM', 'B', 'Auxiliar de almacen', 1, 'AUXILIAR ALMACEN', 'INCLUYENTE');
+-- A warehouse assistant: an INCLUYENTE profile that may consult the daily movements, without the
+-- costs and without the cost recalculation (ACT_CTO_MOV_KDX), which ROOT holds.
+INSERT INTO dbo.gob_usuarios (usuario, password, nombre, grupo, perfil, tipoperfil, alm_ver_costos)
+VALUES ('AUXALM', 'B', 'Auxiliar de almacen', 1, 'AUXILIAR ALMACEN', 'INCLUYENTE', 'NO');
 INSERT INTO dbo.gob_perfilesacciones (perfil, forma, nuevo, modificar, consultar, eliminar)
 VALUES ('AUXILIAR ALMACEN', 'frmMovtosDiariosAlmacen', 0, 0, 1, 0);
 

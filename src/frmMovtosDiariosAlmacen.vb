@@ -249,7 +249,7 @@ Public Class frmMovtosDiariosAlmacen
                             FormatNumber(dr("Subtotal"), 2),
                             Trim(CStr(dr("Poliza"))),
                             Trim(CStr(dr("PolizaCanc"))),
-                            Format(dr("Fum"), "dd/MM/yyyy hh:mm:ss"),
+                            Format(dr("Fum"), "dd/MM/yyyy HH:mm:ss"),
                             Trim(CStr(dr("id_Usuario"))))
 
                 ' COLOREA EL STATUS DE LOS RENGLONES DEL GRID

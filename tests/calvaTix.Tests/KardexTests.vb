@@ -74,6 +74,7 @@ Public Class KardexTests
             Assert.Equal({"13/02/2023", "14/02/2023", "14/02/2023", "14/02/2023"}, Columna(F.Grid, "ColFecha"))
             Assert.Equal({"ACTUALIZAD", "ACTUALIZAD", "ACTUALIZAD", "CAPTURA"}, Columna(F.Grid, "ColEstatus"))
             Assert.Equal(N(1392, 2), F.Grid.Rows(0).Cells("ColSubtotal").Value)
+            Assert.Equal("14/02/2023 16:05:00", F.Grid.Rows(3).Cells("ColFum").Value)
 
             ' The designer leaves the print button disabled and nothing in the screen enables it.
             Boton(F, "CmdReporteResumido").Enabled = True
@@ -183,41 +184,39 @@ Public Class KardexTests
     End Sub
 
     <Fact>
-    Public Sub ElCostoPromedioLoRecalculaQuienTieneElPermisoYLosCostosSeOcultanAQuienNoLosVe()
+    Public Sub LosCostosSeOcultanAQuienNoLosVeYSoloQuienTieneElPermisoRecalculaElCostoPromedio()
         Const Costo As String = "Select CostoProm From MovtosInventDet Where Movimiento = 'K11-0002'"
         Try
-            Escalar("Update MovtosInventDet Set CostoProm = 0 Where Movimiento = 'K11-0002'")
             Dim F = Abrir(Of frmKardexPorArticulo)("AUXALM", "B", Function(m) m.MnuKardexPorArticulo)
-            F.Cbo_Id_Sucursal.Text = "GDL"
-            F.txt_Articulo.Text = "100002"
-            Fechas(F.DpFechaIni, F.DpFechaFin)
-            Dim P As New Pantalla
-            P.Correr(Sub() Boton(F, "CmdRefrescar").PerformClick())
-            Recalcular(F, P, "K11-0002")
-            Assert.Empty(P.Mensajes)
-            Assert.Equal(0D, CDec(Escalar(Costo)))
-            F.Close()
-
-            F = Abrir(Of frmKardexPorArticulo)("ROOT", "A", Function(m) m.MnuKardexPorArticulo)
-            F.Cbo_Id_Sucursal.Text = "GDL"
-            F.txt_Articulo.Text = "100002"
-            Fechas(F.DpFechaIni, F.DpFechaFin)
-            P.Correr(Sub() Boton(F, "CmdRefrescar").PerformClick())
-            Recalcular(F, P, "K11-0002")
-            Assert.Equal({"Deseas Recalcular el CostoPromedio del movimiento [ K11-0002] Sucursal [GDL]", "El Registro se Actualizao Correctamente"}, P.Mensajes)
-            Assert.Equal(125D, CDec(Escalar(Costo)))
-            Assert.Equal(N(125, 4), F.GridKardex.Rows(2).Cells("ColCostoProm").Value)
-            F.Close()
-
-            Escalar("Update Gob_Usuarios Set Alm_Ver_Costos = 'NO' Where Usuario = 'AUXALM'")
-            F = Abrir(Of frmKardexPorArticulo)("AUXALM", "B", Function(m) m.MnuKardexPorArticulo)
             Assert.False(F.GridKardex.Columns("ColCostoProm").Visible)
             Assert.False(F.GridKardex.Columns("ColDebe").Visible)
             Assert.True(F.GridKardex.Columns("ColExistencia").Visible)
             F.Close()
+
+            ' Seeing the costs does not give the right to recalculate them.
+            Escalar("Update Gob_Usuarios Set Alm_Ver_Costos = 'SI' Where Usuario = 'AUXALM'")
+            Escalar("Update MovtosInventDet Set CostoProm = 0 Where Movimiento = 'K11-0002'")
+            Dim P As New Pantalla
+            For Each Usuario In {"AUXALM", "ROOT"}
+                F = Abrir(Of frmKardexPorArticulo)(Usuario, If(Usuario = "ROOT", "A", "B"), Function(m) m.MnuKardexPorArticulo)
+                F.Cbo_Id_Sucursal.Text = "GDL"
+                F.txt_Articulo.Text = "100002"
+                Fechas(F.DpFechaIni, F.DpFechaFin)
+                P.Correr(Sub() Boton(F, "CmdRefrescar").PerformClick())
+                Recalcular(F, P, "K11-0002")
+                If Usuario = "AUXALM" Then
+                    Assert.Empty(P.Mensajes)
+                    Assert.Equal(0D, CDec(Escalar(Costo)))
+                    F.Close()
+                End If
+            Next
+            Assert.Equal({"Deseas Recalcular el CostoPromedio del movimiento [ K11-0002] Sucursal [GDL]", "El Registro se Actualizao Correctamente"}, P.Mensajes)
+            Assert.Equal(125D, CDec(Escalar(Costo)))
+            Assert.Equal(N(125, 4), F.GridKardex.Rows(2).Cells("ColCostoProm").Value)
+            F.Close()
         Finally
             Escalar("Update MovtosInventDet Set CostoProm = 125 Where Movimiento = 'K11-0002'")
-            Escalar("Update Gob_Usuarios Set Alm_Ver_Costos = 'SI' Where Usuario = 'AUXALM'")
+            Escalar("Update Gob_Usuarios Set Alm_Ver_Costos = 'NO' Where Usuario = 'AUXALM'")
             CargaDatosUsuario("ROOT")
         End Try
     End Sub
