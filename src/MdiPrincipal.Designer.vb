@@ -24,6 +24,20 @@ Partial Class MdiPrincipal
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuAlmacen = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuInvFisicos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuConfiguracionReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuConfiguracionEntrega = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRenta = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaAbrir = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaGuardar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaActivar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaDesactivar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuVehiculoRentaCerrar = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuMovtosDiariosAlmacen = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuKardexPorArticulo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuKardexPedimentoArticulo = New System.Windows.Forms.ToolStripMenuItem()
@@ -35,7 +49,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuInventarios, Me.MnuReparto, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -54,7 +68,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuMovtosDiariosAlmacen, Me.MnuKardexPorArticulo, Me.MnuKardexPedimentoArticulo, Me.MnuOperPorEstructura})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder, Me.MnuMovtosDiariosAlmacen, Me.MnuKardexPorArticulo, Me.MnuKardexPedimentoArticulo, Me.MnuOperPorEstructura})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -62,6 +76,79 @@ Partial Class MdiPrincipal
         '
         Me.MnuPartesContenidores.Name = "MnuPartesContenidores"
         Me.MnuPartesContenidores.Text = "Partes y Contenidores"
+        '
+        'MnuSeguimientoPedidos
+        '
+        Me.MnuSeguimientoPedidos.Name = "MnuSeguimientoPedidos"
+        Me.MnuSeguimientoPedidos.Text = "Seguimiento de Pedidos de Compra"
+        '
+        'MnuPedidosVtaBackOrder
+        '
+        Me.MnuPedidosVtaBackOrder.Name = "MnuPedidosVtaBackOrder"
+        Me.MnuPedidosVtaBackOrder.Text = "Pedidos de Venta en Back Order"
+        '
+        'MnuInventarios
+        '
+        Me.MnuInventarios.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuExistenciasvsObjetivo, Me.MnuInvFisicos})
+        Me.MnuInventarios.Name = "MnuInventarios"
+        Me.MnuInventarios.Text = "&Inventarios"
+        '
+        'MnuExistenciasvsObjetivo
+        '
+        Me.MnuExistenciasvsObjetivo.Name = "MnuExistenciasvsObjetivo"
+        Me.MnuExistenciasvsObjetivo.Text = "Existencias vs Objetivo"
+        '
+        'MnuInvFisicos
+        '
+        Me.MnuInvFisicos.Name = "MnuInvFisicos"
+        Me.MnuInvFisicos.Text = "Inventarios Fisicos"
+        '
+        'MnuReparto
+        '
+        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuConfiguracionReparto, Me.MnuConfiguracionEntrega, Me.MnuVehiculoRenta})
+        Me.MnuReparto.Name = "MnuReparto"
+        Me.MnuReparto.Text = "&Reparto"
+        '
+        'MnuConfiguracionReparto
+        '
+        Me.MnuConfiguracionReparto.Name = "MnuConfiguracionReparto"
+        Me.MnuConfiguracionReparto.Text = "Configuración de reparto"
+        '
+        'MnuConfiguracionEntrega
+        '
+        Me.MnuConfiguracionEntrega.Name = "MnuConfiguracionEntrega"
+        Me.MnuConfiguracionEntrega.Text = "Configuración de una entrega..."
+        '
+        'MnuVehiculoRenta
+        '
+        Me.MnuVehiculoRenta.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuVehiculoRentaAbrir, Me.MnuVehiculoRentaGuardar, Me.MnuVehiculoRentaActivar, Me.MnuVehiculoRentaDesactivar, Me.MnuVehiculoRentaCerrar})
+        Me.MnuVehiculoRenta.Name = "MnuVehiculoRenta"
+        Me.MnuVehiculoRenta.Text = "Vehículo de renta"
+        '
+        'MnuVehiculoRentaAbrir
+        '
+        Me.MnuVehiculoRentaAbrir.Name = "MnuVehiculoRentaAbrir"
+        Me.MnuVehiculoRentaAbrir.Text = "Abrir..."
+        '
+        'MnuVehiculoRentaGuardar
+        '
+        Me.MnuVehiculoRentaGuardar.Name = "MnuVehiculoRentaGuardar"
+        Me.MnuVehiculoRentaGuardar.Text = "Guardar"
+        '
+        'MnuVehiculoRentaActivar
+        '
+        Me.MnuVehiculoRentaActivar.Name = "MnuVehiculoRentaActivar"
+        Me.MnuVehiculoRentaActivar.Text = "Activar renta..."
+        '
+        'MnuVehiculoRentaDesactivar
+        '
+        Me.MnuVehiculoRentaDesactivar.Name = "MnuVehiculoRentaDesactivar"
+        Me.MnuVehiculoRentaDesactivar.Text = "Desactivar renta..."
+        '
+        'MnuVehiculoRentaCerrar
+        '
+        Me.MnuVehiculoRentaCerrar.Name = "MnuVehiculoRentaCerrar"
+        Me.MnuVehiculoRentaCerrar.Text = "Cerrar"
         '
         'MnuMovtosDiariosAlmacen
         '
@@ -116,6 +203,20 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuAlmacen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSeguimientoPedidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuInvFisicos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuConfiguracionReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuConfiguracionEntrega As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRenta As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaAbrir As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaGuardar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaActivar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaDesactivar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuVehiculoRentaCerrar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuMovtosDiariosAlmacen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuKardexPorArticulo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuKardexPedimentoArticulo As System.Windows.Forms.ToolStripMenuItem
