@@ -70,12 +70,12 @@ END
 $$ LANGUAGE plpgsql;
 
 -- Seed data.
--- A warehouse assistant: an INCLUYENTE profile that may consult the daily movements, without the
+-- A warehouse picker: an INCLUYENTE profile that may consult the daily movements, without the
 -- costs and without the cost recalculation (ACT_CTO_MOV_KDX), which ROOT holds.
 INSERT INTO dbo.gob_usuarios (usuario, password, nombre, grupo, perfil, tipoperfil, alm_ver_costos)
-VALUES ('AUXALM', 'B', 'Auxiliar de almacen', 1, 'AUXILIAR ALMACEN', 'INCLUYENTE', 'NO');
+VALUES ('SURTIDOR', 'B', 'Surtidor de almacen', 1, 'SURTIDOR', 'INCLUYENTE', 'NO');
 INSERT INTO dbo.gob_perfilesacciones (perfil, forma, nuevo, modificar, consultar, eliminar)
-VALUES ('AUXILIAR ALMACEN', 'frmMovtosDiariosAlmacen', 0, 0, 1, 0);
+VALUES ('SURTIDOR', 'frmMovtosDiariosAlmacen', 0, 0, 1, 0);
 
 -- A short history of article 100002 at GDL, posted with its average costs: January's receipt
 -- leaves 10 at 100; in February two receipts (10 at 120, 20 at 140) take the average to 110 and

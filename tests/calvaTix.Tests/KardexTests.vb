@@ -187,24 +187,24 @@ Public Class KardexTests
     Public Sub LosCostosSeOcultanAQuienNoLosVeYSoloQuienTieneElPermisoRecalculaElCostoPromedio()
         Const Costo As String = "Select CostoProm From MovtosInventDet Where Movimiento = 'K11-0002'"
         Try
-            Dim F = Abrir(Of frmKardexPorArticulo)("AUXALM", "B", Function(m) m.MnuKardexPorArticulo)
+            Dim F = Abrir(Of frmKardexPorArticulo)("SURTIDOR", "B", Function(m) m.MnuKardexPorArticulo)
             Assert.False(F.GridKardex.Columns("ColCostoProm").Visible)
             Assert.False(F.GridKardex.Columns("ColDebe").Visible)
             Assert.True(F.GridKardex.Columns("ColExistencia").Visible)
             F.Close()
 
             ' Seeing the costs does not give the right to recalculate them.
-            Escalar("Update Gob_Usuarios Set Alm_Ver_Costos = 'SI' Where Usuario = 'AUXALM'")
+            Escalar("Update Gob_Usuarios Set Alm_Ver_Costos = 'SI' Where Usuario = 'SURTIDOR'")
             Escalar("Update MovtosInventDet Set CostoProm = 0 Where Movimiento = 'K11-0002'")
             Dim P As New Pantalla
-            For Each Usuario In {"AUXALM", "ROOT"}
+            For Each Usuario In {"SURTIDOR", "ROOT"}
                 F = Abrir(Of frmKardexPorArticulo)(Usuario, If(Usuario = "ROOT", "A", "B"), Function(m) m.MnuKardexPorArticulo)
                 F.Cbo_Id_Sucursal.Text = "GDL"
                 F.txt_Articulo.Text = "100002"
                 Fechas(F.DpFechaIni, F.DpFechaFin)
                 P.Correr(Sub() Boton(F, "CmdRefrescar").PerformClick())
                 Recalcular(F, P, "K11-0002")
-                If Usuario = "AUXALM" Then
+                If Usuario = "SURTIDOR" Then
                     Assert.Empty(P.Mensajes)
                     Assert.Equal(0D, CDec(Escalar(Costo)))
                     F.Close()
@@ -216,7 +216,7 @@ Public Class KardexTests
             F.Close()
         Finally
             Escalar("Update MovtosInventDet Set CostoProm = 125 Where Movimiento = 'K11-0002'")
-            Escalar("Update Gob_Usuarios Set Alm_Ver_Costos = 'NO' Where Usuario = 'AUXALM'")
+            Escalar("Update Gob_Usuarios Set Alm_Ver_Costos = 'NO' Where Usuario = 'SURTIDOR'")
             CargaDatosUsuario("ROOT")
         End Try
     End Sub
