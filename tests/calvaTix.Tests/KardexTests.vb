@@ -30,9 +30,12 @@ Public Class KardexTests
         Return Principal.MdiChildren.OfType(Of T)().Single()
     End Function
 
-    Private Shared Sub Fechas(ByVal Ini As DateTimePicker, ByVal Fin As DateTimePicker)
-        Ini.Value = New Date(2023, 2, 1)
-        Fin.Value = New Date(2023, 2, 28)
+    ''' <summary>Article 100002 at GDL in February 2023, on either kardex screen.</summary>
+    Private Shared Sub Parametros(ByVal F As Form)
+        Pantalla.Control(Of ComboBox)(F, "Cbo_Id_Sucursal").Text = "GDL"
+        Pantalla.Control(Of TextBox)(F, "txt_Articulo").Text = "100002"
+        Pantalla.Control(Of DateTimePicker)(F, "DpFechaIni").Value = New Date(2023, 2, 1)
+        Pantalla.Control(Of DateTimePicker)(F, "DpFechaFin").Value = New Date(2023, 2, 28)
     End Sub
 
     Private Shared Function Columna(ByVal Grid As DataGridView, ByVal Nombre As String) As String()
@@ -51,17 +54,23 @@ Public Class KardexTests
         Return Pantalla.Control(Of Button)(Forma, Nombre)
     End Function
 
+    ''' <summary>The daily movements of GDL, 13 and 14 February 2023.</summary>
+    Private Shared Function Movimientos() As frmMovtosDiariosAlmacen
+        Dim F = Abrir(Of frmMovtosDiariosAlmacen)("ROOT", "A", Function(m) m.MnuMovtosDiariosAlmacen)
+        F.CboSucursal.Text = "GDL"
+        F.DpFechaIni.Value = New Date(2023, 2, 13)
+        F.DpFechaFin.Value = New Date(2023, 2, 14)
+        Return F
+    End Function
+
     Private Shared Function Reporte() As FrmReporte
         Return Application.OpenForms.OfType(Of FrmReporte)().Last()
     End Function
 
     <Fact>
     Public Sub LosMovimientosDeDosDiasSeListanYUnoSeImprimeConSuPoliza()
-        Dim F = Abrir(Of frmMovtosDiariosAlmacen)("ROOT", "A", Function(m) m.MnuMovtosDiariosAlmacen)
+        Dim F = Movimientos()
         Try
-            F.CboSucursal.Text = "GDL"
-            F.DpFechaIni.Value = New Date(2023, 2, 13)
-            F.DpFechaFin.Value = New Date(2023, 2, 14)
             Dim P As New Pantalla(Sub(v)
                                       Assert.Equal("Fecha: 13/02/2023", CType(v, frmVerCtbPoliza).LblFecha.Text)
                                       Assert.Equal(3, CType(v, frmVerCtbPoliza).Grid.Rows.Count)
@@ -97,11 +106,8 @@ Public Class KardexTests
 
     <Fact>
     Public Sub ElMovimientoOElTipoFiltranYSinRenglonesNoSeImprime()
-        Dim F = Abrir(Of frmMovtosDiariosAlmacen)("ROOT", "A", Function(m) m.MnuMovtosDiariosAlmacen)
+        Dim F = Movimientos()
         Try
-            F.CboSucursal.Text = "GDL"
-            F.DpFechaIni.Value = New Date(2023, 2, 13)
-            F.DpFechaFin.Value = New Date(2023, 2, 14)
             F.cboTipoMovimientoConsulta.SelectedValue = "DEVPRO"
             Dim P As New Pantalla
             P.Correr(Sub() Boton(F, "cmdRefrescar").PerformClick())
@@ -129,9 +135,7 @@ Public Class KardexTests
     Public Sub ElKardexSigueLaExistenciaYElCostoPromedioDeDosRecepcionesYUnTraspaso()
         Dim F = Abrir(Of frmKardexPorArticulo)("ROOT", "A", Function(m) m.MnuKardexPorArticulo)
         Try
-            F.Cbo_Id_Sucursal.Text = "GDL"
-            F.txt_Articulo.Text = "100002"
-            Fechas(F.DpFechaIni, F.DpFechaFin)
+            Parametros(F)
             Dim P As New Pantalla
             P.Correr(Sub() Boton(F, "CmdRefrescar").PerformClick())
             Assert.Empty(P.Mensajes)
@@ -154,8 +158,8 @@ Public Class KardexTests
     Public Sub SinArticuloOConUnoInexistenteNoHayKardexYUnoSinMovimientosQuedaEnCero()
         Dim F = Abrir(Of frmKardexPorArticulo)("ROOT", "A", Function(m) m.MnuKardexPorArticulo)
         Try
-            F.Cbo_Id_Sucursal.Text = "GDL"
-            Fechas(F.DpFechaIni, F.DpFechaFin)
+            Parametros(F)
+            F.txt_Articulo.Text = ""
             Dim P As New Pantalla
             P.Correr(Sub() Boton(F, "CmdRefrescar").PerformClick())
             F.txt_Articulo.Text = "999999"
@@ -199,9 +203,7 @@ Public Class KardexTests
             Dim P As New Pantalla
             For Each Usuario In {"SURTIDOR", "ROOT"}
                 F = Abrir(Of frmKardexPorArticulo)(Usuario, If(Usuario = "ROOT", "A", "B"), Function(m) m.MnuKardexPorArticulo)
-                F.Cbo_Id_Sucursal.Text = "GDL"
-                F.txt_Articulo.Text = "100002"
-                Fechas(F.DpFechaIni, F.DpFechaFin)
+                Parametros(F)
                 P.Correr(Sub() Boton(F, "CmdRefrescar").PerformClick())
                 Recalcular(F, P, "K11-0002")
                 If Usuario = "SURTIDOR" Then
@@ -225,9 +227,7 @@ Public Class KardexTests
     Public Sub ElKardexDeUnPedimentoSigueSusEntradasYSalidas()
         Dim F = Abrir(Of frmKardexPedimentoArticulo)("ROOT", "A", Function(m) m.MnuKardexPedimentoArticulo)
         Try
-            F.Cbo_Id_Sucursal.Text = "GDL"
-            F.txt_Articulo.Text = "100002"
-            Fechas(F.DpFechaIni, F.DpFechaFin)
+            Parametros(F)
             Dim P As New Pantalla(Sub(s)
                                       Pantalla.Control(Of TextBox)(s, "txtBuscar").Text = "3000102"
                                       Pantalla.Control(Of Button)(s, "CmdBuscar").PerformClick()
