@@ -40,6 +40,10 @@ Partial Class MdiPrincipal
         Me.MnuVehiculoRentaActivar = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRentaDesactivar = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRentaCerrar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuMovtosDiariosAlmacen = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuKardexPorArticulo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuKardexPedimentoArticulo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuOperPorEstructura = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -66,7 +70,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder, Me.MnuMovtosDiariosAlmacen, Me.MnuKardexPorArticulo, Me.MnuKardexPedimentoArticulo, Me.MnuOperPorEstructura})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -158,6 +162,26 @@ Partial Class MdiPrincipal
         Me.MnuVehiculoRentaCerrar.Name = "MnuVehiculoRentaCerrar"
         Me.MnuVehiculoRentaCerrar.Text = "Cerrar"
         '
+        'MnuMovtosDiariosAlmacen
+        '
+        Me.MnuMovtosDiariosAlmacen.Name = "MnuMovtosDiariosAlmacen"
+        Me.MnuMovtosDiariosAlmacen.Text = "Movimientos Diarios de Almacen"
+        '
+        'MnuKardexPorArticulo
+        '
+        Me.MnuKardexPorArticulo.Name = "MnuKardexPorArticulo"
+        Me.MnuKardexPorArticulo.Text = "Kardex por Articulo"
+        '
+        'MnuKardexPedimentoArticulo
+        '
+        Me.MnuKardexPedimentoArticulo.Name = "MnuKardexPedimentoArticulo"
+        Me.MnuKardexPedimentoArticulo.Text = "Kardex por Pedimento"
+        '
+        'MnuOperPorEstructura
+        '
+        Me.MnuOperPorEstructura.Name = "MnuOperPorEstructura"
+        Me.MnuOperPorEstructura.Text = "Operaciones por Estructura"
+        '
         'LblEmpresa
         '
         Me.LblEmpresa.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
@@ -207,6 +231,10 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuVehiculoRentaActivar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRentaDesactivar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRentaCerrar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuMovtosDiariosAlmacen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuKardexPorArticulo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuKardexPedimentoArticulo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuOperPorEstructura As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class
