@@ -43,6 +43,9 @@ Partial Class MdiPrincipal
         Me.MnuVehiculoRentaDesactivar = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRentaCerrar = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuMovtosDiariosAlmacen = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuConversionProductos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuArticulosConv = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuSalidaCustodia = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuKardexPorArticulo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuKardexPedimentoArticulo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuOperPorEstructura = New System.Windows.Forms.ToolStripMenuItem()
@@ -72,7 +75,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder, Me.MnuMovtosDiariosAlmacen, Me.MnuKardexPorArticulo, Me.MnuKardexPedimentoArticulo, Me.MnuOperPorEstructura})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder, Me.MnuMovtosDiariosAlmacen, Me.MnuKardexPorArticulo, Me.MnuKardexPedimentoArticulo, Me.MnuOperPorEstructura, Me.MnuConversionProductos, Me.MnuArticulosConv, Me.MnuSalidaCustodia})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -174,6 +177,22 @@ Partial Class MdiPrincipal
         Me.MnuVehiculoRentaCerrar.Name = "MnuVehiculoRentaCerrar"
         Me.MnuVehiculoRentaCerrar.Text = "Cerrar"
         '
+        '
+        'MnuConversionProductos
+        '
+        Me.MnuConversionProductos.Name = "MnuConversionProductos"
+        Me.MnuConversionProductos.Text = "Conversion de Productos"
+        '
+        'MnuArticulosConv
+        '
+        Me.MnuArticulosConv.Name = "MnuArticulosConv"
+        Me.MnuArticulosConv.Text = "Envasado de Articulos"
+        '
+        'MnuSalidaCustodia
+        '
+        Me.MnuSalidaCustodia.Name = "MnuSalidaCustodia"
+        Me.MnuSalidaCustodia.Text = "Salida de Articulos en Custodia"
+        '
         'MnuMovtosDiariosAlmacen
         '
         Me.MnuMovtosDiariosAlmacen.Name = "MnuMovtosDiariosAlmacen"
@@ -246,6 +265,9 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuVehiculoRentaDesactivar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRentaCerrar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuMovtosDiariosAlmacen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuConversionProductos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuArticulosConv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSalidaCustodia As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuKardexPorArticulo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuKardexPedimentoArticulo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuOperPorEstructura As System.Windows.Forms.ToolStripMenuItem

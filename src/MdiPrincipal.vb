@@ -39,6 +39,18 @@ Public Class MdiPrincipal
         Abrir(frmMovtosDiariosAlmacen)
     End Sub
 
+    Private Sub MnuConversionProductos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuConversionProductos.Click
+        Abrir(FrmConversionProductos)
+    End Sub
+
+    Private Sub MnuArticulosConv_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuArticulosConv.Click
+        Abrir(frmArticulosConv)
+    End Sub
+
+    Private Sub MnuSalidaCustodia_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalidaCustodia.Click
+        Abrir(FrmSalidaCustodia)
+    End Sub
+
     Private Sub MnuKardexPorArticulo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuKardexPorArticulo.Click
         Abrir(frmKardexPorArticulo)
     End Sub

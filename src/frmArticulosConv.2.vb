@@ -241,7 +241,7 @@ Partial Public Class frmArticulosConv
 #End Region
 
 
-    Private Sub CmdRefrescar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CmdRefrescar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRefrescar.Click
         RellenaGrid()
     End Sub
 
@@ -441,7 +441,7 @@ L0:
     ''' <summary>
     ''' Reset clears the detail tables before the form closes.
     ''' </summary>
-    Private Sub CmdSalir_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CmdSalir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdSalir.Click
 
         Reset()
         Me.Close()
@@ -451,7 +451,7 @@ L0:
     ''' iTipoOpc and AccionMovtosInv are set first because ActivaControles reads them. Reset then
     ''' clears any leftover detail rows.
     ''' </summary>
-    Private Sub cmdNuevo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdNuevo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNuevo.Click
 
         iTipoOpc = 1
         AccionMovtosInv = 1 '2005/06/18
@@ -468,7 +468,7 @@ L0:
     ''' <summary>
     ''' Only documents still in CAPTURA can be edited.
     ''' </summary>
-    Private Sub cmdModificar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdModificar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdModificar.Click
 
         If Grid.Rows.Count < 1 Then
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", MsgBoxStyle.Information, "Celda Invalida")

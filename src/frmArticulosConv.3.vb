@@ -7,7 +7,7 @@ Partial Public Class frmArticulosConv
 
 #End Region
 
-    Private Sub cmdConsultar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdConsultar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdConsultar.Click
 
         ' An empty grid has no movement to consult.
         If Grid.Rows.Count < 1 Then
@@ -33,7 +33,7 @@ Partial Public Class frmArticulosConv
 
     End Sub
 
-    Private Sub cmdEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEliminar.Click
         Dim iRow As Integer
         Dim Movimiento As String
         Dim Sucursal As String
@@ -279,7 +279,7 @@ error_Renamed:
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGridDetalle )")
     End Sub
 
-    Private Sub CmdAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmdAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdAceptar.Click
 
         Dim Movimiento As String
         Dim Movimiento1 As String
@@ -431,7 +431,7 @@ error_Renamed:
 
     End Sub
 
-    Private Sub CmdCancela_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmdCancela_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdCancela.Click
         Call RellenaGrid()
         AccionMovtosInv = 0
         Call ActivaAcciones()
@@ -567,7 +567,7 @@ FIN:
 
     End Sub
 
-    Private Sub CmbCantidad_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CmbCantidad_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbCantidad.TextChanged
         ' Recalculates only on numeric text, so partial input leaves the last totals shown.
         If IsNumeric(CmbCantidad.Text) Then
             CalcularTotalArticulo()

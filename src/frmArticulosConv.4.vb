@@ -163,7 +163,7 @@ L0:
     ''' Lets exactly one tab change through when iSelectTab is 1, then clears the flag so later
     ''' changes, such as user clicks, are cancelled.
     ''' </summary>
-    Private Sub SSTab_Selecting(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlCancelEventArgs)
+    Private Sub SSTab_Selecting(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlCancelEventArgs) Handles SSTab.Selecting
         If iSelectTab = 1 Then
             e.Cancel = False
             iSelectTab = 0

@@ -85,7 +85,7 @@ ErrorCant:
         End If
     End Sub
 
-    Private Sub btnDesactualizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDesactualizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesactualizar.Click
         Dim iRenglon As Integer
         Dim Id_Sucursal As String = ""
         Dim movto As String = ""
@@ -145,7 +145,7 @@ ErrorCant:
 
     End Sub
 
-    Private Sub Grid_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub Grid_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid.CellContentClick
 
         Dim iRenglon As Integer
         iRenglon = e.RowIndex
@@ -187,7 +187,7 @@ ErrorCant:
 
     End Sub
 
-    Private Sub CmdProdducion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmdProdducion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdProdducion.Click
         ' The grid is reloaded even when the status did not change.
         EnviarENPROCESO()
         RellenaGrid()
@@ -219,6 +219,7 @@ ErrorCant:
         Dim mySql As String = "  update MovtosInvent set estatus = 'ENPROCESO' where movimiento = @movimiento and estatus = 'CAPTURA'"
         Dim cmdEnProceso As New SqlClient.SqlCommand(mySql, Glb_cnnServer)
         cmdEnProceso.Parameters.AddWithValue("@movimiento", sMovtoInv)
+        Dim RecAfe As Integer
         RecAfe = cmdEnProceso.ExecuteNonQuery
 
         Exit Function
