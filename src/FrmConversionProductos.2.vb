@@ -25,7 +25,7 @@ Partial Public Class FrmConversionProductos
 
         GridArti.Columns("CantidadS").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         GridArti.Columns("CantidadE").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        Grid.Columns("Colestatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        Grid.Columns("ColEstatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Grid.Columns("ColFum").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Grid.DefaultCellStyle.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular)
     End Sub

@@ -303,6 +303,7 @@ Partial Class FrmConversionProductos
         Me.txtTipo.Name = "txtTipo"
         Me.txtTipo.Size = New System.Drawing.Size(130, 20)
         Me.txtTipo.TabIndex = 6
+        Me.txtTipo.Text = "CONVER"
         Me.FrameVenta.Controls.Add(Me.txtTipo)
         '
         'Label46

@@ -286,6 +286,7 @@ Partial Class FrmSalidaCustodia
         Me.txtTipo.Name = "txtTipo"
         Me.txtTipo.Size = New System.Drawing.Size(130, 20)
         Me.txtTipo.TabIndex = 6
+        Me.txtTipo.Text = "SALIDA"
         Me.FrameVenta.Controls.Add(Me.txtTipo)
         '
         'Label46

@@ -26,7 +26,7 @@ Partial Public Class frmArticulosConv
         Grid.Columns("ColImporte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Grid.Columns("ColImpIva").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Grid.Columns("ColSubtotal").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        Grid.Columns("Colestatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        Grid.Columns("ColEstatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Grid.Columns("ColFum").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Grid.DefaultCellStyle.Font = New Font("Arial", 8.25, FontStyle.Regular)
     End Sub
@@ -483,7 +483,7 @@ L0:
         resetArticulo()
 
         MovimientoInv = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColMovimiento").Value.ToString()
-        Dim Sucursal As String = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColSucursalori").Value.ToString()
+        Dim Sucursal As String = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColSucursalOri").Value.ToString()
 
         ' The status is read again from the database rather than from the grid. This catches a
         ' document whose status changed after the last refresh.

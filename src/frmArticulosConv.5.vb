@@ -45,7 +45,7 @@ Partial Public Class frmArticulosConv
             'Y entonces calculo el importe proporcional y el imp-iva proporcional
             Dim CostoU As Decimal = Val(GridArti.Rows(e.RowIndex).Cells("CostoUnitario").Value)
             Dim CantRec As Decimal = Val(Recibida)
-            Dim iVArt As Decimal = Val(GridArti.Rows(e.RowIndex).Cells("iva").Value)
+            Dim iVArt As Decimal = Val(GridArti.Rows(e.RowIndex).Cells("Iva").Value)
             Dim dImporte As Decimal = CostoU * CantRec
             ' The tax rate is a percentage. For example, cost 10.50 × 3 received = 31.50, and tax
             ' at 16 = 5.04, so the subtotal is 36.54.

@@ -323,6 +323,7 @@ Partial Class frmArticulosConv
         Me.txtTipo.Name = "txtTipo"
         Me.txtTipo.Size = New System.Drawing.Size(130, 20)
         Me.txtTipo.TabIndex = 6
+        Me.txtTipo.Text = "ENVASE"
         Me.FrameVenta.Controls.Add(Me.txtTipo)
         '
         'Label46
@@ -1109,10 +1110,10 @@ Partial Class frmArticulosConv
         Me.Importe.Name = "Importe"
         Me.Importe.HeaderText = "Importe"
         Me.Importe.DataPropertyName = "importe"
-        Me.iva.Name = "iva"
+        Me.iva.Name = "Iva"
         Me.iva.HeaderText = "iva"
         Me.iva.DataPropertyName = "iva"
-        Me.ImpIVA.Name = "ImpIVA"
+        Me.ImpIVA.Name = "ImpIva"
         Me.ImpIVA.HeaderText = "ImpIVA"
         Me.ImpIVA.DataPropertyName = "impiva"
         Me.PorcDscto.Name = "PorcDscto"
@@ -1121,7 +1122,7 @@ Partial Class frmArticulosConv
         Me.Dscto.Name = "Dscto"
         Me.Dscto.HeaderText = "Dscto"
         Me.Dscto.DataPropertyName = "dscto"
-        Me.subtotal.Name = "subtotal"
+        Me.subtotal.Name = "Subtotal"
         Me.subtotal.HeaderText = "subtotal"
         Me.subtotal.DataPropertyName = "subtotal"
         Me.Movimientodet.Name = "Movimientodet"

@@ -1,0 +1,96 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+
+''' <summary>
+''' Product conversion (CONVER), packaging (ENVASE) and custody exits, opened from MdiPrincipal's
+''' menu after logging in as ROOT.
+''' </summary>
+<Collection("Pantallas")>
+Public Class ConversionTests
+    Implements IDisposable
+
+    Private ReadOnly Principal As MdiPrincipal
+
+    Public Sub New()
+        Dim P As New Pantalla(Sub(f)
+                                  Pantalla.Control(Of TextBox)(f, "txtUsuario").Text = "ROOT"
+                                  Pantalla.Control(Of TextBox)(f, "txtPassword").Text = "A"
+                                  Pantalla.Control(Of Button)(f, "btnVerificar").PerformClick()
+                              End Sub)
+        Dim Acceso As Boolean
+        P.Correr(Sub() Acceso = Global.calvaTix.My.MyApplication.Acceder())
+        Assert.True(Acceso)
+        Principal = Global.calvaTix.My.MyProject.Forms.MdiPrincipal
+        Principal.Show()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Principal.Close()
+    End Sub
+
+    Private Function Abrir(Of T As Form)(ByVal Menu As ToolStripMenuItem) As T
+        Menu.PerformClick()
+        Return Principal.MdiChildren.OfType(Of T).Single()
+    End Function
+
+    ''' <summary>Clicks a button of the form while Pantalla answers what it asks; the messages it showed.</summary>
+    Private Shared Function Clic(ByVal Forma As Form, ByVal Boton As String, ByVal ParamArray Pasos() As Action(Of Form)) As List(Of String)
+        Dim P As New Pantalla(Pasos)
+        P.Correr(Sub() Pantalla.Control(Of Button)(Forma, Boton).PerformClick())
+        Return P.Mensajes
+    End Function
+
+    ''' <summary>Types into a box and leaves it, as its LostFocus handler expects.</summary>
+    Private Shared Function Teclea(ByVal Forma As Form, ByVal Caja As String, ByVal Texto As String) As List(Of String)
+        Dim C As Control = Pantalla.Control(Of Control)(Forma, Caja)
+        C.Text = Texto
+        Dim P As New Pantalla()
+        P.Correr(Sub() GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {EventArgs.Empty}))
+        Return P.Mensajes
+    End Function
+
+    Private Shared Function Valor(ByVal Sql As String, ByVal ParamArray Parametros() As Object) As Object
+        Dim Cmd As New SqlCommand(Sql, Glb_cnnServer)
+        For i As Integer = 0 To Parametros.Length - 1
+            Cmd.Parameters.AddWithValue("@p" & i, Parametros(i))
+        Next
+        Return Cmd.ExecuteScalar()
+    End Function
+
+    Private Shared Function Existencia(ByVal Tienda As String, ByVal Articulo As String) As Decimal
+        Return CDec(Valor("Select Coalesce(Sum(Existencia), 0) From Existencias Where Id_Empresa = 'EAGLE' And Tienda = @p0 And Articulo = @p1", Tienda, Articulo))
+    End Function
+
+    ' ---- conversion (job 9) ----
+
+    ''' <summary>A new conversion of MTY with its header saved; the lines still to add.</summary>
+    Private Function NuevaConversion() As FrmConversionProductos
+        Dim F As FrmConversionProductos = Abrir(Of FrmConversionProductos)(Principal.MnuConversionProductos)
+        Clic(F, "cmdNuevo")
+        F.cboOrigen.Text = "MTY"
+        F.TxtConcepto.Text = "CONVERSION DE PRUEBA"
+        Dim M As List(Of String) = Clic(F, "CmdAceptar")
+        Assert.StartsWith("El Movimiento CONVER-", M.Single())
+        Return F
+    End Function
+
+    <Fact>
+    Public Sub UnTamborSeConvierteEnDosCubetasYSeActualiza()
+        Dim Tambor As Decimal = Existencia("01", "100002"), Cubeta As Decimal = Existencia("01", "100001")
+        Dim F As FrmConversionProductos = NuevaConversion()
+        Dim Movimiento As String = F.txtMovimiento.Text
+        Assert.Empty(Teclea(F, "TxtArticuloS", "100002"))
+        Assert.Empty(Teclea(F, "TxtArticuloE", "100001"))
+        F.CmbCantidadS.Text = "1"
+        F.CmbCantidadE.Text = "2"
+        Assert.Empty(Clic(F, "cmdAgregaaArt"))
+        Assert.Equal(1, F.GridArti.Rows.Count)
+        Dim M As List(Of String) = Clic(F, "CmdAceptar")
+        Assert.True(M.Contains("El Movimiento se Actualizo satisfactoriamente "), String.Join(" | ", M))
+        Assert.Equal("ACTUALIZAD", DameValorMovtoAlmacen("EAGLE", "MTY", Movimiento, "Estatus"))
+        Assert.Equal(Tambor - 1, Existencia("01", "100002"))
+        Assert.Equal(Cubeta + 2, Existencia("01", "100001"))
+        F.Close()
+    End Sub
+
+End Class
