@@ -558,6 +558,7 @@ Partial Class FrmSalidaCustodia
         Me.txtInventariable.Name = "txtInventariable"
         Me.txtInventariable.Size = New System.Drawing.Size(130, 20)
         Me.txtInventariable.TabIndex = 28
+        Me.txtInventariable.Text = "0"
         Me.FrameArticulos.Controls.Add(Me.txtInventariable)
         '
         'Label50

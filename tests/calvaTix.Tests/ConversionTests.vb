@@ -93,4 +93,54 @@ Public Class ConversionTests
         F.Close()
     End Sub
 
+    ' ---- custody exit (job 11) ----
+
+    ''' <summary>A new custody exit of MTY from employee 9101 to the one the dialog finds by Recibe ("" = none).</summary>
+    Private Function NuevaSalida(ByVal Recibe As String) As Tuple(Of FrmSalidaCustodia, List(Of String))
+        Dim F As FrmSalidaCustodia = Abrir(Of FrmSalidaCustodia)(Principal.MnuSalidaCustodia)
+        Clic(F, "cmdNuevo")
+        F.cboOrigen.Text = "MTY"
+        F.TxtConcepto.Text = "RESGUARDO DE PRUEBA"
+        F.TxtId_Entrega.Text = "9101"
+        If Recibe <> "" Then
+            Clic(F, "btnBuscaRecibe", Sub(d)
+                                          Pantalla.Control(Of TextBox)(d, "txtBuscar").Text = Recibe
+                                          Pantalla.Control(Of Button)(d, "CmdBuscar").PerformClick()
+                                          Pantalla.Control(Of Button)(d, "CmdAceptar").PerformClick()
+                                      End Sub)
+        End If
+        Return Tuple.Create(F, Clic(F, "CmdAceptar"))
+    End Function
+
+    Private Shared Function Disponible(ByVal Articulo As String) As Decimal
+        Return CDec(ValidaDisponibilidad_ArticuloSinInv("EAGLE", "MTY", Articulo))
+    End Function
+
+    <Fact>
+    Public Sub UnaSalidaDeCustodiaDeDosArticulosSeRegistraYSeActualiza()
+        Dim Casco As Decimal = Disponible("C0001"), Radio As Decimal = Disponible("C0003")
+        Dim R = NuevaSalida("ANA RUIZ")
+        Dim F As FrmSalidaCustodia = R.Item1
+        Assert.StartsWith("El Movimiento SALIDA de Custodia ", R.Item2.Single())
+        Assert.Equal("ANA RUIZ SOTO", F.txtNomRecibe.Text)
+        Dim Movimiento As String = F.txtMovimiento.Text
+        For Each Linea In {Tuple.Create("C0001", "2"), Tuple.Create("C0003", "1")}
+            Assert.Empty(Teclea(F, "TxtCodigoArticulo", Linea.Item1))
+            F.CmbCantidad.Text = Linea.Item2
+            Assert.Empty(Clic(F, "cmdAgregaaArt"))
+        Next
+        Assert.Equal(2, F.GridArti.Rows.Count)
+        Dim M As List(Of String) = Clic(F, "CmdAceptar")
+        Assert.EndsWith("se ha modificado satisfactoriamente", M.Last())
+        F.txtMovimientoConsulta.Text = Movimiento
+        Clic(F, "cmdRefrescar")
+        Assert.Equal(1, F.Grid.Rows.Count)
+        Assert.Equal("ANA RUIZ SOTO", F.Grid.Rows(0).Cells("ColRecibe").Value)
+        M = Clic(F, "BtnActualizar")
+        Assert.Equal("El Movimiento se Actualizo satisfactoriamente ", M.Last())
+        Assert.Equal(Casco - 2, Disponible("C0001"))
+        Assert.Equal(Radio - 1, Disponible("C0003"))
+        F.Close()
+    End Sub
+
 End Class
