@@ -93,6 +93,38 @@ Public Class ConversionTests
         F.Close()
     End Sub
 
+    ' ---- packaging (job 10) ----
+
+    <Fact>
+    Public Sub UnEnvasadoDeMtyAGdlPasaAProduccionYSeActualiza()
+        Dim Origen As Decimal = Existencia("01", "100001"), Destino As Decimal = Existencia("02", "100001")
+        Dim F As frmArticulosConv = Abrir(Of frmArticulosConv)(Principal.MnuArticulosConv)
+        Clic(F, "cmdNuevo")
+        F.cboOrigen.Text = "MTY"
+        F.cboDestino.Text = "GDL"
+        F.TxtConcepto.Text = "ENVASADO DE PRUEBA"
+        Assert.StartsWith("El Movimiento ENVASE- ", Clic(F, "CmdAceptar").Single())
+        Dim Movimiento As String = F.txtMovimiento.Text
+        For Each Linea In {Tuple.Create("100001", "3"), Tuple.Create("200001", "2")}
+            Assert.Empty(Teclea(F, "TxtCodigoArticulo", Linea.Item1))
+            F.CmbCantidad.Text = Linea.Item2
+            Assert.Empty(Clic(F, "cmdAgregaaArt"))
+        Next
+        Assert.Equal(2, F.GridArti.Rows.Count)
+        Dim M As List(Of String) = Clic(F, "CmdAceptar")
+        Assert.True(M.Any(Function(t) t.EndsWith("se ha modificado satisfactoriamente")), String.Join(" | ", M))
+        F.txtMovimientoConsulta.Text = Movimiento
+        Clic(F, "cmdRefrescar")
+        Assert.Equal(1, F.Grid.Rows.Count)
+        Clic(F, "CmdProdducion")
+        Assert.Equal("ENPROCESO", DameValorMovtoAlmacen("EAGLE", "MTY", Movimiento, "Estatus"))
+        M = Clic(F, "BtnActualizar")
+        Assert.Equal("El Movimiento se Actualizo satisfactoriamente ", M.Last())
+        Assert.Equal(Origen - 3, Existencia("01", "100001"))
+        Assert.Equal(Destino + 3, Existencia("02", "100001"))
+        F.Close()
+    End Sub
+
     ' ---- custody exit (job 11) ----
 
     ''' <summary>A new custody exit of MTY from employee 9101 to the one the dialog finds by Recibe ("" = none).</summary>
