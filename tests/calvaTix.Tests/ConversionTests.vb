@@ -175,4 +175,35 @@ Public Class ConversionTests
         F.Close()
     End Sub
 
+    ' ---- rules ----
+
+    <Fact>
+    Public Sub UnaSalidaMayorALaExistenciaNoSeAgrega()
+        Dim F As FrmConversionProductos = NuevaConversion()
+        Teclea(F, "TxtArticuloS", "100002")
+        Teclea(F, "TxtArticuloE", "100001")
+        F.CmbCantidadS.Text = CStr(Existencia("01", "100002") + 1)
+        F.CmbCantidadE.Text = "1"
+        Assert.Equal({"La cantidad solicitada es Mayor a la disponible 100002 "}, Clic(F, "cmdAgregaaArt"))
+        Assert.Equal(0, F.GridArti.Rows.Count)
+        F.Close()
+
+        Dim C As FrmSalidaCustodia = NuevaSalida("ANA RUIZ").Item1
+        Teclea(C, "TxtCodigoArticulo", "C0002")
+        C.CmbCantidad.Text = CStr(Disponible("C0002") + 1)
+        Assert.Equal({"La cantidad solicitada es Mayor a la disponible C0002 "}, Clic(C, "cmdAgregaaArt"))
+        Assert.Equal(0, C.GridArti.Rows.Count)
+        C.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UnaSalidaDeCustodiaSinQuienRecibeSeRechaza()
+        Dim Antes As Integer = CInt(Valor("Select Count(*) From movtosSinInv"))
+        Dim R = NuevaSalida("")
+        Assert.Equal({"El Movimiento no pudo registrarse Correctamente, verifique informacion e intente nuevamente "}, R.Item2)
+        Assert.Equal("", R.Item1.txtMovimiento.Text)
+        Assert.Equal(Antes, CInt(Valor("Select Count(*) From movtosSinInv")))
+        R.Item1.Close()
+    End Sub
+
 End Class
