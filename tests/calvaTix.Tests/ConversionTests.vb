@@ -10,6 +10,8 @@ Public Class ConversionTests
     Implements IDisposable
 
     Private ReadOnly Principal As MdiPrincipal
+    ' The stock as the seed left it: the jobs here post, and the other screens' tests count it.
+    Private ReadOnly Existencias As New DataTable
 
     Public Sub New()
         Dim P As New Pantalla(Sub(f)
@@ -22,10 +24,25 @@ Public Class ConversionTests
         Assert.True(Acceso)
         Principal = Global.calvaTix.My.MyProject.Forms.MdiPrincipal
         Principal.Show()
+        Using Da As New SqlDataAdapter("Select Tienda, Articulo, Existencia, CostoProm From Existencias Where Id_Empresa = 'EAGLE'", Glb_cnnServer)
+            Da.Fill(Existencias)
+        End Using
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Principal.Close()
+        Dim Ahora As New DataTable
+        Using Da As New SqlDataAdapter("Select Tienda, Articulo From Existencias Where Id_Empresa = 'EAGLE'", Glb_cnnServer)
+            Da.Fill(Ahora)
+        End Using
+        For Each R As DataRow In Ahora.Rows
+            If Existencias.Select("Tienda = '" & CStr(R(0)) & "' And Articulo = '" & CStr(R(1)) & "'").Length = 0 Then
+                Valor("Delete From Existencias Where Id_Empresa = 'EAGLE' And Tienda = @p0 And Articulo = @p1", R(0), R(1))
+            End If
+        Next
+        For Each R As DataRow In Existencias.Rows
+            Valor("Update Existencias Set Existencia = @p2, CostoProm = @p3 Where Id_Empresa = 'EAGLE' And Tienda = @p0 And Articulo = @p1", R(0), R(1), R(2), R(3))
+        Next
     End Sub
 
     Private Function Abrir(Of T As Form)(ByVal Menu As ToolStripMenuItem) As T
