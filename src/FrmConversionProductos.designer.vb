@@ -183,7 +183,7 @@ Partial Class FrmConversionProductos
         '
         'SSTab
         '
-        Me.SSTab.Location = New System.Drawing.Point(8, 20)
+        Me.SSTab.Location = New System.Drawing.Point(4, 4)
         Me.SSTab.Name = "SSTab"
         Me.SSTab.Size = New System.Drawing.Size(984, 560)
         Me.SSTab.TabIndex = 0
@@ -191,7 +191,7 @@ Partial Class FrmConversionProductos
         '
         'FrameAcciones
         '
-        Me.FrameAcciones.Location = New System.Drawing.Point(8, 586)
+        Me.FrameAcciones.Location = New System.Drawing.Point(4, 528)
         Me.FrameAcciones.Name = "FrameAcciones"
         Me.FrameAcciones.Size = New System.Drawing.Size(984, 60)
         Me.FrameAcciones.Text = "Acciones"
@@ -201,7 +201,7 @@ Partial Class FrmConversionProductos
         '
         Me.TabConsulta.Location = New System.Drawing.Point(8, 20)
         Me.TabConsulta.Name = "TabConsulta"
-        Me.TabConsulta.Size = New System.Drawing.Size(969, 534)
+        Me.TabConsulta.Size = New System.Drawing.Size(967, 494)
         Me.TabConsulta.TabIndex = 1
         Me.TabConsulta.Text = "Consulta"
         Me.SSTab.Controls.Add(Me.TabConsulta)
@@ -210,7 +210,7 @@ Partial Class FrmConversionProductos
         '
         Me.TabCaptura.Location = New System.Drawing.Point(8, 560)
         Me.TabCaptura.Name = "TabCaptura"
-        Me.TabCaptura.Size = New System.Drawing.Size(969, 534)
+        Me.TabCaptura.Size = New System.Drawing.Size(967, 494)
         Me.TabCaptura.TabIndex = 2
         Me.TabCaptura.Text = "Captura"
         Me.SSTab.Controls.Add(Me.TabCaptura)
@@ -243,7 +243,7 @@ Partial Class FrmConversionProductos
         '
         Me.GridArti.Location = New System.Drawing.Point(8, 308)
         Me.GridArti.Name = "GridArti"
-        Me.GridArti.Size = New System.Drawing.Size(960, 220)
+        Me.GridArti.Size = New System.Drawing.Size(960, 180)
         Me.GridArti.TabIndex = 3
         Me.TabCaptura.Controls.Add(Me.GridArti)
         '
@@ -724,15 +724,15 @@ Partial Class FrmConversionProductos
         '
         Me.Grid.Location = New System.Drawing.Point(8, 136)
         Me.Grid.Name = "Grid"
-        Me.Grid.Size = New System.Drawing.Size(960, 380)
+        Me.Grid.Size = New System.Drawing.Size(950, 330)
         Me.Grid.TabIndex = 37
         Me.TabConsulta.Controls.Add(Me.Grid)
         '
         'Barra
         '
-        Me.Barra.Location = New System.Drawing.Point(8, 522)
+        Me.Barra.Location = New System.Drawing.Point(8, 472)
         Me.Barra.Name = "Barra"
-        Me.Barra.Size = New System.Drawing.Size(940, 14)
+        Me.Barra.Size = New System.Drawing.Size(940, 12)
         Me.Barra.TabIndex = 38
         Me.TabConsulta.Controls.Add(Me.Barra)
         '
@@ -1017,7 +1017,7 @@ Partial Class FrmConversionProductos
         '
         'FrmConversionProductos
         '
-        Me.ClientSize = New System.Drawing.Size(1000, 660)
+        Me.ClientSize = New System.Drawing.Size(985, 588)
         Me.Name = "FrmConversionProductos"
         Me.Text = "Conversion de Productos"
     End Sub

@@ -204,7 +204,7 @@ Partial Class frmArticulosConv
         '
         'SSTab
         '
-        Me.SSTab.Location = New System.Drawing.Point(8, 20)
+        Me.SSTab.Location = New System.Drawing.Point(4, 4)
         Me.SSTab.Name = "SSTab"
         Me.SSTab.Size = New System.Drawing.Size(984, 560)
         Me.SSTab.TabIndex = 0
@@ -212,7 +212,7 @@ Partial Class frmArticulosConv
         '
         'FrameAcciones
         '
-        Me.FrameAcciones.Location = New System.Drawing.Point(8, 586)
+        Me.FrameAcciones.Location = New System.Drawing.Point(4, 528)
         Me.FrameAcciones.Name = "FrameAcciones"
         Me.FrameAcciones.Size = New System.Drawing.Size(984, 60)
         Me.FrameAcciones.Text = "Acciones"
@@ -222,7 +222,7 @@ Partial Class frmArticulosConv
         '
         Me.TabConsulta.Location = New System.Drawing.Point(8, 20)
         Me.TabConsulta.Name = "TabConsulta"
-        Me.TabConsulta.Size = New System.Drawing.Size(969, 534)
+        Me.TabConsulta.Size = New System.Drawing.Size(967, 494)
         Me.TabConsulta.TabIndex = 1
         Me.TabConsulta.Text = "Consulta"
         Me.SSTab.Controls.Add(Me.TabConsulta)
@@ -231,7 +231,7 @@ Partial Class frmArticulosConv
         '
         Me.TabCaptura.Location = New System.Drawing.Point(8, 560)
         Me.TabCaptura.Name = "TabCaptura"
-        Me.TabCaptura.Size = New System.Drawing.Size(969, 534)
+        Me.TabCaptura.Size = New System.Drawing.Size(967, 494)
         Me.TabCaptura.TabIndex = 2
         Me.TabCaptura.Text = "Captura"
         Me.SSTab.Controls.Add(Me.TabCaptura)
@@ -796,15 +796,15 @@ Partial Class frmArticulosConv
         '
         Me.Grid.Location = New System.Drawing.Point(8, 136)
         Me.Grid.Name = "Grid"
-        Me.Grid.Size = New System.Drawing.Size(960, 380)
+        Me.Grid.Size = New System.Drawing.Size(950, 330)
         Me.Grid.TabIndex = 38
         Me.TabConsulta.Controls.Add(Me.Grid)
         '
         'Barra
         '
-        Me.Barra.Location = New System.Drawing.Point(8, 522)
+        Me.Barra.Location = New System.Drawing.Point(8, 472)
         Me.Barra.Name = "Barra"
-        Me.Barra.Size = New System.Drawing.Size(940, 14)
+        Me.Barra.Size = New System.Drawing.Size(940, 12)
         Me.Barra.TabIndex = 39
         Me.TabConsulta.Controls.Add(Me.Barra)
         '
@@ -1133,7 +1133,7 @@ Partial Class frmArticulosConv
         '
         'frmArticulosConv
         '
-        Me.ClientSize = New System.Drawing.Size(1000, 660)
+        Me.ClientSize = New System.Drawing.Size(985, 588)
         Me.Name = "frmArticulosConv"
         Me.Text = "Envasado de Articulos"
     End Sub
