@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # calvaTix: build, test and start.
 #   bash run.sh test    builds everything and runs every test (with PostgreSQL, the SQL Server stand-in and Xvfb)
-#   bash run.sh start   builds and starts the program with PostgreSQL and the SQL Server stand-in
+#   bash run.sh start   builds and starts the program with PostgreSQL, the SQL Server stand-in and Azurite
 set -euo pipefail
 cd "$(dirname "$0")"
 ROOT=$PWD
@@ -9,10 +9,16 @@ export MONO_IOMAP=all
 # CALVATIX_PORT and CALVATIX_DB let several copies run side by side (default 1433 and calvatix).
 PORT=${CALVATIX_PORT:-1433}
 DB=${CALVATIX_DB:-calvatix}
+# CALVATIX_AZURITE_PORT: the port of Azurite's blob service (default 10000), whose data lives in a temp folder.
+AZPORT=${CALVATIX_AZURITE_PORT:-10000}
+AZDIR=""
 export CALVATIX_PG="Host=127.0.0.1;Port=5432;Database=$DB;Username=calvatix;Password=calvatix"
 PIDS=()
 
-stop_all() { for p in "${PIDS[@]:-}"; do [ -n "$p" ] && kill "$p" 2>/dev/null || true; done; }
+stop_all() {
+  for p in "${PIDS[@]:-}"; do [ -n "$p" ] && kill "$p" 2>/dev/null || true; done
+  [ -n "$AZDIR" ] && rm -rf "$AZDIR" || true
+}
 trap stop_all EXIT
 
 wait_port() { for _ in $(seq 1 120); do (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null && return 0; sleep 0.5; done; echo "port $1 did not open" >&2; return 1; }
@@ -20,7 +26,9 @@ wait_port() { for _ in $(seq 1 120); do (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev
 build() {
   dotnet build stubs/SqlServer/SqlServer.vbproj -c Release -v q -nologo
   dotnet build tests/calvaTix.Tests/calvaTix.Tests.vbproj -v q -nologo
-  sed -i "s/127.0.0.1,[0-9]*;Initial Catalog=[a-z0-9_]*;/127.0.0.1,$PORT;Initial Catalog=$DB;/" src/bin/Debug/net48/calvaTix.exe.config tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll.config
+  sed -i -e "s/127.0.0.1,[0-9]*;Initial Catalog=[a-z0-9_]*;/127.0.0.1,$PORT;Initial Catalog=$DB;/" \
+    -e "s#BlobEndpoint=http://127.0.0.1:[0-9]*/#BlobEndpoint=http://127.0.0.1:$AZPORT/#" \
+    src/bin/Debug/net48/calvaTix.exe.config tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll.config
 }
 
 database() {
@@ -41,6 +49,12 @@ services() {
   dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port "$PORT" > "/tmp/calvatix-sqlserver-$PORT.log" 2>&1 &
   PIDS+=($!)
   wait_port "$PORT"
+  # Azurite (npm package azurite): the Azure Blob storage of the fuel tickets, blob service only.
+  command -v azurite-blob >/dev/null || { echo "azurite-blob not found: npm install -g azurite" >&2; return 1; }
+  AZDIR=$(mktemp -d /tmp/calvatix-azurite.XXXXXX)
+  azurite-blob --blobHost 127.0.0.1 --blobPort "$AZPORT" --location "$AZDIR" --silent --skipApiVersionCheck > "/tmp/calvatix-azurite-$AZPORT.log" 2>&1 &
+  PIDS+=($!)
+  wait_port "$AZPORT"
 }
 
 display() {

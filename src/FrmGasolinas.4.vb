@@ -373,7 +373,7 @@ Partial Public Class FrmGasolinas
                         datos = dgv_terrenos.Rows(e.RowIndex).Cells(4).Value.ToString()
 
 
-                        If MessageBox.Show("¿Confirmar la solicitud:" + datos + " del empleado: " + dgv_terrenos.Rows(e.RowIndex).Cells(6).Value.ToString() + " ?", "Confirmar", System.Windows.Forms.MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+                        If MessageBox.Show("¿Confirmar la solicitud:" + datos + " del empleado: " + dgv_terrenos.Rows(e.RowIndex).Cells(8).Value.ToString() + " ?", "Confirmar", System.Windows.Forms.MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                             ' The grid reloads only when the update returns 1. Any other result
                             ' leaves the grid as it was and shows no message.
                             If _absActivos.UpdateEstatusSolGas(datos, "CONFIRMAR") = 1 Then
@@ -392,7 +392,7 @@ Partial Public Class FrmGasolinas
                     datos = dgv_terrenos.Rows(e.RowIndex).Cells(4).Value.ToString()
 
 
-                    If MessageBox.Show("¿Finalizar la solicitud:" + datos + " del empleado: " + dgv_terrenos.Rows(e.RowIndex).Cells(6).Value.ToString() + " ?", "Confirmar", System.Windows.Forms.MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
+                    If MessageBox.Show("¿Finalizar la solicitud:" + datos + " del empleado: " + dgv_terrenos.Rows(e.RowIndex).Cells(8).Value.ToString() + " ?", "Confirmar", System.Windows.Forms.MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                         If _absActivos.UpdateEstatusSolGas(datos, "FINALIZAR") = 1 Then
                             consultaGrid()
                             MsgBox("Pedido: " & datos & " finalizado con éxito.")

@@ -31,6 +31,10 @@ Public Class MdiPrincipal
         Abrir(PartesContenidores)
     End Sub
 
+    Private Sub MnuGasolinas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuGasolinas.Click
+        Abrir(FrmGasolinas)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub

@@ -38,7 +38,7 @@ Public Class Pantalla
                 Dim Campo = Function(n As String) f.GetType().GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                 Mensajes.Add(CStr(Campo("msgbox_text")))
                 Dim Botones = CType(Campo("buttons"), Button()).Where(Function(b) b IsNot Nothing).ToList()
-                Dim Boton = Botones.FirstOrDefault(Function(b) b.DialogResult = Respuesta)
+                Dim Boton = Botones.FirstOrDefault(Function(b) b.DialogResult = Respuesta OrElse b.Text.Replace("&", "") = Respuesta.ToString())
                 If Boton Is Nothing Then Boton = Botones(0)
                 f.BeginInvoke(New MethodInvoker(AddressOf Boton.PerformClick))
             ElseIf f.Modal AndAlso Pasos.Count > 0 Then
