@@ -10,14 +10,21 @@ Public Class ActivosTests
 
     ' ---- the screen as a user drives it ----
 
-    Private Shared Function Abrir(ByRef Principal As MdiPrincipal) As FrmGasolinas
+    ''' <summary>Logs in as ROOT, opens the screen from MdiPrincipal's menu, runs the job and closes both windows.</summary>
+    Private Shared Sub EnLaPantalla(ByVal Trabajo As Action(Of FrmGasolinas))
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         CargaDatosUsuario("ROOT")
-        Principal = New MdiPrincipal
+        Dim Principal As New MdiPrincipal
         Principal.Show()
         Principal.MnuGasolinas.PerformClick()
-        Return Principal.MdiChildren.OfType(Of FrmGasolinas).Single()
-    End Function
+        Dim F As FrmGasolinas = Principal.MdiChildren.OfType(Of FrmGasolinas).Single()
+        Try
+            Trabajo(F)
+        Finally
+            F.Close()
+            Principal.Close()
+        End Try
+    End Sub
 
     Private Shared Function Boton(ByVal F As Control, ByVal Nombre As String) As Button
         Return Pantalla.Control(Of Button)(F, Nombre)
@@ -109,125 +116,110 @@ Public Class ActivosTests
 
     <Fact>
     Public Sub DosSolicitudesSeConfirmanYFinalizanDentroDelPresupuesto()
-        Dim Principal As MdiPrincipal = Nothing
-        Dim F As FrmGasolinas = Abrir(Principal)
-        Try
-            ' A harmless mistake first: a new request without its odometer photo is not saved.
-            Dim Falta As New Pantalla()
-            Falta.Correr(Sub()
-                             Boton(F, "cmdNuevo").PerformClick()
-                             Boton(F, "CmdAceptar").PerformClick()
-                             Boton(F, "CmdCancela").PerformClick()
-                         End Sub)
-            Assert.Equal({"Es necesario adjuntar la imagen del Odómetro para poder guardar."}, Falta.Mensajes)
+        EnLaPantalla(Sub(F)
+                         ' A harmless mistake first: a new request without its odometer photo is not saved.
+                         Dim Falta As New Pantalla()
+                         Falta.Correr(Sub()
+                                          Boton(F, "cmdNuevo").PerformClick()
+                                          Boton(F, "CmdAceptar").PerformClick()
+                                          Boton(F, "CmdCancela").PerformClick()
+                                      End Sub)
+                         Assert.Equal({"Es necesario adjuntar la imagen del Odómetro para poder guardar."}, Falta.Mensajes)
 
-            Dim Pedidos As New List(Of String) From {NuevaSolicitud(F, "RST-123-A", "45100", "40"), NuevaSolicitud(F, "PLM-456-B", "80300", "35")}
-            Dim G As DataGridView = F.dgv_terrenos
-            For Each Paso As String In {"CONFIRMAR", "FINALIZAR"}
-                For Each Pedido As String In Pedidos
-                    Assert.Equal(Paso, G.Rows(FilaDe(G, Pedido)).Cells("Opcion").Value)
-                    Dim P As New Pantalla()
-                    P.Correr(Sub() Clic(G, 0, FilaDe(G, Pedido)))
-                    Assert.StartsWith("¿" & If(Paso = "CONFIRMAR", "Confirmar", "Finalizar") & " la solicitud:" & Pedido & " del empleado: ", P.Mensajes(0))
-                Next
-            Next
-            For Each Pedido As String In Pedidos
-                Dim Fila As DataGridViewRow = G.Rows(FilaDe(G, Pedido))
-                Assert.Equal("Actualizad", Fila.Cells("Estatus").Value)
-                Assert.Equal("VER", Fila.Cells(0).FormattedValue)
-            Next
-            ' Within budget: HILUX's driver has 200 litres a month and spent 40 of them.
-            Assert.Equal(160D, CDec(G.Rows(FilaDe(G, Pedidos(0))).Cells("LitrosDisponibles").Value))
-            Assert.Equal(45100D, CDec(Valor("SELECT Kilometraje FROM acf.Vehiculos WHERE Placas = 'RST-123-A'")))
-        Finally
-            F.Close()
-            Principal.Close()
-        End Try
+                         Dim Pedidos As New List(Of String) From {NuevaSolicitud(F, "RST-123-A", "45100", "40"), NuevaSolicitud(F, "PLM-456-B", "80300", "35")}
+                         Dim G As DataGridView = F.dgv_terrenos
+                         For Each Paso As String In {"CONFIRMAR", "FINALIZAR"}
+                             For Each Pedido As String In Pedidos
+                                 Assert.Equal(Paso, G.Rows(FilaDe(G, Pedido)).Cells("Opcion").Value)
+                                 Dim P As New Pantalla()
+                                 P.Correr(Sub() Clic(G, 0, FilaDe(G, Pedido)))
+                                 Assert.StartsWith("¿" & If(Paso = "CONFIRMAR", "Confirmar", "Finalizar") & " la solicitud:" & Pedido & " del empleado: ", P.Mensajes(0))
+                             Next
+                         Next
+                         For Each Pedido As String In Pedidos
+                             Dim Fila As DataGridViewRow = G.Rows(FilaDe(G, Pedido))
+                             Assert.Equal("Actualizad", Fila.Cells("Estatus").Value)
+                             Assert.Equal("VER", Fila.Cells(0).FormattedValue)
+                         Next
+                         ' Within budget: HILUX's driver has 200 litres a month and spent 40 of them.
+                         Assert.Equal(160D, CDec(G.Rows(FilaDe(G, Pedidos(0))).Cells("LitrosDisponibles").Value))
+                         Assert.Equal(45100D, CDec(Valor("SELECT Kilometraje FROM acf.Vehiculos WHERE Placas = 'RST-123-A'")))
+                     End Sub)
     End Sub
 
     <Fact>
     Public Sub LitrosSobreElPresupuestoSeRechazanYUnTicketSeSubeYSeLeeDeAzurite()
-        Dim Principal As MdiPrincipal = Nothing
-        Dim F As FrmGasolinas = Abrir(Principal)
-        Try
-            Dim Pedido As String = NuevaSolicitud(F, "PLM-456-B", "80500", "20")
-            Dim G As DataGridView = F.dgv_terrenos
-            Call New Pantalla().Correr(Sub() Clic(G, 0, FilaDe(G, Pedido)))
+        EnLaPantalla(Sub(F)
+                         Dim Pedido As String = NuevaSolicitud(F, "PLM-456-B", "80500", "20")
+                         Dim G As DataGridView = F.dgv_terrenos
+                         Call New Pantalla().Correr(Sub() Clic(G, 0, FilaDe(G, Pedido)))
 
-            ' 500 litres leave the driver's 150 a month behind: answered No, nothing is saved.
-            Dim Excede As New Pantalla() With {.Respuesta = DialogResult.No}
-            Excede.Correr(Sub()
-                              Clic(G, 2, FilaDe(G, Pedido))
-                              Boton(F, "cmdModificar").PerformClick()
-                              Texto(F, "txt_Litros").Text = "500"
-                              Boton(F, "CmdAceptar").PerformClick()
-                          End Sub)
-            Assert.StartsWith("Los litros capturados rebasan el presupuesto del mes.", Excede.Mensajes.Single())
-            Assert.Equal(20D, CDec(Valor("SELECT cantidad FROM pedidos WHERE pedido = @p0", Pedido)))
-            Texto(F, "txt_Litros").Text = "20"
+                         ' 500 litres leave the driver's 150 a month behind: answered No, nothing is saved.
+                         Dim Excede As New Pantalla() With {.Respuesta = DialogResult.No}
+                         Excede.Correr(Sub()
+                                           Clic(G, 2, FilaDe(G, Pedido))
+                                           Boton(F, "cmdModificar").PerformClick()
+                                           Texto(F, "txt_Litros").Text = "500"
+                                           Boton(F, "CmdAceptar").PerformClick()
+                                       End Sub)
+                         Assert.StartsWith("Los litros capturados rebasan el presupuesto del mes.", Excede.Mensajes.Single())
+                         Assert.Equal(20D, CDec(Valor("SELECT cantidad FROM pedidos WHERE pedido = @p0", Pedido)))
+                         Texto(F, "txt_Litros").Text = "20"
 
-            ' The confirmed request takes its ticket: the file goes to Azurite, the line to the request.
-            Dim Ticket As String = Archivo(".pdf", "%PDF-1.4 ticket " & Pedido)
-            Dim P As New Pantalla(ElegirArchivo(Ticket))
-            P.Correr(Sub()
-                         Boton(F, "Button7").PerformClick()
-                         Boton(F, "btn_sel_o").PerformClick()
-                         Texto(F, "txt_litros_o").Text = "19.5"
-                         Texto(F, "txt_folio_o").Text = "7001"
-                         Texto(F, "txt_total_o").Text = "458.25"
-                         Boton(F, "Button7").PerformClick()
-                         Esperar(Function() F.DGV_Detalle.Rows.Count = 1)
-                         Boton(F, "CmdAceptar").PerformClick()
+                         ' The confirmed request takes its ticket: the file goes to Azurite, the line to the request.
+                         Dim Ticket As String = Archivo(".pdf", "%PDF-1.4 ticket " & Pedido)
+                         Dim P As New Pantalla(ElegirArchivo(Ticket))
+                         P.Correr(Sub()
+                                      Boton(F, "Button7").PerformClick()
+                                      Boton(F, "btn_sel_o").PerformClick()
+                                      Texto(F, "txt_litros_o").Text = "19.5"
+                                      Texto(F, "txt_folio_o").Text = "7001"
+                                      Texto(F, "txt_total_o").Text = "458.25"
+                                      Boton(F, "Button7").PerformClick()
+                                      Esperar(Function() F.DGV_Detalle.Rows.Count = 1)
+                                      Boton(F, "CmdAceptar").PerformClick()
+                                  End Sub)
+                         Assert.Equal({"Ingrese los litros del ticket, por favor.", "Solicitud " & Pedido & " modificada."}, P.Mensajes)
+                         Dim Ruta As String = Valor("SELECT rutaArchivo FROM pedidosdet WHERE pedido = @p0 AND tyc = '7001'", Pedido).ToString
+                         Assert.Equal("Ticket/PDF/PDF_" & Pedido & "_1.pdf", Ruta)
+                         Assert.Equal("19.5", Valor("SELECT Compensacion FROM pedidos WHERE pedido = @p0", Pedido).ToString.TrimEnd("0"c))
+                         Dim Leido As Byte() = Task.Run(Function() New ABC_Blobs().GetBlobContentAsync(Ruta)).Result
+                         Assert.Equal(File.ReadAllBytes(Ticket), Leido)
+                         Assert.Null(Task.Run(Function() New ABC_Blobs().GetBlobContentAsync("Ticket/PDF/no-existe.pdf")).Result)
                      End Sub)
-            Assert.Equal({"Ingrese los litros del ticket, por favor.", "Solicitud " & Pedido & " modificada."}, P.Mensajes)
-            Dim Ruta As String = Valor("SELECT rutaArchivo FROM pedidosdet WHERE pedido = @p0 AND tyc = '7001'", Pedido).ToString
-            Assert.Equal("Ticket/PDF/PDF_" & Pedido & "_1.pdf", Ruta)
-            Assert.Equal("19.5", Valor("SELECT Compensacion FROM pedidos WHERE pedido = @p0", Pedido).ToString.TrimEnd("0"c))
-            Dim Leido As Byte() = Task.Run(Function() New ABC_Blobs().GetBlobContentAsync(Ruta)).Result
-            Assert.Equal(File.ReadAllBytes(Ticket), Leido)
-            Assert.Null(Task.Run(Function() New ABC_Blobs().GetBlobContentAsync("Ticket/PDF/no-existe.pdf")).Result)
-        Finally
-            F.Close()
-            Principal.Close()
-        End Try
     End Sub
 
     <Fact>
     Public Sub ElOdometroSeCambiaYElResumenSeExportaAExcel()
-        Dim Principal As MdiPrincipal = Nothing
-        Dim F As FrmGasolinas = Abrir(Principal)
-        Try
-            Dim Pedido As String = NuevaSolicitud(F, "RST-123-A", "46000", "10")
-            Dim G As DataGridView = F.dgv_terrenos
-            Dim P As New Pantalla(Sub(m)
-                                      Assert.Equal("HILUX - 2022", Texto(m, "txt_Vehiculos").Text)
-                                      Texto(m, "txtOdoNuevo").Text = "4x600"
-                                      Boton(m, "CmdAceptar").PerformClick()
-                                      Texto(m, "txtOdoNuevo").Text = "46200"
-                                      Pantalla.Control(Of CheckBox)(m, "chkFijar").Checked = True
-                                      Boton(m, "CmdAceptar").PerformClick()
+        EnLaPantalla(Sub(F)
+                         Dim Pedido As String = NuevaSolicitud(F, "RST-123-A", "46000", "10")
+                         Dim G As DataGridView = F.dgv_terrenos
+                         Dim P As New Pantalla(Sub(m)
+                                                   Assert.Equal("HILUX - 2022", Texto(m, "txt_Vehiculos").Text)
+                                                   Texto(m, "txtOdoNuevo").Text = "4x600"
+                                                   Boton(m, "CmdAceptar").PerformClick()
+                                                   Texto(m, "txtOdoNuevo").Text = "46200"
+                                                   Pantalla.Control(Of CheckBox)(m, "chkFijar").Checked = True
+                                                   Boton(m, "CmdAceptar").PerformClick()
+                                               End Sub)
+                         P.Correr(Sub()
+                                      Clic(G, 2, FilaDe(G, Pedido))
+                                      Boton(F, "btnCambiaKilometraje").PerformClick()
                                   End Sub)
-            P.Correr(Sub()
-                         Clic(G, 2, FilaDe(G, Pedido))
-                         Boton(F, "btnCambiaKilometraje").PerformClick()
-                     End Sub)
-            Assert.Equal({"4x600 - No se admite ", "Kilometrajes actualizados"}, P.Mensajes)
-            Assert.Equal("46200", Valor("SELECT observ1 FROM pedidos WHERE pedido = @p0", Pedido))
-            Assert.Equal(46200D, CDec(Valor("SELECT Kilometraje FROM acf.Vehiculos WHERE Placas = 'RST-123-A'")))
+                         Assert.Equal({"4x600 - No se admite ", "Kilometrajes actualizados"}, P.Mensajes)
+                         Assert.Equal("46200", Valor("SELECT observ1 FROM pedidos WHERE pedido = @p0", Pedido))
+                         Assert.Equal(46200D, CDec(Valor("SELECT Kilometraje FROM acf.Vehiculos WHERE Placas = 'RST-123-A'")))
 
-            Dim X As New Pantalla()
-            X.Correr(Sub() Boton(F, "btn_Exportar").PerformClick())
-            Dim Libro As String = X.Mensajes.Last().Split({vbCrLf}, StringSplitOptions.None)(1)
-            Dim Xl As New Microsoft.Office.Interop.Excel.Application
-            Dim Hoja = Xl.Workbooks.Open(Libro).Worksheets(1)
-            Dim Col As Integer = Enumerable.Range(1, 30).First(Function(c) Equals(Hoja.Cells(1, c).Value, "Pedido"))
-            Assert.Equal(G.Rows.Count + 1, Enumerable.Range(1, 100).Count(Function(r) Hoja.Cells(r, Col).Value IsNot Nothing))
-            Assert.Equal(Pedido, Hoja.Cells(FilaDe(G, Pedido) + 2, Col).Value)
-            Xl.Quit()
-        Finally
-            F.Close()
-            Principal.Close()
-        End Try
+                         Dim X As New Pantalla()
+                         X.Correr(Sub() Boton(F, "btn_Exportar").PerformClick())
+                         Dim Libro As String = X.Mensajes.Last().Split({vbCrLf}, StringSplitOptions.None)(1)
+                         Dim Xl As New Microsoft.Office.Interop.Excel.Application
+                         Dim Hoja = Xl.Workbooks.Open(Libro).Worksheets(1)
+                         Dim Col As Integer = Enumerable.Range(1, 30).First(Function(c) Equals(Hoja.Cells(1, c).Value, "Pedido"))
+                         Assert.Equal(G.Rows.Count + 1, Enumerable.Range(1, 100).Count(Function(r) Hoja.Cells(r, Col).Value IsNot Nothing))
+                         Assert.Equal(Pedido, Hoja.Cells(FilaDe(G, Pedido) + 2, Col).Value)
+                         Xl.Quit()
+                     End Sub)
     End Sub
 
     ' ---- the asset classes ----
