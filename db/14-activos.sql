@@ -14,13 +14,20 @@ CREATE TABLE IF NOT EXISTS dbo.tablas (
 );
 
 CREATE TABLE IF NOT EXISTS dbo.nom_empleados (
-    id_empleado citext PRIMARY KEY,
+    id_empleado int PRIMARY KEY,
     nombre citext NOT NULL DEFAULT '',
     id_sucursal citext,
     estatus citext NOT NULL DEFAULT 'ACTIVO',
     estatusope citext NOT NULL DEFAULT 'ACTIVO',
-    s_empleado int
+    s_empleado citext
 );
+
+-- SQL Server compares a number with text, and matches a number with LIKE, by converting it
+-- (ConsultaPresupuestoLitros: id_solicita = an INT variable; TraerEmpleados: Id_Empleado LIKE text).
+CREATE FUNCTION dbo.texto_igual_entero(citext, int) RETURNS boolean LANGUAGE sql IMMUTABLE AS 'SELECT $1::text = $2::text';
+CREATE OPERATOR dbo.= (LEFTARG = citext, RIGHTARG = int, FUNCTION = dbo.texto_igual_entero);
+CREATE FUNCTION dbo.entero_como_texto(int, text) RETURNS boolean LANGUAGE sql IMMUTABLE AS 'SELECT $1::text LIKE $2';
+CREATE OPERATOR dbo.~~ (LEFTARG = int, RIGHTARG = text, FUNCTION = dbo.entero_como_texto);
 
 CREATE TABLE IF NOT EXISTS dbo.vendedores (
     id_empresa citext NOT NULL,
@@ -53,8 +60,6 @@ ALTER TABLE dbo.pedidos ALTER COLUMN es_t1 DROP DEFAULT;
 ALTER TABLE dbo.pedidos ALTER COLUMN es_t1 TYPE boolean USING es_t1 <> 0;
 ALTER TABLE dbo.pedidos ALTER COLUMN es_t1 SET DEFAULT false;
 ALTER TABLE dbo.pedidosdet ALTER COLUMN tyc TYPE citext USING tyc::text;
--- The requester's employee number (compared with INT variables and budgets).
-ALTER TABLE dbo.pedidos ALTER COLUMN id_solicita TYPE int USING nullif(id_solicita, '')::int;
 CREATE SEQUENCE acf.seq_pedidos_gasolina;
 
 -- Requests marked as loaded through the portal (btn_AsignarCarga).
@@ -261,7 +266,7 @@ BEGIN
         IF NOT FOUND THEN
             ierror := 1; msg := 'El vehículo ' || coalesce(sid_vehiculo, '') || ' no existe.'; RETURN;
         END IF;
-        SELECT e.nombre INTO nombre_emp FROM dbo.nom_empleados e WHERE e.id_empleado = sid_empleado::text;
+        SELECT e.nombre INTO nombre_emp FROM dbo.nom_empleados e WHERE e.id_empleado = sid_empleado;
         ped.pedido := 'GAS' || lpad(nextval('acf.seq_pedidos_gasolina')::text, 6, '0');
         INSERT INTO dbo.pedidos (pedido, tempaccion, id_empresa, id_sucursal, tipo, estatus, fecha, solicita, id_solicita,
                                  comprador, es_t1, cantidad, compensacion, observ1, concepto_gasto, proveedor, referencia,
@@ -283,7 +288,7 @@ BEGIN
         IF ped.estatus IN ('Actualizad', 'Cancelado') THEN
             ierror := 1; msg := 'La solicitud ' || ped.pedido || ' está ' || lower(ped.estatus::text) || ', no se puede modificar.'; RETURN;
         END IF;
-        SELECT e.nombre INTO nombre_emp FROM dbo.nom_empleados e WHERE e.id_empleado = sid_empleado::text;
+        SELECT e.nombre INTO nombre_emp FROM dbo.nom_empleados e WHERE e.id_empleado = sid_empleado;
         UPDATE dbo.pedidos SET referencia = sid_vehiculo, id_solicita = sid_empleado, solicita = coalesce(nombre_emp, solicita),
                fecha = coalesce(sfecha, fecha), proveedor = sproveedor::text, concepto_gasto = sconcepto,
                cantidad = scantidadsolicitada, observ1 = skilometraje::text, es_t1 = coalesce(sprestamo, false),
@@ -488,7 +493,7 @@ BEGIN
                v.sucursal AS "Sucursal", v.kilometraje AS "Kilometraje", e.nombre AS "Empleado", es.nombre AS "Estatus"
           FROM acf.vehiculos v
           LEFT JOIN acf.relacionesvehiculos r ON r.id_vehiculo = v.id_vehiculo AND r.estatus IN ('Asignado', 'En revisión')
-          LEFT JOIN dbo.nom_empleados e ON e.id_empleado = r.id_empleado::text
+          LEFT JOIN dbo.nom_empleados e ON e.id_empleado = r.id_empleado
           LEFT JOIN acf.estatus es ON es.id_estatus = v.estado
          WHERE (coalesce(cons_activosfijos_vehiculos.estatus, 0) = 0 OR v.estado = cons_activosfijos_vehiculos.estatus)
            AND (coalesce(numec, 0) = 0 OR v.numeroeconomico = numec)
@@ -513,7 +518,7 @@ BEGIN
                r.fechaasignacion AS "FechaAsignacion"
           FROM acf.relacionesvehiculos r
           LEFT JOIN acf.vehiculos v ON v.id_vehiculo = r.id_vehiculo
-          LEFT JOIN dbo.nom_empleados e ON e.id_empleado = r.id_empleado::text
+          LEFT JOIN dbo.nom_empleados e ON e.id_empleado = r.id_empleado
          WHERE (coalesce(cons_activosfijos_relacionvehiculos.estatus, '') IN ('', 'TODOS') OR r.estatus = cons_activosfijos_relacionvehiculos.estatus::citext)
            AND (coalesce(numec, 0) = 0 OR v.numeroeconomico = numec)
            AND concat(v.nombre, ' - ', v.marca, ', ', v.modelo) ILIKE '%' || coalesce(nomveh, '') || '%'
