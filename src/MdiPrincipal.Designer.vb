@@ -44,6 +44,8 @@ Partial Class MdiPrincipal
         Me.MnuKardexPorArticulo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuKardexPedimentoArticulo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuOperPorEstructura = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuActivos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuGasolinas = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -51,7 +53,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuInventarios, Me.MnuReparto, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuInventarios, Me.MnuReparto, Me.MnuActivos, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -182,6 +184,17 @@ Partial Class MdiPrincipal
         Me.MnuOperPorEstructura.Name = "MnuOperPorEstructura"
         Me.MnuOperPorEstructura.Text = "Operaciones por Estructura"
         '
+        'MnuActivos
+        '
+        Me.MnuActivos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuGasolinas})
+        Me.MnuActivos.Name = "MnuActivos"
+        Me.MnuActivos.Text = "A&ctivos"
+        '
+        'MnuGasolinas
+        '
+        Me.MnuGasolinas.Name = "MnuGasolinas"
+        Me.MnuGasolinas.Text = "Solicitudes de Gasolina"
+        '
         'LblEmpresa
         '
         Me.LblEmpresa.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
@@ -235,6 +248,8 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuKardexPorArticulo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuKardexPedimentoArticulo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuOperPorEstructura As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuActivos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuGasolinas As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class
