@@ -29,7 +29,7 @@ Public Class frmMovtosDiariosAlmacen
         Grid.Columns("ColCantidad").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Grid.Columns("ColImporte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Grid.Columns("ColImpIva").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        Grid.Columns("Colestatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        Grid.Columns("ColEstatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Grid.Columns("ColFum").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         ' Tipo y Tamaño de Letra en Grid  en Formulario
         Grid.DefaultCellStyle.Font = New Font("Arial", 8.25, FontStyle.Regular)
@@ -77,6 +77,13 @@ Public Class frmMovtosDiariosAlmacen
         cmdEliminar.Enabled = True
         cmdRefrescar.Enabled = True
         BtnExportarAExcel.Enabled = True
+    End Sub
+
+    Private Sub Reset()
+        iPlazo = 0
+        iOpcEx1 = 0
+        dtDetalleMovtosInv.Rows.Clear()
+        dtDetalleMovtosInvTempo.Rows.Clear()
     End Sub
 
     Private Sub ActivaOpciones()
@@ -242,7 +249,7 @@ Public Class frmMovtosDiariosAlmacen
                             FormatNumber(dr("Subtotal"), 2),
                             Trim(CStr(dr("Poliza"))),
                             Trim(CStr(dr("PolizaCanc"))),
-                            Format(dr("Fum"), "dd/MM/yyyy hh:mm:ss"),
+                            Format(dr("Fum"), "dd/MM/yyyy HH:mm:ss"),
                             Trim(CStr(dr("id_Usuario"))))
 
                 ' COLOREA EL STATUS DE LOS RENGLONES DEL GRID
@@ -329,7 +336,7 @@ L0:
     End Sub
 
     Private Sub CmdSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSalir.Click
-        ' Reset closes any files opened with the VB FileOpen functions before the form closes.
+        ' Reset clears the movement data that the form holds before it closes.
         Reset()
         Me.Close()
     End Sub
@@ -348,13 +355,12 @@ L0:
         Dim cm As SqlClient.SqlCommand
         Dim dr As SqlClient.SqlDataReader
 
-        iRow = Grid.CurrentRow.Index
-
         If Grid.Rows.Count < 1 Then
 
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", vbInformation, "Celda Invalida")
             Exit Sub
         End If
+        iRow = Grid.CurrentRow.Index
         Dim sMovimiento As String = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColMovimiento").Value.ToString()
         Dim iMovimiento As String = CStr(Grid.Rows(iRow).Cells("ColTipoMovimiento").Value)
 
