@@ -26,6 +26,7 @@ Partial Class MdiPrincipal
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuTraspasos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuTraspasosTodoTipoSuc = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuTraspasosSucursal = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
@@ -85,7 +86,7 @@ Partial Class MdiPrincipal
         '
         'MnuTraspasos
         '
-        Me.MnuTraspasos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuTraspasosTodoTipoSuc})
+        Me.MnuTraspasos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuTraspasosTodoTipoSuc, Me.MnuTraspasosSucursal})
         Me.MnuTraspasos.Name = "MnuTraspasos"
         Me.MnuTraspasos.Text = "&Traspasos"
         '
@@ -93,6 +94,11 @@ Partial Class MdiPrincipal
         '
         Me.MnuTraspasosTodoTipoSuc.Name = "MnuTraspasosTodoTipoSuc"
         Me.MnuTraspasosTodoTipoSuc.Text = "Traspasos entre Sucursales (todos los tipos)"
+        '
+        'MnuTraspasosSucursal
+        '
+        Me.MnuTraspasosSucursal.Name = "MnuTraspasosSucursal"
+        Me.MnuTraspasosSucursal.Text = "Solicitudes, Envíos y Recepciones (CFDI Traslado)"
         'MnuSeguimientoPedidos
         '
         Me.MnuSeguimientoPedidos.Name = "MnuSeguimientoPedidos"
@@ -242,6 +248,7 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuTraspasos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuTraspasosTodoTipoSuc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuTraspasosSucursal As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSeguimientoPedidos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem

@@ -35,6 +35,10 @@ Public Class MdiPrincipal
         Abrir(FrmTraspasosTodoTipoSuc)
     End Sub
 
+    Private Sub MnuTraspasosSucursal_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosSucursal.Click
+        Abrir(FrmTraspasos)
+    End Sub
+
     Private Sub MnuMovtosDiariosAlmacen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuMovtosDiariosAlmacen.Click
         Abrir(frmMovtosDiariosAlmacen)
     End Sub
