@@ -156,9 +156,9 @@ Public Class FrmTrasladoCartaPorte
         Return Tabla
     End Function
 
-    ''' <summary>The first control of Contenedor with a key and no value, Nothing when all have one.</summary>
+    ''' <summary>The first control of Contenedor (in tab order) with a key and no value, Nothing when all have one.</summary>
     Private Function Vacio(ByVal Contenedor As Control) As Control
-        For Each Ctl As Control In Contenedor.Controls
+        For Each Ctl As Control In Contenedor.Controls.Cast(Of Control).OrderBy(Function(c) c.TabIndex)
             If Ctl.Tag IsNot Nothing AndAlso Ctl IsNot cboParteTransporte AndAlso Trim(Ctl.Text) = "" Then Return Ctl
         Next
         Return Nothing
@@ -195,7 +195,7 @@ Public Class FrmTrasladoCartaPorte
             MsgBox(Msg, vbExclamation, "Carta Porte")
             Return
         End If
-        If CFDI_INSERTAR_TRASLADO(lblid_cliente.Text, lblMovimiento.Text, 1, lblTipoCartaPorte.Text) Then
+        If FrmTraspasos.CFDI_INSERTAR_TRASLADO(lblid_cliente.Text, lblMovimiento.Text, 1, lblTipoCartaPorte.Text) Then
             Movimiento = True
             Me.Close()
         End If

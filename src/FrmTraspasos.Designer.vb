@@ -708,7 +708,7 @@ Partial Class FrmTraspasos
         'ColEstatus
         '
         Me.ColEstatus.HeaderText = "Estatus"
-        Me.ColEstatus.Name = "ColEstatus"
+        Me.ColEstatus.Name = "Colestatus"
         Me.ColEstatus.ReadOnly = True
         Me.ColEstatus.Width = 90
         '
