@@ -29,7 +29,7 @@ Public Module Conexiones
     ''' Sets the globals of the user that logged in.
     ''' </summary>
     Public Sub CargaDatosUsuario(ByVal sUsuario As String)
-        Dim Cmd As New SqlCommand("Select Id, Usuario, Grupo, Perfil, TipoPerfil From Gob_Usuarios Where Usuario = @Usuario", Glb_cnnServer)
+        Dim Cmd As New SqlCommand("Select Id, Usuario, Grupo, Perfil, TipoPerfil, Id_Sucursal From Gob_Usuarios Where Usuario = @Usuario", Glb_cnnServer)
         Cmd.Parameters.AddWithValue("@Usuario", sUsuario)
         Using Dr As SqlDataReader = Cmd.ExecuteReader()
             Dr.Read()
@@ -38,6 +38,7 @@ Public Module Conexiones
             Glb_GrupoUsuario = Dr("Grupo")
             Glb_PerfilUsuario = Dr("Perfil").ToString.Trim
             Glb_TipoPerfil = Dr("TipoPerfil").ToString.Trim
+            Glb_Id_Sucursal = Dr("Id_Sucursal").ToString.Trim
         End Using
     End Sub
 

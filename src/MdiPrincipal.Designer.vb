@@ -32,6 +32,8 @@ Partial Class MdiPrincipal
         Me.MnuReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionEntrega = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuEntregas = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuSalidas = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRenta = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRentaAbrir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRentaGuardar = New System.Windows.Forms.ToolStripMenuItem()
@@ -101,7 +103,7 @@ Partial Class MdiPrincipal
         '
         'MnuReparto
         '
-        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuConfiguracionReparto, Me.MnuConfiguracionEntrega, Me.MnuVehiculoRenta})
+        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuConfiguracionReparto, Me.MnuConfiguracionEntrega, Me.MnuVehiculoRenta, Me.MnuEntregas, Me.MnuSalidas})
         Me.MnuReparto.Name = "MnuReparto"
         Me.MnuReparto.Text = "&Reparto"
         '
@@ -114,6 +116,16 @@ Partial Class MdiPrincipal
         '
         Me.MnuConfiguracionEntrega.Name = "MnuConfiguracionEntrega"
         Me.MnuConfiguracionEntrega.Text = "Configuración de una entrega..."
+        '
+        'MnuEntregas
+        '
+        Me.MnuEntregas.Name = "MnuEntregas"
+        Me.MnuEntregas.Text = "Planeación de entregas"
+        '
+        'MnuSalidas
+        '
+        Me.MnuSalidas.Name = "MnuSalidas"
+        Me.MnuSalidas.Text = "Salidas de reparto"
         '
         'MnuVehiculoRenta
         '
@@ -187,6 +199,8 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionEntrega As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuEntregas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSalidas As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRenta As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRentaAbrir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRentaGuardar As System.Windows.Forms.ToolStripMenuItem

@@ -51,6 +51,14 @@ Public Class MdiPrincipal
         Abrir(New frmConfiguracionOpciones)
     End Sub
 
+    Private Sub MnuEntregas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuEntregas.Click
+        Abrir(New frmEntregasPrincipal)
+    End Sub
+
+    Private Sub MnuSalidas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalidas.Click
+        Abrir(New frmSalidasPrincipal)
+    End Sub
+
     ' The day's deliveries and the vehicles list open these two with their record; until those
     ' screens exist, the record is asked for here. The delivery's configuration is a dialog.
     Private Sub MnuConfiguracionEntrega_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuConfiguracionEntrega.Click
