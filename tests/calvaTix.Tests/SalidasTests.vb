@@ -44,7 +44,7 @@ Public Class SalidasTests
     End Function
 
     Private Shared Sub Ejecuta(ByVal Sql As String)
-        New SqlCommand(Sql, Glb_cnnServer).ExecuteNonQuery()
+        Call New SqlCommand(Sql, Glb_cnnServer).ExecuteNonQuery()
     End Sub
 
     Private Shared Sub Selecciona(ByVal Grid As DataGridView, ByVal Columna As String, ByVal Texto As String)
