@@ -273,6 +273,45 @@ Public Class SalidasTests
     End Sub
 
     <Fact>
+    Public Sub UnaSalidaQueRegresoSeReabreUnaVez()
+        ReiniciaSalida()
+        Ejecuta("Update regrep.salidas Set ocurresalida = true, ocurreretorno = true Where idsalida = 'SAL-000001'")
+        Dim Mdi = Principal()
+        Dim P As New Pantalla()
+        P.Correr(Sub()
+                     Mdi.MnuSalidas.PerformClick()
+                     Dim F = Mdi.MdiChildren.OfType(Of frmSalidasPrincipal)().Single()
+                     Selecciona(F.TabIndice.Controls.OfType(Of frmSalidasIndice)().Single().dgvSalidas, "idsalida", "SAL-000001")
+                     F.btnReabrirSalida.PerformClick()
+                     Selecciona(F.TabIndice.Controls.OfType(Of frmSalidasIndice)().Single().dgvSalidas, "idsalida", "SAL-000001")
+                     F.btnReabrirSalida.PerformClick()
+                 End Sub)
+        Assert.Equal({"Se reabrió la salida SAL-000001.", "La salida SAL-000001 no ha regresado."}, P.Mensajes)
+        Assert.False(CBool(Valor("Select ocurreretorno From regrep.salidas Where idsalida = 'SAL-000001'")))
+        ReiniciaSalida()
+        Mdi.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ElMapaDeUnaSalidaMuestraSusFacturasEnOrden()
+        Ejecuta("Delete From dbo.gob_usuariospermisos Where id_usuario = 'ROOT' And tipopermiso = 'REPARTO_CERRAR_SALIDA'")
+        Dim Mdi = Principal()
+        Dim Puntos As New List(Of String)
+        Dim P As New Pantalla(Paso(Sub(f)
+                                       Puntos.AddRange(CType(f, frmMapa).lstPuntos.Items.Cast(Of String)())
+                                       f.Close()
+                                   End Sub))
+        Try
+            P.Correr(Sub() DetalleDe(Detalle(Mdi, "SAL-000001")).btnVerMapa.PerformClick())
+            Assert.Equal({"1. FAC-1001 CONSTRUCTORA REGIOMONTANA SA DE CV (25.6866, -100.3161)",
+                          "2. FAC-1002 TRANSPORTES DEL BAJIO SA DE CV (25.7250, -100.2000)"}, Puntos)
+        Finally
+            Ejecuta("Insert Into dbo.gob_usuariospermisos (id_usuario, tipopermiso) Values ('ROOT', 'REPARTO_CERRAR_SALIDA')")
+            Mdi.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnUsuarioSinEditarSalidasNoCreaNiModificaSalidas()
         Ejecuta("Delete From dbo.gob_usuariospermisos Where id_usuario = 'ROOT' And tipopermiso = 'EDITAR_SALIDAS'")
         Dim Mdi = Principal()
