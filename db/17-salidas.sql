@@ -441,11 +441,11 @@ $$;
 -- today's exit SAL-000001 of Monterrey with the two invoices of request SOL-000001 (one late).
 INSERT INTO dbo.nom_empleados (id_empleado, nombre, id_sucursal, estatus, estatusope) VALUES
     (1701, 'PEDRO RAMIREZ SOTO', 'MTY', 'ACTIVO', 'ACTIVO'),
-    (1702, 'LUIS TORRES VEGA', 'MTY', 'ACTIVO', 'ACTIVO');
+    (1702, 'RAUL CANTU MORA', 'MTY', 'ACTIVO', 'ACTIVO');
 
 INSERT INTO regrep.entregasvendedor (movimiento, id_sucursal, fecha, folio, idvendedor, vendedor, id_cliente, domicilioentrega) VALUES
-    ('MOV-2001', 'MTY', CURRENT_DATE, 'F-2001', 'V01', 'ANA LOPEZ', '000001', 'AV. CONSTITUCION 1500'),
-    ('MOV-2002', 'MTY', CURRENT_DATE, 'F-2002', 'V01', 'ANA LOPEZ', '000002', 'CARRETERA 57 KM 10'),
+    ('MOV-2001', 'MTY', CURRENT_DATE, 'F-2001', 'V01', 'ANA MARTINEZ SOTO', '000001', 'AV. CONSTITUCION 1500'),
+    ('MOV-2002', 'MTY', CURRENT_DATE, 'F-2002', 'V01', 'ANA MARTINEZ SOTO', '000002', 'CARRETERA 57 KM 10'),
     ('MOV-2003', 'GDL', CURRENT_DATE, 'F-2003', 'V02', 'JOSE DIAZ', '000002', 'CARRETERA 57 KM 10');
 
 INSERT INTO dbo.pedidos (pedido, id_empresa, id_sucursal, tipo, estatus, fecha, solicita, id_solicita, concepto_gasto) VALUES
@@ -455,7 +455,7 @@ INSERT INTO dbo.pedidos (pedido, id_empresa, id_sucursal, tipo, estatus, fecha, 
 INSERT INTO regrep.salidas (idsalida, id_empresa, sucursal, id_empleado, idsolicitud, fechasalida, horasalida, usuario)
 VALUES (regrep.salidanuevoid(), 'EAGLE', 'MTY', '1701', 'SOL-000001', CURRENT_DATE, '08:00', 'ROOT');
 INSERT INTO regrep.salidasfacturas (idsalida, factura, folio, id_cliente, vendedor, latitud, longitud, retraso, usuario) VALUES
-    ('SAL-000001', 'FAC-1001', 'FAC-1001', '000001', 'ANA LOPEZ', 25.686600, -100.316100, false, 'ROOT'),
+    ('SAL-000001', 'FAC-1001', 'FAC-1001', '000001', 'ANA MARTINEZ SOTO', 25.686600, -100.316100, false, 'ROOT'),
     ('SAL-000001', 'FAC-1002', 'FAC-1002', '000002', 'JOSE DIAZ', 25.725000, -100.200000, true, 'ROOT');
 
 -- The branch a user works at (NetVariables.Glb_Id_Sucursal, set at login).

@@ -30,6 +30,8 @@ Partial Class MdiPrincipal
         Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInvFisicos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuOrdenesReparto = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuPeriodosEntrega = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionEntrega = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuEntregas = New System.Windows.Forms.ToolStripMenuItem()
@@ -40,6 +42,10 @@ Partial Class MdiPrincipal
         Me.MnuVehiculoRentaActivar = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRentaDesactivar = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRentaCerrar = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuMovtosDiariosAlmacen = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuKardexPorArticulo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuKardexPedimentoArticulo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuOperPorEstructura = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -66,7 +72,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder, Me.MnuMovtosDiariosAlmacen, Me.MnuKardexPorArticulo, Me.MnuKardexPedimentoArticulo, Me.MnuOperPorEstructura})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -103,9 +109,19 @@ Partial Class MdiPrincipal
         '
         'MnuReparto
         '
-        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuConfiguracionReparto, Me.MnuConfiguracionEntrega, Me.MnuVehiculoRenta, Me.MnuEntregas, Me.MnuSalidas})
+        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuOrdenesReparto, Me.MnuPeriodosEntrega, Me.MnuConfiguracionReparto, Me.MnuConfiguracionEntrega, Me.MnuVehiculoRenta, Me.MnuEntregas, Me.MnuSalidas})
         Me.MnuReparto.Name = "MnuReparto"
         Me.MnuReparto.Text = "&Reparto"
+        '
+        'MnuOrdenesReparto
+        '
+        Me.MnuOrdenesReparto.Name = "MnuOrdenesReparto"
+        Me.MnuOrdenesReparto.Text = "Ordenes de Reparto"
+        '
+        'MnuPeriodosEntrega
+        '
+        Me.MnuPeriodosEntrega.Name = "MnuPeriodosEntrega"
+        Me.MnuPeriodosEntrega.Text = "Reporte de Periodos de Entrega"
         '
         'MnuConfiguracionReparto
         '
@@ -158,6 +174,26 @@ Partial Class MdiPrincipal
         Me.MnuVehiculoRentaCerrar.Name = "MnuVehiculoRentaCerrar"
         Me.MnuVehiculoRentaCerrar.Text = "Cerrar"
         '
+        'MnuMovtosDiariosAlmacen
+        '
+        Me.MnuMovtosDiariosAlmacen.Name = "MnuMovtosDiariosAlmacen"
+        Me.MnuMovtosDiariosAlmacen.Text = "Movimientos Diarios de Almacen"
+        '
+        'MnuKardexPorArticulo
+        '
+        Me.MnuKardexPorArticulo.Name = "MnuKardexPorArticulo"
+        Me.MnuKardexPorArticulo.Text = "Kardex por Articulo"
+        '
+        'MnuKardexPedimentoArticulo
+        '
+        Me.MnuKardexPedimentoArticulo.Name = "MnuKardexPedimentoArticulo"
+        Me.MnuKardexPedimentoArticulo.Text = "Kardex por Pedimento"
+        '
+        'MnuOperPorEstructura
+        '
+        Me.MnuOperPorEstructura.Name = "MnuOperPorEstructura"
+        Me.MnuOperPorEstructura.Text = "Operaciones por Estructura"
+        '
         'LblEmpresa
         '
         Me.LblEmpresa.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
@@ -197,6 +233,8 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInvFisicos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuOrdenesReparto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPeriodosEntrega As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionEntrega As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuEntregas As System.Windows.Forms.ToolStripMenuItem
@@ -207,6 +245,10 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuVehiculoRentaActivar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRentaDesactivar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRentaCerrar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuMovtosDiariosAlmacen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuKardexPorArticulo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuKardexPedimentoArticulo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuOperPorEstructura As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class
