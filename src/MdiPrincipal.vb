@@ -75,8 +75,8 @@ Public Class MdiPrincipal
         Abrir(New frmSalidasPrincipal)
     End Sub
 
-    ' The day's deliveries and the vehicles list open these two with their record; until those
-    ' screens exist, the record is asked for here. The delivery's configuration is a dialog.
+    ' These two ask for their record here: the day's deliveries (Planeación de entregas) open only
+    ' today's request, and there is no vehicles list yet. The delivery's configuration is a dialog.
     Private Sub MnuConfiguracionEntrega_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuConfiguracionEntrega.Click
         Dim Solicitud As String = InputBox("Solicitud:", "Configuración de una entrega").Trim
         If Solicitud = "" Then Exit Sub

@@ -31,7 +31,7 @@ Public Class RepartoConfiguracionTests
     End Function
 
     ''' <summary>Logs in as ROOT and shows the main window.</summary>
-    Private Shared Function Principal() As MdiPrincipal
+    Friend Shared Function Principal() As MdiPrincipal
         Dim P As New Pantalla(Paso(Sub(f)
                                        Pantalla.Control(Of TextBox)(f, "txtUsuario").Text = "ROOT"
                                        Pantalla.Control(Of TextBox)(f, "txtPassword").Text = "A"
@@ -55,18 +55,18 @@ Public Class RepartoConfiguracionTests
         Return Padre.Controls.Cast(Of Control)().SelectMany(Function(c) If(TypeOf c Is T, {CType(c, T)}, {}).Concat(Todos(Of T)(c)))
     End Function
 
-    Private Shared Function Valor(ByVal Sql As String) As Object
+    Friend Shared Function Valor(ByVal Sql As String) As Object
         Return New SqlCommand(Sql, Glb_cnnServer).ExecuteScalar()
     End Function
 
-    Private Shared Sub Selecciona(ByVal Grid As DataGridView, ByVal Columna As String, ByVal Texto As String)
+    Friend Shared Sub Selecciona(ByVal Grid As DataGridView, ByVal Columna As String, ByVal Texto As String)
         Dim Renglon = Grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(Columna).Value) = Texto)
         Grid.ClearSelection()
         Grid.CurrentCell = Renglon.Cells(Columna)
         Renglon.Selected = True
     End Sub
 
-    Private Shared Function Nombres(ByVal Grid As DataGridView, ByVal Columna As String) As List(Of String)
+    Friend Shared Function Nombres(ByVal Grid As DataGridView, ByVal Columna As String) As List(Of String)
         Return Grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(Columna).Value)).ToList()
     End Function
 

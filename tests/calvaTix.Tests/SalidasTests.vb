@@ -1,4 +1,6 @@
 Imports System.Data.SqlClient
+' Principal (log in as ROOT and show the main window), Selecciona and Nombres.
+Imports calvaTix.Tests.RepartoConfiguracionTests
 
 ''' <summary>
 ''' Delivery planning (Reparto > Planeación de entregas) and the exits of the day (Reparto > Salidas
@@ -26,37 +28,9 @@ Public Class SalidasTests
                End Sub
     End Function
 
-    ''' <summary>Logs in as ROOT and shows the main window.</summary>
-    Private Shared Function Principal() As MdiPrincipal
-        Dim P As New Pantalla(Paso(Sub(f)
-                                       Pantalla.Control(Of TextBox)(f, "txtUsuario").Text = "ROOT"
-                                       Pantalla.Control(Of TextBox)(f, "txtPassword").Text = "A"
-                                       Pantalla.Control(Of Button)(f, "btnVerificar").PerformClick()
-                                   End Sub))
-        P.Correr(Sub() Assert.True(Global.calvaTix.My.MyApplication.Acceder()))
-        Dim Mdi As New MdiPrincipal
-        Mdi.Show()
-        Return Mdi
-    End Function
-
-    Private Shared Function Valor(ByVal Sql As String) As Object
-        Return New SqlCommand(Sql, Glb_cnnServer).ExecuteScalar()
-    End Function
-
     Private Shared Sub Ejecuta(ByVal Sql As String)
         Call New SqlCommand(Sql, Glb_cnnServer).ExecuteNonQuery()
     End Sub
-
-    Private Shared Sub Selecciona(ByVal Grid As DataGridView, ByVal Columna As String, ByVal Texto As String)
-        Dim Renglon = Grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(Columna).Value) = Texto)
-        Grid.ClearSelection()
-        Grid.CurrentCell = Renglon.Cells(Columna)
-        Renglon.Selected = True
-    End Sub
-
-    Private Shared Function Columna(ByVal Grid As DataGridView, ByVal Nombre As String) As List(Of String)
-        Return Grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(Nombre).Value)).ToList()
-    End Function
 
     ''' <summary>The seed exit SAL-000001 as db/17-salidas.sql leaves it.</summary>
     Private Shared Sub ReiniciaSalida()
@@ -98,7 +72,7 @@ Public Class SalidasTests
         Dim Manana = Date.Today.AddDays(1).ToString("dd/MM/yyyy")
         Assert.Equal({"El dato del campo HORA DE SALIDA no es una hora válida (HH:mm).",
                       "Se creó la solicitud SOL-000002 para el " & Manana & " a las 07:30."}, P.Mensajes)
-        Assert.Equal("MTY 07:30 ROOT", CStr(Valor("Select id_sucursal || ' ' || horasalida || ' ' || usuario From regrep.solicitudes Where fecha = CURRENT_DATE + 1")))
+        Assert.Equal("MTY 07:30 ROOT", CStr(RepartoConfiguracionTests.Valor("Select id_sucursal || ' ' || horasalida || ' ' || usuario From regrep.solicitudes Where fecha = CURRENT_DATE + 1")))
         ' A second request for the same day and branch is refused.
         Dim Otra As New Pantalla(Paso(Sub(f)
                                           CType(f, frmEntregasNueva).dtFechaSalida.Value = Date.Today.AddDays(1)
@@ -124,7 +98,7 @@ Public Class SalidasTests
                      Mdi.MnuEntregas.PerformClick()
                      Dim F = Mdi.MdiChildren.OfType(Of frmEntregasPrincipal)().Single()
                      Dim Dia = F.TabEntregas.Controls.OfType(Of frmEntregasDia)().Single()
-                     Assert.Equal({"FAC-1001", "FAC-1002"}, Columna(Dia.dgvEntregas, "DgvEntregaFactura"))
+                     Assert.Equal({"FAC-1001", "FAC-1002"}, Nombres(Dia.dgvEntregas, "DgvEntregaFactura"))
                      Assert.Equal("TRANSPORTES DEL BAJIO SA DE CV", CStr(Dia.dgvEntregas.Rows(1).Cells("DgvEntregaCliente").Value))
                      Selecciona(Dia.dgvEntregas, "DgvEntregaFactura", "FAC-1002")
                      F.btnNecesidadesEspeciales.PerformClick()
@@ -132,7 +106,7 @@ Public Class SalidasTests
                      F.btnCalcularRutas.PerformClick()
                  End Sub)
         Assert.Equal({"Se guardó la configuración de la entrega 2.", "La solicitud SOL-000001 se envió al cálculo de rutas."}, P.Mensajes)
-        Assert.Equal("ENVIADA", CStr(Valor("Select estatus From regrep.solicitudes Where idsolicitud = 'SOL-000001'")))
+        Assert.Equal("ENVIADA", CStr(RepartoConfiguracionTests.Valor("Select estatus From regrep.solicitudes Where idsolicitud = 'SOL-000001'")))
         Ejecuta("Update regrep.solicitudes Set estatus = 'CAPTURA' Where idsolicitud = 'SOL-000001'")
         Ejecuta("Update regrep.solicitudesentregas Set service = 20 Where idsolicitud = 'SOL-000001' And entrega = 2")
         Mdi.Close()
@@ -147,7 +121,7 @@ Public Class SalidasTests
                      Dim F = Mdi.MdiChildren.OfType(Of frmEntregasPrincipal)().Single()
                      F.TabControl.SelectedTab = F.TabEntregasVendedor
                      Dim Vendedor = F.TabEntregasVendedor.Controls.OfType(Of frmEntregasVendedor)().Single()
-                     Assert.Equal({"F-2001", "F-2002"}, Columna(Vendedor.dgvEntregaVendedor, "DgvVendedorFolio"))
+                     Assert.Equal({"F-2001", "F-2002"}, Nombres(Vendedor.dgvEntregaVendedor, "DgvVendedorFolio"))
                      F.btnCrearSalida.PerformClick()
                      For Each Renglon As DataGridViewRow In Vendedor.dgvEntregaVendedor.Rows
                          Renglon.Cells("DgvVendedorRecoge").Value = True
@@ -155,9 +129,9 @@ Public Class SalidasTests
                      Selecciona(Vendedor.dgvEntregaVendedor, "DgvVendedorFolio", "F-2001")
                      F.btnCrearSalida.PerformClick()
                  End Sub)
-        Dim Salida = CStr(Valor("Select idsalida From regrep.entregasvendedor Where movimiento = 'MOV-2001'"))
+        Dim Salida = CStr(RepartoConfiguracionTests.Valor("Select idsalida From regrep.entregasvendedor Where movimiento = 'MOV-2001'"))
         Assert.Equal({"No se ha seleccionado ningún movimiento", "Se creó la salida " & Salida & "."}, P.Mensajes)
-        Assert.Equal("MTY V01 2", CStr(Valor("Select s.sucursal || ' ' || s.vendedor || ' ' || count(*) From regrep.salidas s Join regrep.salidasfacturas f On f.idsalida = s.idsalida Where s.idsalida = '" & Salida & "' Group By s.sucursal, s.vendedor")))
+        Assert.Equal("MTY V01 2", CStr(RepartoConfiguracionTests.Valor("Select s.sucursal || ' ' || s.vendedor || ' ' || count(*) From regrep.salidas s Join regrep.salidasfacturas f On f.idsalida = s.idsalida Where s.idsalida = '" & Salida & "' Group By s.sucursal, s.vendedor")))
         Ejecuta("Update regrep.entregasvendedor Set idsalida = Null Where idsalida = '" & Salida & "'")
         Ejecuta("Delete From regrep.salidasfacturas Where idsalida = '" & Salida & "'")
         Ejecuta("Delete From regrep.salidas Where idsalida = '" & Salida & "'")
@@ -183,14 +157,14 @@ Public Class SalidasTests
                          Next
                          Nueva.cbOperador.SelectedValue = "1702"
                          Nueva.btnGuardar.PerformClick()
-                         Id = CStr(Valor("Select idsalida From regrep.salidas Where id_empleado = '1702'"))
+                         Id = CStr(RepartoConfiguracionTests.Valor("Select idsalida From regrep.salidas Where id_empleado = '1702'"))
 
                          F.TabControl1.SelectedTab = F.TabIndice
                          F.btnRefrescar.PerformClick()
                          Selecciona(F.TabIndice.Controls.OfType(Of frmSalidasIndice)().Single().dgvSalidas, "idsalida", Id)
                          F.btnVerDetalle.PerformClick()
                          Dim D = DetalleDe(F)
-                         Assert.Equal({"FAC-1001", "FAC-1002"}, Columna(D.dgvFacturas, "DgvEntregaFolio"))
+                         Assert.Equal({"FAC-1001", "FAC-1002"}, Nombres(D.dgvFacturas, "DgvEntregaFolio"))
                          D.txtKmAntes.Text = "1500"
                          D.txtHoraInicio.Text = "08:15"
                          F.btnMarcarSalidaOcurre.PerformClick()
@@ -203,7 +177,7 @@ Public Class SalidasTests
             Assert.Equal({"Capture el campo FACTURA.", "Se guardó la salida " & Id & ".", "Se registró la salida " & Id & ".",
                           "¿Desea registrar el retorno de la salida?", "El kilometraje al regresar (1400) no puede ser menor al previo (1500).",
                           "¿Desea registrar el retorno de la salida?", "Se registró el retorno de la salida " & Id & "."}, P.Mensajes)
-            Assert.Equal("1500 1620 08:15 13:40", CStr(Valor("Select trim_scale(kmprevio) || ' ' || trim_scale(kmfinal) || ' ' || horasalida || ' ' || horallegada From regrep.salidas Where idsalida = '" & Id & "' And ocurresalida And ocurreretorno")))
+            Assert.Equal("1500 1620 08:15 13:40", CStr(RepartoConfiguracionTests.Valor("Select trim_scale(kmprevio) || ' ' || trim_scale(kmfinal) || ' ' || horasalida || ' ' || horallegada From regrep.salidas Where idsalida = '" & Id & "' And ocurresalida And ocurreretorno")))
         Finally
             Ejecuta("Insert Into dbo.gob_usuariospermisos (id_usuario, tipopermiso) Values ('ROOT', 'REPARTO_CERRAR_SALIDA')")
             Ejecuta("Delete From regrep.salidasfacturas Where idsalida = '" & Id & "'")
@@ -234,7 +208,7 @@ Public Class SalidasTests
                  End Sub)
         Assert.Equal({"Seleccione un renglón.", "La salida aún no ha salido.", "Capture el campo MOTIVO.",
                       "La factura FAC-1002 se reportó como no entregada."}, P.Mensajes)
-        Assert.Equal("Cliente cerrado", CStr(Valor("Select problema From regrep.salidasfacturas Where idsalida = 'SAL-000001' And factura = 'FAC-1002' And noentregada")))
+        Assert.Equal("Cliente cerrado", CStr(RepartoConfiguracionTests.Valor("Select problema From regrep.salidasfacturas Where idsalida = 'SAL-000001' And factura = 'FAC-1002' And noentregada")))
         ReiniciaSalida()
         Mdi.Close()
     End Sub
@@ -258,11 +232,11 @@ Public Class SalidasTests
                          D.btnAnadirGasto.PerformClick()
                          D.txtIdSolicitud.Text = "GTO-0001"
                          D.btnAnadirGasto.PerformClick()
-                         Assert.Equal({"GTO-0002", "GTO-0001"}, Columna(D.dgvGastosViaje, "DgvGastosSolicitud"))
+                         Assert.Equal({"GTO-0002", "GTO-0001"}, Nombres(D.dgvGastosViaje, "DgvGastosSolicitud"))
                          Assert.Equal("CASETAS MONTERREY-SALTILLO", CStr(D.dgvGastosViaje.Rows(1).Cells("DgvGastosConcepto").Value))
                          Selecciona(D.dgvGastosViaje, "DgvGastosSolicitud", "GTO-0002")
                          D.btnEliminarGasto.PerformClick()
-                         Assert.Equal({"GTO-0001"}, Columna(D.dgvGastosViaje, "DgvGastosSolicitud"))
+                         Assert.Equal({"GTO-0001"}, Nombres(D.dgvGastosViaje, "DgvGastosSolicitud"))
                      End Sub)
             Assert.Equal(1, P.Mensajes.Count)
             Assert.StartsWith("La solicitud de gasto GTO-0009 no existe.", P.Mensajes(0))
@@ -287,7 +261,7 @@ Public Class SalidasTests
                      F.btnReabrirSalida.PerformClick()
                  End Sub)
         Assert.Equal({"Se reabrió la salida SAL-000001.", "La salida SAL-000001 no ha regresado."}, P.Mensajes)
-        Assert.False(CBool(Valor("Select ocurreretorno From regrep.salidas Where idsalida = 'SAL-000001'")))
+        Assert.False(CBool(RepartoConfiguracionTests.Valor("Select ocurreretorno From regrep.salidas Where idsalida = 'SAL-000001'")))
         ReiniciaSalida()
         Mdi.Close()
     End Sub
