@@ -113,6 +113,33 @@ Public Class SalidasTests
     End Sub
 
     <Fact>
+    Public Sub LasRutasDeLaSolicitudSalenEnUnaSalidaSoloUnaVez()
+        Ejecuta("Update regrep.salidas Set idsolicitud = Null Where idsalida = 'SAL-000001'")
+        Dim Mdi = Principal()
+        Dim P As New Pantalla()
+        Try
+            P.Correr(Sub()
+                         Mdi.MnuEntregas.PerformClick()
+                         Dim F = Mdi.MdiChildren.OfType(Of frmEntregasPrincipal)().Single()
+                         F.TabControl.SelectedTab = F.TabRutas
+                         Dim Rutas = F.TabRutas.Controls.OfType(Of frmEntregasResultado)().Single()
+                         Assert.Equal("Solicitud SOL-000001  Estatus CAPTURA", Rutas.lblSolicitud.Text)
+                         Assert.Equal(2, Rutas.dgvResultado.Rows.Count)
+                         F.btnCrearSalida.PerformClick()
+                         F.btnCrearSalida.PerformClick()
+                     End Sub)
+            Dim Salida = CStr(RepartoConfiguracionTests.Valor("Select idsalida From regrep.salidas Where idsolicitud = 'SOL-000001'"))
+            Assert.Equal({"Se creó la salida " & Salida & ".", "La solicitud SOL-000001 ya tiene salida."}, P.Mensajes)
+            Assert.Equal(2, CInt(RepartoConfiguracionTests.Valor("Select Count(*) From regrep.salidasfacturas Where idsalida = '" & Salida & "'")))
+            Ejecuta("Delete From regrep.salidasfacturas Where idsalida = '" & Salida & "'")
+            Ejecuta("Delete From regrep.salidas Where idsalida = '" & Salida & "'")
+        Finally
+            Ejecuta("Update regrep.salidas Set idsolicitud = 'SOL-000001' Where idsalida = 'SAL-000001'")
+            Mdi.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LasRecoleccionesDeUnVendedorSalenEnUnaSalida()
         Dim Mdi = Principal()
         Dim P As New Pantalla(Paso(Sub(f) CType(f, frmEntregasVendedorSalida).btnCrear.PerformClick()))
