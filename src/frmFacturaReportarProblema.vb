@@ -3,8 +3,6 @@
 ''' </summary>
 Public Class frmFacturaReportarProblema
 
-    Private _utils As New RegistroReparto.Utils
-    Private _controller As New RegistroReparto.Salida.SalidaController
     Private _factura As String
     Private _operador As String
 
@@ -16,22 +14,31 @@ Public Class frmFacturaReportarProblema
     End Sub
 
     Private Sub btnGuardar_Click(sender As Object, e As EventArgs) Handles btnGuardar.Click
-        Dim motivo = _utils.ObtenValor(txtMotivo)
+        If Reporta(1, _factura, _operador, txtMotivo, "Reportar problema entrega") Then Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Stores the motive of an invoice (opcion 1: not delivered; 2: delivered late) and says how it
+    ''' went; an empty motive is asked for.
+    ''' </summary>
+    Friend Shared Function Reporta(opcion As Integer, factura As String, operador As String, txtMotivo As TextBox, titulo As String) As Boolean
+        Dim utils As New RegistroReparto.Utils
+        Dim motivo = utils.ObtenValor(txtMotivo)
         If motivo = String.Empty Then
-            _utils.MuestraMensajeAdvertencia(String.Format(RegistroReparto.Reparto.Helpers.Mensajes.ObtenerMensaje("CAMPO_REQUERIDO"), "MOTIVO"), "Error (Reportar problema entrega)")
-            Exit Sub
+            utils.MuestraMensajeAdvertencia(String.Format(RegistroReparto.Reparto.Helpers.Mensajes.ObtenerMensaje("CAMPO_REQUERIDO"), "MOTIVO"), "Error (" & titulo & ")")
+            Return False
         End If
         Dim mensaje As String = String.Empty
         Dim resultado As Boolean
         Try
-            resultado = _controller.FacturaReporta(1, _factura, _operador, motivo, mensaje)
+            resultado = New RegistroReparto.Salida.SalidaController().FacturaReporta(opcion, factura, operador, motivo, mensaje)
         Catch ex As Exception
-            _utils.MuestraMensajeAdvertencia(ex.Message, "Error (Reportar problema entrega)")
-            Exit Sub
+            utils.MuestraMensajeAdvertencia(ex.Message, "Error (" & titulo & ")")
+            Return False
         End Try
-        _utils.MuestraMensaje(mensaje, "Reportar problema entrega", resultado)
-        If resultado Then Me.Close()
-    End Sub
+        utils.MuestraMensaje(mensaje, titulo, resultado)
+        Return resultado
+    End Function
 
     Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click
         Me.Close()

@@ -241,6 +241,28 @@ Public Class SalidasTests
     End Sub
 
     <Fact>
+    Public Sub SoloUnaFacturaEntregadaConRetrasoRecibeSuMotivo()
+        Dim Mdi = Principal()
+        Dim P As New Pantalla(Paso(Sub(f)
+                                       Dim Retardo = CType(f, frmSalidasIndicarMotivoRetardo)
+                                       Retardo.txtMotivo.Text = "Tráfico en carretera"
+                                       Retardo.btnGuardar.PerformClick()
+                                   End Sub))
+        P.Correr(Sub()
+                     Dim F = Detalle(Mdi, "SAL-000001")
+                     Dim D = DetalleDe(F)
+                     Selecciona(D.dgvFacturas, "DgvEntregaFolio", "FAC-1001")
+                     F.btnMotivoRetardo.PerformClick()
+                     Selecciona(D.dgvFacturas, "DgvEntregaFolio", "FAC-1002")
+                     F.btnMotivoRetardo.PerformClick()
+                 End Sub)
+        Assert.Equal({"La factura no se entregó con retraso.", "Se guardó el motivo del retraso de la factura FAC-1002."}, P.Mensajes)
+        Assert.Equal("Tráfico en carretera", CStr(RepartoConfiguracionTests.Valor("Select motivoretraso From regrep.salidasfacturas Where idsalida = 'SAL-000001' And factura = 'FAC-1002'")))
+        Ejecuta("Update regrep.salidasfacturas Set motivoretraso = '' Where idsalida = 'SAL-000001'")
+        Mdi.Close()
+    End Sub
+
+    <Fact>
     Public Sub UnGastoDeViajeSeAgregaYSeQuitaDeLaSalida()
         Ejecuta("Delete From dbo.gob_usuariospermisos Where id_usuario = 'ROOT' And tipopermiso = 'REPARTO_CERRAR_SALIDA'")
         Dim Mdi = Principal()
