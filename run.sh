@@ -11,8 +11,8 @@ MONO_LANG=es_MX.UTF-8
 # CALVATIX_PORT and CALVATIX_DB let several copies run side by side (default 1433 and calvatix).
 PORT=${CALVATIX_PORT:-1433}
 DB=${CALVATIX_DB:-calvatix}
-# CALVATIX_AZURITE_PORT: the port of Azurite's blob service (default 10000), whose data lives in a temp folder.
-AZPORT=${CALVATIX_AZURITE_PORT:-10000}
+# CALVATIX_AZURITE_PORT: the port of Azurite's blob service (default 10000), or CALVATIX_PORT + 1000 when that is set, whose data lives in a temp folder.
+AZPORT=${CALVATIX_AZURITE_PORT:-$(( PORT == 1433 ? 10000 : PORT + 1000 ))}
 AZDIR=""
 export CALVATIX_PG="Host=127.0.0.1;Port=5432;Database=$DB;Username=calvatix;Password=calvatix"
 PIDS=()
