@@ -47,6 +47,10 @@ Public Class MdiPrincipal
         Abrir(frmOperPorEstructura)
     End Sub
 
+    Private Sub MnuGasolinas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuGasolinas.Click
+        Abrir(FrmGasolinas)
+    End Sub
+
     Private Sub MnuSeguimientoPedidos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSeguimientoPedidos.Click
         Abrir(FrmSeguimiento_Pedidos)
     End Sub
