@@ -708,7 +708,8 @@ Partial Class FrmTraspasos
         'ColEstatus
         '
         Me.ColEstatus.HeaderText = "Estatus"
-        Me.ColEstatus.Name = "ColEstatus"
+        ' Mono finds a grid column by name matching case, and FormateaGrid asks for "Colestatus".
+        Me.ColEstatus.Name = "Colestatus"
         Me.ColEstatus.ReadOnly = True
         Me.ColEstatus.Width = 90
         '

@@ -66,8 +66,8 @@ Partial Public Class FrmTraspasosTodoTipoSuc
                 MsgBox("El Movimiento Seleccionado : " & Trim(MovimientoInv) & " No Presenta un Estatus de PENDIENTE, no es Posible ACEPTARLO", MsgBoxStyle.Critical, "Estatus Incorrecto")
                 Exit Sub
             Else
+                FrmTraspasosDet.Dispose()
                 With FrmTraspasosDet
-                    .Dispose()
                     .cmdRegresar.Visible = False
                     .txtTipo.Text = sTipoMovto
                     .txtMovimiento.Text = MovimientoInv
@@ -160,8 +160,8 @@ Partial Public Class FrmTraspasosTodoTipoSuc
             Else
                 'llamo a la funcion que ejecuta el stores para generar la transaccion de Recepcion sucursal
                 If ALM_SP_Recibir_TRAENV(NetVariables.Glb_Id_Empresa, Trim(sOrigen), Trim(MovimientoInv)) = True Then
+                    FrmTraspasosDet.Dispose()
                     With FrmTraspasosDet
-                        .Dispose()
                         .cmdRegresar.Visible = True
                         .CmdAceptar.Visible = False
                         .CmdCancela.Visible = False
@@ -335,8 +335,8 @@ Partial Public Class FrmTraspasosTodoTipoSuc
             'CHECAR EL VALOR DEL ESTATUS DE MOVIMIENTO
             EstatusMovimientoInv = DameValorMovtoAlmacen(NetVariables.Glb_Id_Empresa, sOrigen, MovimientoInv, "Estatus")
 
+            FrmTraspasosDet.Dispose()
             With FrmTraspasosDet
-                .Dispose()
                 'Si es un SOLTRA mostrar la ventana unicamente en modo lectura
                 If sTipoMovto = "SOLTRA" Then
                     ' SOLTRA rows always open read-only here, whatever their status.
@@ -385,8 +385,8 @@ Partial Public Class FrmTraspasosTodoTipoSuc
 
             sTipoMov = GridRecibidos.Rows(iFila).Cells("ColES").Value.ToString()
 
+            FrmTraspasosDet.Dispose()
             With FrmTraspasosDet
-                .Dispose()
                 If sTipoMov = "TRAENV" Then
                     MovimientoInv = GridRecibidos.Rows(iFila).Cells("ColRMovimiento").Value.ToString()
                     sOrigen = GridRecibidos.Rows(iFila).Cells("ColRSucursalori").Value.ToString()

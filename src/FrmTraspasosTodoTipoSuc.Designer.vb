@@ -59,6 +59,7 @@ Partial Class FrmTraspasosTodoTipoSuc
     Friend WithEvents colTraEnv As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents ColTraRec As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents ColFecha As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ColEntradaSalida As System.Windows.Forms.DataGridViewTextBoxColumn
     'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
     'Se puede modificar usando el Diseñador de Windows Forms.  
     'No lo modifique con el editor de código.
@@ -151,6 +152,7 @@ Partial Class FrmTraspasosTodoTipoSuc
         Me.ColEImporte = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ColEFum = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ColEId_Usuario = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.ColEntradaSalida = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ColRSucursalOri = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ColRMovimiento = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ColRTipoMovimiento = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -229,7 +231,7 @@ Partial Class FrmTraspasosTodoTipoSuc
         '
         'GridEnviados
         '
-        Me.GridEnviados.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColESucursalOri, Me.ColEMovimiento, Me.ColETipoMovimiento, Me.ColEFolioAlmacen, Me.ColESucursalDes, Me.colEMovimiento1, Me.ColETipoMovimiento1, Me.ColEFolio1Almacen, Me.ColEEstatus, Me.ColEPoliza, Me.ColEFecha, Me.ColEConcepto, Me.ColERenglones, Me.ColECantidadArt, Me.ColESubtotal, Me.ColEImpIva, Me.ColEImporte, Me.ColEFum, Me.ColEId_Usuario})
+        Me.GridEnviados.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColESucursalOri, Me.ColEMovimiento, Me.ColETipoMovimiento, Me.ColEFolioAlmacen, Me.ColESucursalDes, Me.colEMovimiento1, Me.ColETipoMovimiento1, Me.ColEFolio1Almacen, Me.ColEEstatus, Me.ColEPoliza, Me.ColEFecha, Me.ColEConcepto, Me.ColERenglones, Me.ColECantidadArt, Me.ColESubtotal, Me.ColEImpIva, Me.ColEImporte, Me.ColEFum, Me.ColEId_Usuario, Me.ColEntradaSalida})
         Me.GridEnviados.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridEnviados.Name = "GridEnviados"
         Me.GridEnviados.AllowUserToAddRows = False
@@ -650,7 +652,8 @@ Partial Class FrmTraspasosTodoTipoSuc
         'ColEstatus
         '
         Me.ColEstatus.HeaderText = "Estatus"
-        Me.ColEstatus.Name = "ColEstatus"
+        ' Mono finds a grid column by name matching case, and FormateaGrid asks for "Colestatus".
+        Me.ColEstatus.Name = "Colestatus"
         Me.ColEstatus.ReadOnly = True
         Me.ColEstatus.Width = 90
         '
@@ -877,6 +880,15 @@ Partial Class FrmTraspasosTodoTipoSuc
         Me.ColEId_Usuario.Name = "ColEId_Usuario"
         Me.ColEId_Usuario.ReadOnly = True
         Me.ColEId_Usuario.Width = 80
+        '
+        'ColEntradaSalida
+        '
+        ' RellenaGrid adds Entrada_Salida as a 20th value to each row, which Mono refuses without a
+        ' column for it.
+        Me.ColEntradaSalida.HeaderText = "E/S"
+        Me.ColEntradaSalida.Name = "ColEntradaSalida"
+        Me.ColEntradaSalida.ReadOnly = True
+        Me.ColEntradaSalida.Width = 40
         '
         'ColRSucursalOri
         '

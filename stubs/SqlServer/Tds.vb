@@ -438,7 +438,8 @@ Friend Class TdsWriter
                 Dim dv = Convert.ToDecimal(v)
                 Dim bits = Decimal.GetBits(dv)
                 Dim ownScale = (bits(3) >> 16) And &HFF
-                Dim mag = New BigInteger(CUInt(bits(0))) + (New BigInteger(CUInt(bits(1))) << 32) + (New BigInteger(CUInt(bits(2))) << 64)
+                ' The three words of the mantissa are unsigned (CUInt of a word with its top bit set would throw).
+                Dim mag = New BigInteger(CLng(bits(0)) And &HFFFFFFFFL) + (New BigInteger(CLng(bits(1)) And &HFFFFFFFFL) << 32) + (New BigInteger(CLng(bits(2)) And &HFFFFFFFFL) << 64)
                 If ti.Scale >= ownScale Then
                     mag *= BigInteger.Pow(10, ti.Scale - ownScale)
                 Else
