@@ -145,7 +145,8 @@ Public Class TraspasosTests
         Assert.Equal("ACEPTADO", Estatus(Movimiento))
         P.Correr(Sub() Clic(F, "btnEnviar"))
         Dim R As DataGridViewRow = Fila(F, "btnTabTraEnv", F.GridEnviados, "ColEMovimiento", Movimiento)
-        Assert.Equal("ENVIADO", R.Cells("ColEEstatus").Value)
+        ' The sent tab shows the posted TRAENV's status (its colours are those of CAPTURA, ACTUALIZAD, CANCELADO).
+        Assert.Equal("ACTUALIZAD", R.Cells("ColEEstatus").Value)
         Assert.Equal("TRAENV", R.Cells("ColETipoMovimiento1").Value)
         Assert.Equal("ACTUALIZAD", Estatus(R.Cells("colEMovimiento1").Value.ToString))
         Assert.Equal(Antes - 4, Existencia("01", "100001"))
