@@ -123,11 +123,11 @@ Public Module Conexiones
     ' ---------------------------------------------------------------------------------------
 
     ''' <summary>
-    ''' Fills a combo with the companies (value and text: Id_Empresa). bTodas puts a first
-    ''' "TODAS" entry of value 0.
+    ''' Fills a combo with the companies (value: Gob_Empresas.Id, the key that the workshop tables
+    ''' keep; text: Id_Empresa). bTodas puts a first "TODAS" entry of value 0.
     ''' </summary>
     Public Sub pubRellenarCboEmpresas(ByVal Cbo As ComboBox, ByVal bTodas As Boolean)
-        Dim Cmd As New SqlCommand("Select Id_Empresa As Valor, Id_Empresa As Texto From Gob_Empresas Order By Id", Glb_cnnServer)
+        Dim Cmd As New SqlCommand("Select Id As Valor, Id_Empresa As Texto From Gob_Empresas Order By Id", Glb_cnnServer)
         LlenaCombo(Cbo, Cmd, If(bTodas, "TODAS", ""))
     End Sub
 
