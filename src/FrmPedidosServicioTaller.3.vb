@@ -29,10 +29,9 @@ Partial Public Class FrmPedidosServicioTaller
             CantidadPedida = Row.Cells("ColCantidad").Value()
             CantidadDevuelta = Row.Cells("ColDevuelta").Value()
             CantidadPendiente = Row.Cells("ColPendiente").Value()
-            ' Together with the next check, a row passes only when Pendiente is 0 and Pedida
-            ' equals Recibida minus Devuelta. For example, Recibida 10, Devuelta 2, Pedida 8 and
-            ' Pendiente 0 pass, but any non-zero Pendiente fails one of the two checks.
-            If CantidadPendiente <> CantidadRecibida - CantidadPedida - CantidadDevuelta Then
+            ' Pendiente must be what GridArti_CellEndEdit leaves: Pedida minus Recibida plus
+            ' Devuelta. For example, Pedida 10 and Recibida 4 leave Pendiente 6.
+            If CantidadPendiente <> CantidadPedida - CantidadRecibida + CantidadDevuelta Then
                 Tran.Rollback()
                 MsgBox("La Cantidad Pendiente no Corresponde a la Pedida - Entregada", MsgBoxStyle.Exclamation, "Cantidad Pendiente Incorrecta")
                 Exit Function

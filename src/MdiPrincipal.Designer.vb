@@ -26,8 +26,12 @@ Partial Class MdiPrincipal
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuPedidosServicioTaller = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuEntregaArtRegalo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuCRM = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuActividadesUsuario = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -35,7 +39,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuInventarios, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuInventarios, Me.MnuCRM, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -54,7 +58,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder, Me.MnuPedidosServicioTaller, Me.MnuEntregaArtRegalo})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -73,6 +77,16 @@ Partial Class MdiPrincipal
         Me.MnuPedidosVtaBackOrder.Name = "MnuPedidosVtaBackOrder"
         Me.MnuPedidosVtaBackOrder.Text = "Pedidos de Venta en Back Order"
         '
+        'MnuPedidosServicioTaller
+        '
+        Me.MnuPedidosServicioTaller.Name = "MnuPedidosServicioTaller"
+        Me.MnuPedidosServicioTaller.Text = "Pedidos de Servicio de Taller"
+        '
+        'MnuEntregaArtRegalo
+        '
+        Me.MnuEntregaArtRegalo.Name = "MnuEntregaArtRegalo"
+        Me.MnuEntregaArtRegalo.Text = "Entrega de Articulos de Regalo"
+        '
         'MnuInventarios
         '
         Me.MnuInventarios.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuExistenciasvsObjetivo})
@@ -83,6 +97,17 @@ Partial Class MdiPrincipal
         '
         Me.MnuExistenciasvsObjetivo.Name = "MnuExistenciasvsObjetivo"
         Me.MnuExistenciasvsObjetivo.Text = "Existencias vs Objetivo"
+        '
+        'MnuCRM
+        '
+        Me.MnuCRM.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuActividadesUsuario})
+        Me.MnuCRM.Name = "MnuCRM"
+        Me.MnuCRM.Text = "&CRM"
+        '
+        'MnuActividadesUsuario
+        '
+        Me.MnuActividadesUsuario.Name = "MnuActividadesUsuario"
+        Me.MnuActividadesUsuario.Text = "Actividades y Encargos"
         '
         'LblEmpresa
         '
@@ -121,6 +146,10 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPedidosServicioTaller As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuEntregaArtRegalo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuCRM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuActividadesUsuario As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class

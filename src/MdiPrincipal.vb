@@ -43,6 +43,18 @@ Public Class MdiPrincipal
         Abrir(FrmExistenciasvsObjetivo)
     End Sub
 
+    Private Sub MnuPedidosServicioTaller_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuPedidosServicioTaller.Click
+        Abrir(FrmPedidosServicioTaller)
+    End Sub
+
+    Private Sub MnuEntregaArtRegalo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuEntregaArtRegalo.Click
+        Abrir(FrmEntregaArtRegalo)
+    End Sub
+
+    Private Sub MnuActividadesUsuario_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuActividadesUsuario.Click
+        Abrir(frmActividadesUsuario)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub
