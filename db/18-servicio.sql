@@ -192,8 +192,8 @@ CREATE TABLE dbo.pedidostaller (
     estatus citext NOT NULL DEFAULT 'CAPTURA',
     moneda citext NOT NULL DEFAULT 'MXN',
     estatusimpresion citext NOT NULL DEFAULT '',
-    fum timestamp,
-    id_usuario citext,
+    fum timestamp NOT NULL DEFAULT LOCALTIMESTAMP,
+    id_usuario citext NOT NULL DEFAULT '',
     articulos numeric(18,4) NOT NULL DEFAULT 0,
     cantidad numeric(18,4) NOT NULL DEFAULT 0,
     renglones int NOT NULL DEFAULT 0,
@@ -347,12 +347,12 @@ INSERT INTO dbo.autorizacionestaller (id_autorizacion, autoriza) VALUES (5001, 2
 
 -- PT-0001 and PT-0002 in CAPTURA with nothing delivered yet (PT-0001 has a line with nothing
 -- ordered), PT-0003 posted; PT-0004 posted with an invoiced line; PT-0005 not confirmed.
-INSERT INTO dbo.pedidostaller (pedido, movimiento, fecha, id_empresa, id_sucursal, id_cliente, tipo, codigoautorizacion, confirmo, solicita, estatus) VALUES
-    ('PT-0001', 'ST-0001', '2025-07-01 09:00', 'EAGLE', 'MTY', '000001', 'TALLER', 5001, 'SI', 2, 'CAPTURA'),
-    ('PT-0002', 'ST-0002', '2025-07-02 09:00', 'EAGLE', 'MTY', '000002', 'GARANTIA', 5002, 'SI', 2, 'CAPTURA'),
-    ('PT-0003', 'ST-0001', '2025-07-03 09:00', 'EAGLE', 'MTY', '000001', 'ACOND', 5001, 'SI', 2, 'ACTUALIZAD'),
-    ('PT-0004', 'ST-0002', '2025-07-04 09:00', 'EAGLE', 'MTY', '000002', 'TALLER', 5002, 'SI', 2, 'ACTUALIZAD'),
-    ('PT-0005', 'ST-0002', '2025-07-05 09:00', 'EAGLE', 'MTY', '000002', 'TALLER', 5002, 'NO', 2, 'CAPTURA');
+INSERT INTO dbo.pedidostaller (pedido, movimiento, fecha, id_empresa, id_sucursal, id_cliente, tipo, codigoautorizacion, confirmo, solicita, estatus, id_usuario) VALUES
+    ('PT-0001', 'ST-0001', '2025-07-01 09:00', 'EAGLE', 'MTY', '000001', 'TALLER', 5001, 'SI', 2, 'CAPTURA', 'SUPERVISOR'),
+    ('PT-0002', 'ST-0002', '2025-07-02 09:00', 'EAGLE', 'MTY', '000002', 'GARANTIA', 5002, 'SI', 2, 'CAPTURA', 'SUPERVISOR'),
+    ('PT-0003', 'ST-0001', '2025-07-03 09:00', 'EAGLE', 'MTY', '000001', 'ACOND', 5001, 'SI', 2, 'ACTUALIZAD', 'SUPERVISOR'),
+    ('PT-0004', 'ST-0002', '2025-07-04 09:00', 'EAGLE', 'MTY', '000002', 'TALLER', 5002, 'SI', 2, 'ACTUALIZAD', 'SUPERVISOR'),
+    ('PT-0005', 'ST-0002', '2025-07-05 09:00', 'EAGLE', 'MTY', '000002', 'TALLER', 5002, 'NO', 2, 'CAPTURA', 'SUPERVISOR');
 
 INSERT INTO dbo.pedidostallerdet (pedido, renglon, articulo, descripcion, factura, costo, precioventa, pedida, recibida, pendiente) VALUES
     ('PT-0001', 1, '100001', 'ACEITE MOTOR 15W40 CUBETA 19 L', '', 500, 700, 2, 0, 2),

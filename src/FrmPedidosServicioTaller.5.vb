@@ -382,8 +382,9 @@ MyError:
     End Sub
 
     Private Sub GridArti_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles GridArti.RowsAdded
-        ' Rows with an empty received value keep their default style and editability.
-        If GridArti.Rows(e.RowIndex).Cells("ColRecibida").Value.ToString.Trim.Length <> 0 Then
+        ' Rows with an empty received value keep their default style and editability. Mono raises
+        ' RowsAdded before Rows.Add has set the row's values, so there the value is still Nothing.
+        If (GridArti.Rows(e.RowIndex).Cells("ColRecibida").Value & "").Trim.Length <> 0 Then
             Dim mRecibida As Double = 0
             Dim mCantidad As Double = 0
             Dim mDevuelta As Double = 0

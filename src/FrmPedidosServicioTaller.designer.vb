@@ -222,7 +222,7 @@ Partial Class FrmPedidosServicioTaller
         'Label53
         '
         Me.Label53.AutoSize = True
-        Me.Label53.Location = New System.Drawing.Point(880, 23)
+        Me.Label53.Location = New System.Drawing.Point(10, 53)
         Me.Label53.Name = "Label53"
         Me.Label53.Size = New System.Drawing.Size(42, 13)
         Me.Label53.TabIndex = 10
@@ -232,7 +232,7 @@ Partial Class FrmPedidosServicioTaller
         '
         Me.CboModeloFiltro.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.CboModeloFiltro.FormattingEnabled = True
-        Me.CboModeloFiltro.Location = New System.Drawing.Point(930, 20)
+        Me.CboModeloFiltro.Location = New System.Drawing.Point(70, 50)
         Me.CboModeloFiltro.Name = "CboModeloFiltro"
         Me.CboModeloFiltro.Size = New System.Drawing.Size(120, 21)
         Me.CboModeloFiltro.TabIndex = 11
@@ -240,7 +240,7 @@ Partial Class FrmPedidosServicioTaller
         'Label51
         '
         Me.Label51.AutoSize = True
-        Me.Label51.Location = New System.Drawing.Point(10, 53)
+        Me.Label51.Location = New System.Drawing.Point(205, 53)
         Me.Label51.Name = "Label51"
         Me.Label51.Size = New System.Drawing.Size(48, 13)
         Me.Label51.TabIndex = 12
@@ -248,14 +248,14 @@ Partial Class FrmPedidosServicioTaller
         '
         'txtId_ClienteFiltro
         '
-        Me.txtId_ClienteFiltro.Location = New System.Drawing.Point(70, 50)
+        Me.txtId_ClienteFiltro.Location = New System.Drawing.Point(260, 50)
         Me.txtId_ClienteFiltro.Name = "txtId_ClienteFiltro"
         Me.txtId_ClienteFiltro.Size = New System.Drawing.Size(70, 20)
         Me.txtId_ClienteFiltro.TabIndex = 13
         '
         'cmdBuscaClienteFiltro
         '
-        Me.cmdBuscaClienteFiltro.Location = New System.Drawing.Point(145, 49)
+        Me.cmdBuscaClienteFiltro.Location = New System.Drawing.Point(335, 49)
         Me.cmdBuscaClienteFiltro.Name = "cmdBuscaClienteFiltro"
         Me.cmdBuscaClienteFiltro.Size = New System.Drawing.Size(30, 22)
         Me.cmdBuscaClienteFiltro.TabIndex = 14
@@ -264,7 +264,7 @@ Partial Class FrmPedidosServicioTaller
         '
         'txtClienteFiltro
         '
-        Me.txtClienteFiltro.Location = New System.Drawing.Point(180, 50)
+        Me.txtClienteFiltro.Location = New System.Drawing.Point(370, 50)
         Me.txtClienteFiltro.Name = "txtClienteFiltro"
         Me.txtClienteFiltro.ReadOnly = True
         Me.txtClienteFiltro.Size = New System.Drawing.Size(250, 20)
@@ -273,7 +273,7 @@ Partial Class FrmPedidosServicioTaller
         'Label50
         '
         Me.Label50.AutoSize = True
-        Me.Label50.Location = New System.Drawing.Point(445, 53)
+        Me.Label50.Location = New System.Drawing.Point(635, 53)
         Me.Label50.Name = "Label50"
         Me.Label50.Size = New System.Drawing.Size(36, 13)
         Me.Label50.TabIndex = 16
@@ -281,7 +281,7 @@ Partial Class FrmPedidosServicioTaller
         '
         'TxtSerieFiltro
         '
-        Me.TxtSerieFiltro.Location = New System.Drawing.Point(490, 50)
+        Me.TxtSerieFiltro.Location = New System.Drawing.Point(680, 50)
         Me.TxtSerieFiltro.Name = "TxtSerieFiltro"
         Me.TxtSerieFiltro.Size = New System.Drawing.Size(120, 20)
         Me.TxtSerieFiltro.TabIndex = 17
@@ -291,14 +291,14 @@ Partial Class FrmPedidosServicioTaller
         Me.CboFiltrar.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.CboFiltrar.FormattingEnabled = True
         Me.CboFiltrar.Items.AddRange(New Object() {"PEDIDO", "SERVICIOTALLER"})
-        Me.CboFiltrar.Location = New System.Drawing.Point(625, 50)
+        Me.CboFiltrar.Location = New System.Drawing.Point(10, 80)
         Me.CboFiltrar.Name = "CboFiltrar"
         Me.CboFiltrar.Size = New System.Drawing.Size(120, 21)
         Me.CboFiltrar.TabIndex = 18
         '
         'txtFiltrar
         '
-        Me.txtFiltrar.Location = New System.Drawing.Point(750, 50)
+        Me.txtFiltrar.Location = New System.Drawing.Point(135, 80)
         Me.txtFiltrar.Name = "txtFiltrar"
         Me.txtFiltrar.Size = New System.Drawing.Size(150, 20)
         Me.txtFiltrar.TabIndex = 19
@@ -306,7 +306,7 @@ Partial Class FrmPedidosServicioTaller
         'chk_EsPropiaFiltro
         '
         Me.chk_EsPropiaFiltro.AutoSize = True
-        Me.chk_EsPropiaFiltro.Location = New System.Drawing.Point(915, 52)
+        Me.chk_EsPropiaFiltro.Location = New System.Drawing.Point(815, 52)
         Me.chk_EsPropiaFiltro.Name = "chk_EsPropiaFiltro"
         Me.chk_EsPropiaFiltro.Size = New System.Drawing.Size(83, 17)
         Me.chk_EsPropiaFiltro.TabIndex = 20
@@ -315,9 +315,9 @@ Partial Class FrmPedidosServicioTaller
         '
         'ProgressBar1
         '
-        Me.ProgressBar1.Location = New System.Drawing.Point(10, 82)
+        Me.ProgressBar1.Location = New System.Drawing.Point(300, 82)
         Me.ProgressBar1.Name = "ProgressBar1"
-        Me.ProgressBar1.Size = New System.Drawing.Size(1160, 15)
+        Me.ProgressBar1.Size = New System.Drawing.Size(660, 15)
         Me.ProgressBar1.TabIndex = 21
         '
         'Label9
@@ -662,70 +662,70 @@ Partial Class FrmPedidosServicioTaller
         '
         Me.CmdConsultar.Location = New System.Drawing.Point(10, 20)
         Me.CmdConsultar.Name = "CmdConsultar"
-        Me.CmdConsultar.Size = New System.Drawing.Size(88, 45)
+        Me.CmdConsultar.Size = New System.Drawing.Size(64, 45)
         Me.CmdConsultar.TabIndex = 60
         Me.CmdConsultar.Text = "&Consultar"
         Me.CmdConsultar.UseVisualStyleBackColor = True
         '
         'CmdActualizar
         '
-        Me.CmdActualizar.Location = New System.Drawing.Point(102, 20)
+        Me.CmdActualizar.Location = New System.Drawing.Point(78, 20)
         Me.CmdActualizar.Name = "CmdActualizar"
-        Me.CmdActualizar.Size = New System.Drawing.Size(88, 45)
+        Me.CmdActualizar.Size = New System.Drawing.Size(64, 45)
         Me.CmdActualizar.TabIndex = 61
         Me.CmdActualizar.Text = "&Actualizar"
         Me.CmdActualizar.UseVisualStyleBackColor = True
         '
         'CmdDesActualizar
         '
-        Me.CmdDesActualizar.Location = New System.Drawing.Point(194, 20)
+        Me.CmdDesActualizar.Location = New System.Drawing.Point(146, 20)
         Me.CmdDesActualizar.Name = "CmdDesActualizar"
-        Me.CmdDesActualizar.Size = New System.Drawing.Size(88, 45)
+        Me.CmdDesActualizar.Size = New System.Drawing.Size(64, 45)
         Me.CmdDesActualizar.TabIndex = 62
         Me.CmdDesActualizar.Text = "&DesActualizar"
         Me.CmdDesActualizar.UseVisualStyleBackColor = True
         '
         'CmdReporte
         '
-        Me.CmdReporte.Location = New System.Drawing.Point(286, 20)
+        Me.CmdReporte.Location = New System.Drawing.Point(214, 20)
         Me.CmdReporte.Name = "CmdReporte"
-        Me.CmdReporte.Size = New System.Drawing.Size(88, 45)
+        Me.CmdReporte.Size = New System.Drawing.Size(64, 45)
         Me.CmdReporte.TabIndex = 63
         Me.CmdReporte.Text = "Re&porte"
         Me.CmdReporte.UseVisualStyleBackColor = True
         '
         'CmdRefrescar
         '
-        Me.CmdRefrescar.Location = New System.Drawing.Point(378, 20)
+        Me.CmdRefrescar.Location = New System.Drawing.Point(282, 20)
         Me.CmdRefrescar.Name = "CmdRefrescar"
-        Me.CmdRefrescar.Size = New System.Drawing.Size(88, 45)
+        Me.CmdRefrescar.Size = New System.Drawing.Size(64, 45)
         Me.CmdRefrescar.TabIndex = 64
         Me.CmdRefrescar.Text = "&Refrescar"
         Me.CmdRefrescar.UseVisualStyleBackColor = True
         '
         'CmdAceptar
         '
-        Me.CmdAceptar.Location = New System.Drawing.Point(470, 20)
+        Me.CmdAceptar.Location = New System.Drawing.Point(350, 20)
         Me.CmdAceptar.Name = "CmdAceptar"
-        Me.CmdAceptar.Size = New System.Drawing.Size(88, 45)
+        Me.CmdAceptar.Size = New System.Drawing.Size(64, 45)
         Me.CmdAceptar.TabIndex = 65
         Me.CmdAceptar.Text = "Ac&eptar"
         Me.CmdAceptar.UseVisualStyleBackColor = True
         '
         'CmdCancela
         '
-        Me.CmdCancela.Location = New System.Drawing.Point(562, 20)
+        Me.CmdCancela.Location = New System.Drawing.Point(418, 20)
         Me.CmdCancela.Name = "CmdCancela"
-        Me.CmdCancela.Size = New System.Drawing.Size(88, 45)
+        Me.CmdCancela.Size = New System.Drawing.Size(64, 45)
         Me.CmdCancela.TabIndex = 66
         Me.CmdCancela.Text = "Ca&ncelar"
         Me.CmdCancela.UseVisualStyleBackColor = True
         '
         'CmdSalir
         '
-        Me.CmdSalir.Location = New System.Drawing.Point(654, 20)
+        Me.CmdSalir.Location = New System.Drawing.Point(486, 20)
         Me.CmdSalir.Name = "CmdSalir"
-        Me.CmdSalir.Size = New System.Drawing.Size(88, 45)
+        Me.CmdSalir.Size = New System.Drawing.Size(64, 45)
         Me.CmdSalir.TabIndex = 67
         Me.CmdSalir.Text = "&Salir"
         Me.CmdSalir.UseVisualStyleBackColor = True
@@ -943,7 +943,7 @@ Partial Class FrmPedidosServicioTaller
         Me.GridPedidos.Name = "GridPedidos"
         Me.GridPedidos.ReadOnly = True
         Me.GridPedidos.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.GridPedidos.Size = New System.Drawing.Size(1180, 410)
+        Me.GridPedidos.Size = New System.Drawing.Size(980, 350)
         Me.GridPedidos.TabIndex = 68
         '
         'GridArti
@@ -956,7 +956,7 @@ Partial Class FrmPedidosServicioTaller
         Me.GridArti.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Ren, Me.Factura, Me.ColCotizacion, Me.ColArticulo, Me.Descripcion, Me.ColCantidad, Me.ColCosto, Me.ColPrecioVta, Me.ColRecibida, Me.ColPendiente, Me.ColDevuelta, Me.ColImporteCosto, Me.ColImportePrecioVenta, Me.ColIva1, Me.ColImpuestoCosto, Me.ColImpuestoPrecioVenta, Me.ColSubtotalCosto, Me.ColSubtotalPrecioVenta})
         Me.GridArti.Location = New System.Drawing.Point(3, 156)
         Me.GridArti.Name = "GridArti"
-        Me.GridArti.Size = New System.Drawing.Size(1180, 370)
+        Me.GridArti.Size = New System.Drawing.Size(980, 310)
         Me.GridArti.TabIndex = 69
         '
         'FrameConsultas
@@ -987,7 +987,7 @@ Partial Class FrmPedidosServicioTaller
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.FrameConsultas.Location = New System.Drawing.Point(3, 3)
         Me.FrameConsultas.Name = "FrameConsultas"
-        Me.FrameConsultas.Size = New System.Drawing.Size(1180, 110)
+        Me.FrameConsultas.Size = New System.Drawing.Size(980, 110)
         Me.FrameConsultas.TabIndex = 70
         Me.FrameConsultas.TabStop = False
         Me.FrameConsultas.Text = "Consultas"
@@ -1028,7 +1028,7 @@ Partial Class FrmPedidosServicioTaller
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.gboxEncabezado.Location = New System.Drawing.Point(3, 3)
         Me.gboxEncabezado.Name = "gboxEncabezado"
-        Me.gboxEncabezado.Size = New System.Drawing.Size(1180, 150)
+        Me.gboxEncabezado.Size = New System.Drawing.Size(980, 150)
         Me.gboxEncabezado.TabIndex = 71
         Me.gboxEncabezado.TabStop = False
         Me.gboxEncabezado.Text = "Pedido"
@@ -1043,7 +1043,7 @@ Partial Class FrmPedidosServicioTaller
         Me.GroupBox3.Controls.Add(Me.CheckBox1)
         Me.GroupBox3.Controls.Add(Me.CheckBox2)
         Me.GroupBox3.Controls.Add(Me.CheckBox3)
-        Me.GroupBox3.Location = New System.Drawing.Point(760, 5)
+        Me.GroupBox3.Location = New System.Drawing.Point(565, 5)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(420, 85)
         Me.GroupBox3.TabIndex = 72
@@ -1062,9 +1062,9 @@ Partial Class FrmPedidosServicioTaller
         Me.FrameOpciones.Controls.Add(Me.CmdSalir)
         Me.FrameOpciones.Controls.Add(Me.GroupBox3)
         Me.FrameOpciones.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.FrameOpciones.Location = New System.Drawing.Point(0, 600)
+        Me.FrameOpciones.Location = New System.Drawing.Point(0, 500)
         Me.FrameOpciones.Name = "FrameOpciones"
-        Me.FrameOpciones.Size = New System.Drawing.Size(1200, 100)
+        Me.FrameOpciones.Size = New System.Drawing.Size(1000, 100)
         Me.FrameOpciones.TabIndex = 73
         Me.FrameOpciones.TabStop = False
         '
@@ -1075,7 +1075,7 @@ Partial Class FrmPedidosServicioTaller
         Me.TabPedidos.Location = New System.Drawing.Point(4, 22)
         Me.TabPedidos.Name = "TabPedidos"
         Me.TabPedidos.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabPedidos.Size = New System.Drawing.Size(1192, 534)
+        Me.TabPedidos.Size = New System.Drawing.Size(992, 474)
         Me.TabPedidos.TabIndex = 74
         Me.TabPedidos.Text = "Pedidos de Servicio"
         Me.TabPedidos.UseVisualStyleBackColor = True
@@ -1087,7 +1087,7 @@ Partial Class FrmPedidosServicioTaller
         Me.TabArticulos.Location = New System.Drawing.Point(4, 22)
         Me.TabArticulos.Name = "TabArticulos"
         Me.TabArticulos.Padding = New System.Windows.Forms.Padding(3)
-        Me.TabArticulos.Size = New System.Drawing.Size(1192, 534)
+        Me.TabArticulos.Size = New System.Drawing.Size(992, 474)
         Me.TabArticulos.TabIndex = 75
         Me.TabArticulos.Text = "Articulos del Pedido"
         Me.TabArticulos.UseVisualStyleBackColor = True
@@ -1101,14 +1101,14 @@ Partial Class FrmPedidosServicioTaller
         Me.SSTab.Location = New System.Drawing.Point(0, 0)
         Me.SSTab.Name = "SSTab"
         Me.SSTab.SelectedIndex = 0
-        Me.SSTab.Size = New System.Drawing.Size(1200, 560)
+        Me.SSTab.Size = New System.Drawing.Size(1000, 500)
         Me.SSTab.TabIndex = 76
         '
         'FrmPedidosServicioTaller
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1200, 700)
+        Me.ClientSize = New System.Drawing.Size(1000, 600)
         Me.Controls.Add(Me.SSTab)
         Me.Controls.Add(Me.FrameOpciones)
         Me.Name = "FrmPedidosServicioTaller"
