@@ -1,18 +1,26 @@
 #!/usr/bin/env bash
 # calvaTix: build, test and start.
 #   bash run.sh test    builds everything and runs every test (with PostgreSQL, the SQL Server stand-in and Xvfb)
-#   bash run.sh start   builds and starts the program with PostgreSQL and the SQL Server stand-in
+#   bash run.sh start   builds and starts the program with PostgreSQL, the SQL Server stand-in and Azurite
 set -euo pipefail
 cd "$(dirname "$0")"
 ROOT=$PWD
 export MONO_IOMAP=all
+# The program is written for Mexican Spanish settings (dates as dd/MM/yyyy): Mono takes its culture from LANG.
+MONO_LANG=es_MX.UTF-8
 # CALVATIX_PORT and CALVATIX_DB let several copies run side by side (default 1433 and calvatix).
 PORT=${CALVATIX_PORT:-1433}
 DB=${CALVATIX_DB:-calvatix}
+# CALVATIX_AZURITE_PORT: the port of Azurite's blob service (default 10000), or CALVATIX_PORT + 1000 when that is set, whose data lives in a temp folder.
+AZPORT=${CALVATIX_AZURITE_PORT:-$(( PORT == 1433 ? 10000 : PORT + 1000 ))}
+AZDIR=""
 export CALVATIX_PG="Host=127.0.0.1;Port=5432;Database=$DB;Username=calvatix;Password=calvatix"
 PIDS=()
 
-stop_all() { for p in "${PIDS[@]:-}"; do [ -n "$p" ] && kill "$p" 2>/dev/null || true; done; }
+stop_all() {
+  for p in "${PIDS[@]:-}"; do [ -n "$p" ] && kill "$p" 2>/dev/null || true; done
+  [ -n "$AZDIR" ] && rm -rf "$AZDIR" || true
+}
 trap stop_all EXIT
 
 wait_port() { for _ in $(seq 1 120); do (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null && return 0; sleep 0.5; done; echo "port $1 did not open" >&2; return 1; }
@@ -20,7 +28,9 @@ wait_port() { for _ in $(seq 1 120); do (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev
 build() {
   dotnet build stubs/SqlServer/SqlServer.vbproj -c Release -v q -nologo
   dotnet build tests/calvaTix.Tests/calvaTix.Tests.vbproj -v q -nologo
-  sed -i "s/127.0.0.1,[0-9]*;Initial Catalog=[a-z0-9_]*;/127.0.0.1,$PORT;Initial Catalog=$DB;/" src/bin/Debug/net48/calvaTix.exe.config tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll.config
+  sed -i -e "s/127.0.0.1,[0-9]*;Initial Catalog=[a-z0-9_]*;/127.0.0.1,$PORT;Initial Catalog=$DB;/" \
+    -e "s#BlobEndpoint=http://127.0.0.1:[0-9]*/#BlobEndpoint=http://127.0.0.1:$AZPORT/#" \
+    src/bin/Debug/net48/calvaTix.exe.config tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll.config
 }
 
 database() {
@@ -41,6 +51,12 @@ services() {
   dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port "$PORT" > "/tmp/calvatix-sqlserver-$PORT.log" 2>&1 &
   PIDS+=($!)
   wait_port "$PORT"
+  # Azurite (npm package azurite): the Azure Blob storage of the fuel tickets, blob service only.
+  command -v azurite-blob >/dev/null || { echo "azurite-blob not found: npm install -g azurite" >&2; return 1; }
+  AZDIR=$(mktemp -d /tmp/calvatix-azurite.XXXXXX)
+  azurite-blob --blobHost 127.0.0.1 --blobPort "$AZPORT" --location "$AZDIR" --silent --skipApiVersionCheck > "/tmp/calvatix-azurite-$AZPORT.log" 2>&1 &
+  PIDS+=($!)
+  wait_port "$AZPORT"
 }
 
 display() {
@@ -59,7 +75,7 @@ case "${1:-}" in
     display
     runner=$(find "$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3" -name xunit.console.exe -path '*net472*' | head -1)
     rc=0
-    mono "$runner" tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll -parallel none -noshadow "${@:2}" | tee "/tmp/calvatix-tests-$PORT.log" || rc=$?
+    LANG=$MONO_LANG mono "$runner" tests/calvaTix.Tests/bin/Debug/net48/calvaTix.Tests.dll -parallel none -noshadow "${@:2}" | tee "/tmp/calvatix-tests-$PORT.log" || rc=$?
     # The plain closing line: N passed, N failed.
     sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' "/tmp/calvatix-tests-$PORT.log" |
       awk '{print $1-$2-$3-$4 " passed, " $2+$3 " failed, " $4 " skipped"}'
@@ -69,7 +85,7 @@ case "${1:-}" in
     build
     services
     display
-    cd src/bin/Debug/net48 && mono calvaTix.exe
+    cd src/bin/Debug/net48 && LANG=$MONO_LANG mono calvaTix.exe
     ;;
   *)
     echo "usage: bash run.sh test|start" >&2; exit 2 ;;
