@@ -258,20 +258,22 @@ LANGUAGE sql AS $$
     WHERE p.pedido = p_pedido;
 $$;
 
+-- Why a workshop order may not move on from the status p_estatus ('' when it may).
+CREATE FUNCTION dbo.validapedidotaller(p_pedido text, p_estatus text) RETURNS text
+LANGUAGE sql AS $$
+    SELECT CASE WHEN NOT EXISTS (SELECT 1 FROM dbo.pedidostaller WHERE pedido = p_pedido) THEN 'No existe el pedido ' || p_pedido
+                WHEN EXISTS (SELECT 1 FROM dbo.pedidostaller WHERE pedido = p_pedido AND upper(estatus) <> p_estatus)
+                THEN 'El pedido ' || p_pedido || ' no esta en ' || p_estatus
+                ELSE '' END;
+$$;
+
 -- Posts an order in CAPTURA: its lines with nothing ordered are removed and it becomes ACTUALIZAD.
 CREATE FUNCTION dbo.sp_actualizapedidostaller(pedido text, id_usuario text DEFAULT '', OUT ierror int, OUT msg text)
 LANGUAGE plpgsql AS $$
-DECLARE
-    est text;
 BEGIN
-    ierror := 0;
-    msg := '';
-    SELECT p.estatus INTO est FROM dbo.pedidostaller p WHERE p.pedido = sp_actualizapedidostaller.pedido;
-    IF est IS NULL THEN
-        ierror := 1; msg := 'No existe el pedido ' || pedido; RETURN;
-    ELSIF upper(est) <> 'CAPTURA' THEN
-        ierror := 1; msg := 'El pedido ' || pedido || ' no esta en CAPTURA'; RETURN;
-    END IF;
+    msg := dbo.validapedidotaller(pedido, 'CAPTURA');
+    ierror := CASE WHEN msg = '' THEN 0 ELSE 1 END;
+    IF ierror <> 0 THEN RETURN; END IF;
     DELETE FROM dbo.pedidostallerdet d WHERE d.pedido = sp_actualizapedidostaller.pedido AND d.pedida = 0;
     PERFORM dbo.totalespedidotaller(pedido);
     UPDATE dbo.pedidostaller p SET estatus = 'ACTUALIZAD', fum = LOCALTIMESTAMP, id_usuario = sp_actualizapedidostaller.id_usuario
@@ -282,19 +284,13 @@ END $$;
 CREATE FUNCTION dbo.sp_desactualizapedidostaller(pedido text, id_usuario text DEFAULT '', tipopermiso text DEFAULT '',
     supervisor text DEFAULT '', razon text DEFAULT '', tabla text DEFAULT '', forma text DEFAULT '', OUT ierror int, OUT msg text)
 LANGUAGE plpgsql AS $$
-DECLARE
-    est text;
 BEGIN
-    ierror := 0;
-    msg := '';
-    SELECT p.estatus INTO est FROM dbo.pedidostaller p WHERE p.pedido = sp_desactualizapedidostaller.pedido;
-    IF est IS NULL THEN
-        ierror := 1; msg := 'No existe el pedido ' || pedido; RETURN;
-    ELSIF upper(est) <> 'ACTUALIZAD' THEN
-        ierror := 1; msg := 'El pedido ' || pedido || ' no esta ACTUALIZADO'; RETURN;
-    ELSIF trim(coalesce(razon, '')) = '' OR trim(coalesce(supervisor, '')) = '' THEN
-        ierror := 1; msg := 'Falta el supervisor o la razon de la desactualizacion'; RETURN;
+    msg := dbo.validapedidotaller(pedido, 'ACTUALIZAD');
+    IF msg = '' AND (trim(coalesce(razon, '')) = '' OR trim(coalesce(supervisor, '')) = '') THEN
+        msg := 'Falta el supervisor o la razon de la desactualizacion';
     END IF;
+    ierror := CASE WHEN msg = '' THEN 0 ELSE 1 END;
+    IF ierror <> 0 THEN RETURN; END IF;
     UPDATE dbo.pedidostaller p SET estatus = 'CAPTURA', fum = LOCALTIMESTAMP, id_usuario = sp_desactualizapedidostaller.id_usuario
         WHERE p.pedido = sp_desactualizapedidostaller.pedido;
     INSERT INTO logs.autorizaciones (registro, tipopermiso, supervisor, razon, tabla, forma, id_usuario)
