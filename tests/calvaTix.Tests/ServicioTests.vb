@@ -10,6 +10,9 @@ Public Class ServicioTests
     Implements IDisposable
 
     Private ReadOnly Principal As MdiPrincipal
+    ' The dialogs that the jobs showed: disposed at the end, while their owners are open (Mono's
+    ' finalizer of an undisposed dialog lays out its owner, which may be gone by then).
+    Private ReadOnly Dialogos As New List(Of Form)
 
     Public Sub New()
         Dim P As New Pantalla(Sub(f)
@@ -25,6 +28,9 @@ Public Class ServicioTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each d As Form In Dialogos
+            d.Dispose()
+        Next
         Principal.Close()
     End Sub
 
@@ -64,8 +70,9 @@ Public Class ServicioTests
         End Using
     End Sub
 
-    Private Shared Function Supervisor(ByVal Usuario As String, ByVal Password As String) As Action(Of Form)
+    Private Function Supervisor(ByVal Usuario As String, ByVal Password As String) As Action(Of Form)
         Return Sub(f)
+                   Dialogos.Add(f)
                    Pantalla.Control(Of TextBox)(f, "txtUsuario").Text = Usuario
                    Pantalla.Control(Of TextBox)(f, "txtPassword").Text = Password
                    Clic(f, "CmdAceptar")
@@ -86,6 +93,7 @@ Public Class ServicioTests
 
         ' The comment dialog marks SUPERVISOR's comment as read and adds ROOT's.
         Dim P As New Pantalla(Sub(d)
+                                  Dialogos.Add(d)
                                   Pantalla.Control(Of TextBox)(d, "TxtComentario").Text = "HORA CONFIRMADA 10:00"
                                   Clic(d, "CmdAceptar")
                               End Sub)
@@ -184,6 +192,7 @@ Public Class ServicioTests
 
         Dim Vista As String = ""
         Dim P As New Pantalla(Sub(d)
+                                  Dialogos.Add(d)
                                   Vista = Pantalla.Control(Of TextBox)(d, "TxtCantidad").Text & "/" & Pantalla.Control(Of TextBox)(d, "TxtCanEntregada").Text
                                   Pantalla.Control(Of TextBox)(d, "TxtCanEntregada").Text = "3"
                                   Clic(d, "CmdAceptar")
@@ -213,6 +222,7 @@ Public Class ServicioTests
         Dim Fila As Integer = Renglon(F.dgv_Detalle, "Articulo", "100001")
 
         Dim P As New Pantalla(Sub(d)
+                                  Dialogos.Add(d)
                                   Pantalla.Control(Of TextBox)(d, "TxtCanEntregada").Text = ""
                                   Clic(d, "CmdAceptar")
                                   Pantalla.Control(Of TextBox)(d, "TxtCanEntregada").Text = "5"
@@ -252,8 +262,9 @@ Public Class ServicioTests
     End Sub
 
     ''' <summary>Answers the InputBox that asks for the reason.</summary>
-    Private Shared Function Razon(ByVal Texto As String) As Action(Of Form)
+    Private Function Razon(ByVal Texto As String) As Action(Of Form)
         Return Sub(d)
+                   Dialogos.Add(d)
                    Dim Cajas As New List(Of TextBox)
                    Dim Buscar As Action(Of Control) = Nothing
                    Buscar = Sub(c)
