@@ -206,7 +206,7 @@ Partial Class FrmTraspasos
         Me.SSTab.Controls.Add(Me.TabRecibidos)
         Me.SSTab.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SSTab.Name = "SSTab"
-        Me.SSTab.Size = New System.Drawing.Size(1200, 450)
+        Me.SSTab.Size = New System.Drawing.Size(870, 450)
         Me.SSTab.TabIndex = 0
         '
         'TabSolicitudes
@@ -214,7 +214,7 @@ Partial Class FrmTraspasos
         Me.TabSolicitudes.Controls.Add(Me.Grid)
         Me.TabSolicitudes.Location = New System.Drawing.Point(4, 22)
         Me.TabSolicitudes.Name = "TabSolicitudes"
-        Me.TabSolicitudes.Size = New System.Drawing.Size(1192, 424)
+        Me.TabSolicitudes.Size = New System.Drawing.Size(862, 280)
         Me.TabSolicitudes.Text = "Solicitudes"
         '
         'Grid
@@ -233,7 +233,7 @@ Partial Class FrmTraspasos
         Me.TabEnviados.Controls.Add(Me.GridEnviados)
         Me.TabEnviados.Location = New System.Drawing.Point(4, 22)
         Me.TabEnviados.Name = "TabEnviados"
-        Me.TabEnviados.Size = New System.Drawing.Size(1192, 424)
+        Me.TabEnviados.Size = New System.Drawing.Size(862, 280)
         Me.TabEnviados.Text = "Enviados"
         '
         'GridEnviados
@@ -252,7 +252,7 @@ Partial Class FrmTraspasos
         Me.TabRecibidos.Controls.Add(Me.GridRecibidos)
         Me.TabRecibidos.Location = New System.Drawing.Point(4, 22)
         Me.TabRecibidos.Name = "TabRecibidos"
-        Me.TabRecibidos.Size = New System.Drawing.Size(1192, 424)
+        Me.TabRecibidos.Size = New System.Drawing.Size(862, 280)
         Me.TabRecibidos.Text = "Recibidos"
         '
         'GridRecibidos
@@ -285,114 +285,114 @@ Partial Class FrmTraspasos
         Me.FrameAcciones.Controls.Add(Me.cmdNuevo)
         Me.FrameAcciones.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.FrameAcciones.Name = "FrameAcciones"
-        Me.FrameAcciones.Size = New System.Drawing.Size(1200, 110)
+        Me.FrameAcciones.Size = New System.Drawing.Size(870, 110)
         Me.FrameAcciones.TabIndex = 1
         Me.FrameAcciones.Text = "Acciones"
         '
         'cmdNuevo
         '
-        Me.cmdNuevo.Location = New System.Drawing.Point(10, 22)
+        Me.cmdNuevo.Location = New System.Drawing.Point(6, 22)
         Me.cmdNuevo.Name = "cmdNuevo"
-        Me.cmdNuevo.Size = New System.Drawing.Size(90, 35)
+        Me.cmdNuevo.Size = New System.Drawing.Size(68, 35)
         Me.cmdNuevo.TabIndex = 0
         Me.cmdNuevo.Text = "Nuevo"
         Me.cmdNuevo.UseVisualStyleBackColor = True
         '
         'cmdModificar
         '
-        Me.cmdModificar.Location = New System.Drawing.Point(105, 22)
+        Me.cmdModificar.Location = New System.Drawing.Point(77, 22)
         Me.cmdModificar.Name = "cmdModificar"
-        Me.cmdModificar.Size = New System.Drawing.Size(90, 35)
+        Me.cmdModificar.Size = New System.Drawing.Size(68, 35)
         Me.cmdModificar.TabIndex = 1
         Me.cmdModificar.Text = "Modificar"
         Me.cmdModificar.UseVisualStyleBackColor = True
         '
         'cmdConsultar
         '
-        Me.cmdConsultar.Location = New System.Drawing.Point(200, 22)
+        Me.cmdConsultar.Location = New System.Drawing.Point(148, 22)
         Me.cmdConsultar.Name = "cmdConsultar"
-        Me.cmdConsultar.Size = New System.Drawing.Size(90, 35)
+        Me.cmdConsultar.Size = New System.Drawing.Size(68, 35)
         Me.cmdConsultar.TabIndex = 2
         Me.cmdConsultar.Text = "Consultar"
         Me.cmdConsultar.UseVisualStyleBackColor = True
         '
         'cmdEliminar
         '
-        Me.cmdEliminar.Location = New System.Drawing.Point(295, 22)
+        Me.cmdEliminar.Location = New System.Drawing.Point(219, 22)
         Me.cmdEliminar.Name = "cmdEliminar"
-        Me.cmdEliminar.Size = New System.Drawing.Size(90, 35)
+        Me.cmdEliminar.Size = New System.Drawing.Size(68, 35)
         Me.cmdEliminar.TabIndex = 3
         Me.cmdEliminar.Text = "Eliminar"
         Me.cmdEliminar.UseVisualStyleBackColor = True
         '
         'BtnSolicitar
         '
-        Me.BtnSolicitar.Location = New System.Drawing.Point(390, 22)
+        Me.BtnSolicitar.Location = New System.Drawing.Point(290, 22)
         Me.BtnSolicitar.Name = "BtnSolicitar"
-        Me.BtnSolicitar.Size = New System.Drawing.Size(90, 35)
+        Me.BtnSolicitar.Size = New System.Drawing.Size(68, 35)
         Me.BtnSolicitar.TabIndex = 4
         Me.BtnSolicitar.Text = "Solicitar"
         Me.BtnSolicitar.UseVisualStyleBackColor = True
         '
         'btnAceptarSol
         '
-        Me.btnAceptarSol.Location = New System.Drawing.Point(485, 22)
+        Me.btnAceptarSol.Location = New System.Drawing.Point(361, 22)
         Me.btnAceptarSol.Name = "btnAceptarSol"
-        Me.btnAceptarSol.Size = New System.Drawing.Size(90, 35)
+        Me.btnAceptarSol.Size = New System.Drawing.Size(68, 35)
         Me.btnAceptarSol.TabIndex = 5
         Me.btnAceptarSol.Text = "Aceptar"
         Me.btnAceptarSol.UseVisualStyleBackColor = True
         '
         'btnRechazarSol
         '
-        Me.btnRechazarSol.Location = New System.Drawing.Point(580, 22)
+        Me.btnRechazarSol.Location = New System.Drawing.Point(432, 22)
         Me.btnRechazarSol.Name = "btnRechazarSol"
-        Me.btnRechazarSol.Size = New System.Drawing.Size(90, 35)
+        Me.btnRechazarSol.Size = New System.Drawing.Size(68, 35)
         Me.btnRechazarSol.TabIndex = 6
         Me.btnRechazarSol.Text = "Rechazar"
         Me.btnRechazarSol.UseVisualStyleBackColor = True
         '
         'btnEnviar
         '
-        Me.btnEnviar.Location = New System.Drawing.Point(675, 22)
+        Me.btnEnviar.Location = New System.Drawing.Point(503, 22)
         Me.btnEnviar.Name = "btnEnviar"
-        Me.btnEnviar.Size = New System.Drawing.Size(90, 35)
+        Me.btnEnviar.Size = New System.Drawing.Size(68, 35)
         Me.btnEnviar.TabIndex = 7
         Me.btnEnviar.Text = "Enviar"
         Me.btnEnviar.UseVisualStyleBackColor = True
         '
         'btnRecibir
         '
-        Me.btnRecibir.Location = New System.Drawing.Point(770, 22)
+        Me.btnRecibir.Location = New System.Drawing.Point(574, 22)
         Me.btnRecibir.Name = "btnRecibir"
-        Me.btnRecibir.Size = New System.Drawing.Size(90, 35)
+        Me.btnRecibir.Size = New System.Drawing.Size(68, 35)
         Me.btnRecibir.TabIndex = 8
         Me.btnRecibir.Text = "Recibir"
         Me.btnRecibir.UseVisualStyleBackColor = True
         '
         'CmdReporteResumido
         '
-        Me.CmdReporteResumido.Location = New System.Drawing.Point(865, 22)
+        Me.CmdReporteResumido.Location = New System.Drawing.Point(645, 22)
         Me.CmdReporteResumido.Name = "CmdReporteResumido"
-        Me.CmdReporteResumido.Size = New System.Drawing.Size(90, 35)
+        Me.CmdReporteResumido.Size = New System.Drawing.Size(68, 35)
         Me.CmdReporteResumido.TabIndex = 9
         Me.CmdReporteResumido.Text = "Imprimir"
         Me.CmdReporteResumido.UseVisualStyleBackColor = True
         '
         'BtnExportarAExcel
         '
-        Me.BtnExportarAExcel.Location = New System.Drawing.Point(960, 22)
+        Me.BtnExportarAExcel.Location = New System.Drawing.Point(716, 22)
         Me.BtnExportarAExcel.Name = "BtnExportarAExcel"
-        Me.BtnExportarAExcel.Size = New System.Drawing.Size(90, 35)
+        Me.BtnExportarAExcel.Size = New System.Drawing.Size(68, 35)
         Me.BtnExportarAExcel.TabIndex = 10
         Me.BtnExportarAExcel.Text = "Excel"
         Me.BtnExportarAExcel.UseVisualStyleBackColor = True
         '
         'CmdSalir
         '
-        Me.CmdSalir.Location = New System.Drawing.Point(1055, 22)
+        Me.CmdSalir.Location = New System.Drawing.Point(787, 22)
         Me.CmdSalir.Name = "CmdSalir"
-        Me.CmdSalir.Size = New System.Drawing.Size(90, 35)
+        Me.CmdSalir.Size = New System.Drawing.Size(68, 35)
         Me.CmdSalir.TabIndex = 11
         Me.CmdSalir.Text = "Salir"
         Me.CmdSalir.UseVisualStyleBackColor = True
@@ -450,7 +450,7 @@ Partial Class FrmTraspasos
         Me.pnlFormas.Controls.Add(Me.PanelTabSolTra)
         Me.pnlFormas.Dock = System.Windows.Forms.DockStyle.Top
         Me.pnlFormas.Name = "pnlFormas"
-        Me.pnlFormas.Size = New System.Drawing.Size(1200, 36)
+        Me.pnlFormas.Size = New System.Drawing.Size(870, 36)
         Me.pnlFormas.TabIndex = 2
         '
         'PanelTabSolTra
@@ -543,7 +543,7 @@ Partial Class FrmTraspasos
         Me.FrameConsultas.Controls.Add(Me.Label23)
         Me.FrameConsultas.Dock = System.Windows.Forms.DockStyle.Top
         Me.FrameConsultas.Name = "FrameConsultas"
-        Me.FrameConsultas.Size = New System.Drawing.Size(1200, 95)
+        Me.FrameConsultas.Size = New System.Drawing.Size(870, 95)
         Me.FrameConsultas.TabIndex = 3
         Me.FrameConsultas.Text = "Consultas"
         '
@@ -1110,7 +1110,7 @@ Partial Class FrmTraspasos
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1200, 680)
+        Me.ClientSize = New System.Drawing.Size(870, 520)
         Me.Text = "Traspasos entre Sucursales"
         Me.Controls.Add(Me.SSTab)
         Me.Controls.Add(Me.FrameAcciones)

@@ -206,7 +206,7 @@ Partial Class FrmTraspasosDet
         Me.SSTab.Controls.Add(Me.TabConsulta)
         Me.SSTab.Dock = System.Windows.Forms.DockStyle.Fill
         Me.SSTab.Name = "SSTab"
-        Me.SSTab.Size = New System.Drawing.Size(1100, 620)
+        Me.SSTab.Size = New System.Drawing.Size(1040, 580)
         Me.SSTab.TabIndex = 0
         '
         'TabCaptura
@@ -216,7 +216,7 @@ Partial Class FrmTraspasosDet
         Me.TabCaptura.Controls.Add(Me.FrameVenta)
         Me.TabCaptura.Location = New System.Drawing.Point(4, 22)
         Me.TabCaptura.Name = "TabCaptura"
-        Me.TabCaptura.Size = New System.Drawing.Size(1092, 594)
+        Me.TabCaptura.Size = New System.Drawing.Size(1032, 554)
         Me.TabCaptura.Text = "Captura"
         '
         'FrameVenta
@@ -234,7 +234,7 @@ Partial Class FrmTraspasosDet
         Me.FrameVenta.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.FrameVenta.Location = New System.Drawing.Point(3, 3)
         Me.FrameVenta.Name = "FrameVenta"
-        Me.FrameVenta.Size = New System.Drawing.Size(1080, 160)
+        Me.FrameVenta.Size = New System.Drawing.Size(1020, 160)
         Me.FrameVenta.TabIndex = 0
         '
         'gpoEnv
@@ -536,7 +536,7 @@ Partial Class FrmTraspasosDet
         Me.FrameArticulos.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.FrameArticulos.Location = New System.Drawing.Point(3, 165)
         Me.FrameArticulos.Name = "FrameArticulos"
-        Me.FrameArticulos.Size = New System.Drawing.Size(1080, 112)
+        Me.FrameArticulos.Size = New System.Drawing.Size(1020, 112)
         Me.FrameArticulos.TabIndex = 1
         Me.FrameArticulos.Text = "Articulos"
         '
@@ -718,7 +718,7 @@ Partial Class FrmTraspasosDet
         Me.Panel1.Controls.Add(Me.Label1)
         Me.Panel1.Location = New System.Drawing.Point(690, 46)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(380, 26)
+        Me.Panel1.Size = New System.Drawing.Size(320, 26)
         Me.Panel1.TabIndex = 20
         '
         'Label1
@@ -863,7 +863,7 @@ Partial Class FrmTraspasosDet
         Me.GridArti.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GridArti.Location = New System.Drawing.Point(3, 280)
         Me.GridArti.Name = "GridArti"
-        Me.GridArti.Size = New System.Drawing.Size(1080, 300)
+        Me.GridArti.Size = New System.Drawing.Size(1020, 260)
         Me.GridArti.TabIndex = 2
         Me.GridArti.AllowUserToAddRows = False
         Me.GridArti.AllowUserToDeleteRows = False
@@ -875,7 +875,7 @@ Partial Class FrmTraspasosDet
         Me.TabConsulta.Controls.Add(Me.FrameConsultas)
         Me.TabConsulta.Location = New System.Drawing.Point(4, 22)
         Me.TabConsulta.Name = "TabConsulta"
-        Me.TabConsulta.Size = New System.Drawing.Size(1092, 594)
+        Me.TabConsulta.Size = New System.Drawing.Size(1032, 554)
         Me.TabConsulta.Text = "Consulta"
         '
         'FrameConsultas
@@ -900,7 +900,7 @@ Partial Class FrmTraspasosDet
         Me.FrameConsultas.Controls.Add(Me.Label47)
         Me.FrameConsultas.Location = New System.Drawing.Point(3, 3)
         Me.FrameConsultas.Name = "FrameConsultas"
-        Me.FrameConsultas.Size = New System.Drawing.Size(1080, 120)
+        Me.FrameConsultas.Size = New System.Drawing.Size(1020, 120)
         Me.FrameConsultas.TabIndex = 0
         Me.FrameConsultas.Text = "Consultas"
         '
@@ -1055,7 +1055,7 @@ Partial Class FrmTraspasosDet
         '
         Me.Barra.Location = New System.Drawing.Point(10, 90)
         Me.Barra.Name = "Barra"
-        Me.Barra.Size = New System.Drawing.Size(1060, 15)
+        Me.Barra.Size = New System.Drawing.Size(1000, 15)
         Me.Barra.TabIndex = 17
         '
         'FrameAcciones
@@ -1065,7 +1065,7 @@ Partial Class FrmTraspasosDet
         Me.FrameAcciones.Controls.Add(Me.CmdAceptar)
         Me.FrameAcciones.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.FrameAcciones.Name = "FrameAcciones"
-        Me.FrameAcciones.Size = New System.Drawing.Size(1100, 60)
+        Me.FrameAcciones.Size = New System.Drawing.Size(1040, 60)
         Me.FrameAcciones.TabIndex = 1
         '
         'CmdAceptar
@@ -1227,7 +1227,7 @@ Partial Class FrmTraspasosDet
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1100, 680)
+        Me.ClientSize = New System.Drawing.Size(1040, 640)
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Traspaso"
         Me.Controls.Add(Me.SSTab)
