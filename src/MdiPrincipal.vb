@@ -31,6 +31,14 @@ Public Class MdiPrincipal
         Abrir(PartesContenidores)
     End Sub
 
+    Private Sub MnuTraspasosTodoTipoSuc_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosTodoTipoSuc.Click
+        Abrir(FrmTraspasosTodoTipoSuc)
+    End Sub
+
+    Private Sub MnuTraspasosSucursal_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosSucursal.Click
+        Abrir(FrmTraspasos)
+    End Sub
+
     Private Sub MnuMovtosDiariosAlmacen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuMovtosDiariosAlmacen.Click
         Abrir(frmMovtosDiariosAlmacen)
     End Sub
