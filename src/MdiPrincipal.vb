@@ -35,6 +35,85 @@ Public Class MdiPrincipal
         Abrir(FrmTraspasosTodoTipoSuc)
     End Sub
 
+    Private Sub MnuMovtosDiariosAlmacen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuMovtosDiariosAlmacen.Click
+        Abrir(frmMovtosDiariosAlmacen)
+    End Sub
+
+    Private Sub MnuKardexPorArticulo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuKardexPorArticulo.Click
+        Abrir(frmKardexPorArticulo)
+    End Sub
+
+    Private Sub MnuKardexPedimentoArticulo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuKardexPedimentoArticulo.Click
+        Abrir(frmKardexPedimentoArticulo)
+    End Sub
+
+    Private Sub MnuOperPorEstructura_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuOperPorEstructura.Click
+        Abrir(frmOperPorEstructura)
+    End Sub
+
+    Private Sub MnuSeguimientoPedidos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSeguimientoPedidos.Click
+        Abrir(FrmSeguimiento_Pedidos)
+    End Sub
+
+    Private Sub MnuPedidosVtaBackOrder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuPedidosVtaBackOrder.Click
+        Abrir(frmPedidosVtaEnBackOrder)
+    End Sub
+
+    Private Sub MnuExistenciasvsObjetivo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuExistenciasvsObjetivo.Click
+        Abrir(FrmExistenciasvsObjetivo)
+    End Sub
+
+    Private Sub MnuInvFisicos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuInvFisicos.Click
+        Abrir(frmInvFisicos)
+    End Sub
+
+    Private Sub MnuConfiguracionReparto_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuConfiguracionReparto.Click
+        Abrir(New frmConfiguracionOpciones)
+    End Sub
+
+    ' The day's deliveries and the vehicles list open these two with their record; until those
+    ' screens exist, the record is asked for here. The delivery's configuration is a dialog.
+    Private Sub MnuConfiguracionEntrega_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuConfiguracionEntrega.Click
+        Dim Solicitud As String = InputBox("Solicitud:", "Configuración de una entrega").Trim
+        If Solicitud = "" Then Exit Sub
+        Dim Entrega As String = InputBox("Entrega:", "Configuración de una entrega", "1")
+        If Not IsNumeric(Entrega) Then Exit Sub
+        Using Configuracion As New frmConfiguracionEntregas(CInt(Entrega), Solicitud)
+            Configuracion.ShowDialog()
+        End Using
+    End Sub
+
+    Private Sub MnuVehiculoRentaAbrir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuVehiculoRentaAbrir.Click
+        Dim Id As String = InputBox("Id del vehículo (0: uno nuevo):", "Vehículo de renta", "0")
+        If Not IsNumeric(Id) Then Exit Sub
+        Dim Vehiculo As New frmVehiculosRentaDetalle(CInt(Id))
+        Try
+            Abrir(Vehiculo)
+        Catch ex As Exception
+            Vehiculo.Dispose()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Vehículo de renta")
+        End Try
+    End Sub
+
+    ' The vehicle detail is a borderless form with no buttons for these: the screen that hosts it
+    ' calls them. Until a vehicles screen exists, this menu does it for the open vehicle.
+    Private Sub MnuVehiculoRentaAccion_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuVehiculoRentaGuardar.Click, MnuVehiculoRentaActivar.Click, MnuVehiculoRentaDesactivar.Click, MnuVehiculoRentaCerrar.Click
+        Dim Vehiculo As frmVehiculosRentaDetalle = TryCast(ActiveMdiChild, frmVehiculosRentaDetalle)
+        If Vehiculo Is Nothing Then Exit Sub
+        If sender Is MnuVehiculoRentaGuardar Then Vehiculo.Guardar()
+        If sender Is MnuVehiculoRentaActivar Then Vehiculo.ActivarVehiculo()
+        If sender Is MnuVehiculoRentaDesactivar Then Vehiculo.DesactivarVehiculo()
+        If sender Is MnuVehiculoRentaCerrar Then Vehiculo.Close()
+    End Sub
+
+    Private Sub MnuOrdenesReparto_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuOrdenesReparto.Click
+        Abrir(frmOrdenReparto)
+    End Sub
+
+    Private Sub MnuPeriodosEntrega_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuPeriodosEntrega.Click
+        Abrir(frmReportePeriodosEntrega)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub
