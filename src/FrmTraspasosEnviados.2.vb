@@ -266,7 +266,7 @@ Partial Public Class FrmTraspasosEnviados
 
     End Sub
 
-    Private Sub CmdRefrescar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmdRefrescar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRefrescar.Click
         RellenaGrid()
     End Sub
 

@@ -281,7 +281,7 @@ error_handler:
 
     End Sub
 
-    Private Sub CmdSalir_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CmdSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdSalir.Click
         Reset()
         Close()
     End Sub
@@ -290,7 +290,7 @@ error_handler:
     ''' Starts a blank document in edit mode. Reset and ResetTABS run after the controls are
     ''' enabled.
     ''' </summary>
-    Private Sub cmdNuevo_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmdNuevo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdNuevo.Click
 
         iTipoOpc = 1
         AccionMovtosInv = 1
@@ -309,7 +309,7 @@ error_handler:
     ''' Loads the current row's movement for editing. Only "TRAENV" movements must still be in
     ''' "CAPTURA"; other types go straight to loading.
     ''' </summary>
-    Private Sub cmdModificar_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmdModificar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdModificar.Click
         ' Only an empty grid is caught here. The row is then taken from CurrentCell.
         If Me.GridEnviados.Rows.Count < 1 Then
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Celda Invalida")
@@ -355,7 +355,7 @@ error_handler:
     ''' Opens the current row's movement read-only. Controls are deactivated and no status check is
     ''' made, so a movement of any status can be viewed.
     ''' </summary>
-    Private Sub cmdConsultar_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmdConsultar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdConsultar.Click
         If Me.GridEnviados.Rows.Count < 1 Then
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Celda Invalida")
             Exit Sub

@@ -5,7 +5,7 @@ Partial Public Class FrmTraspasosEnviados
 #Region "Inicializa Variables a Usar"
 #End Region
 
-    Private Sub cmdEliminar_Click(sender As Object, e As EventArgs)
+    Private Sub cmdEliminar_Click(sender As Object, e As EventArgs) Handles cmdEliminar.Click
         Dim Fila As Integer, Sucursal As String, FMovimiento As String
         ' Any value other than 5 makes RellenaGridDetalle read the received quantity from the
         ' query instead of copying the sent one.
@@ -18,7 +18,7 @@ Partial Public Class FrmTraspasosEnviados
         Fila = GridEnviados.CurrentRow.Index
 
         If Fila >= 0 Then
-            sTipoMovto = GridEnviados.Rows(Fila).Cells("ColTipoMovimiento").Value
+            sTipoMovto = GridEnviados.Rows(Fila).Cells("ColETipoMovimiento").Value
             ' Sent transfers and requests are keyed by the origin branch, and received transfers
             ' by the destination branch and the linked movement column.
             If (UCase(Trim(sTipoMovto)) = ("TRAENV")) Or (UCase(Trim(sTipoMovto)) = ("SOLTRA")) Then

@@ -7,7 +7,7 @@ Imports calvaTix.Conts
 Partial Public Class FrmTraspasosEnviados
     Inherits Form
 
-    Private Sub CmdAceptar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CmdAceptar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdAceptar.Click
         Dim stra As String
         Dim strb() As String
         Dim strResp() As String
@@ -189,7 +189,7 @@ Partial Public Class FrmTraspasosEnviados
         End Select
     End Sub
 
-    Private Sub CmdCancela_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmdCancela_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdCancela.Click
         RellenaGrid()
         AccionMovtosInv = 0
         ActivaAcciones()
@@ -319,7 +319,7 @@ MError:
         TxtCodigoArticulo.Focus()
     End Sub
 
-    Private Sub CmbCantidad_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CmbCantidad_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbCantidad.TextChanged
         If IsNumeric(CmbCantidad.Text) = True Then
             CalcularTotalArticulo()
         End If
@@ -428,7 +428,7 @@ MError:
         End If
     End Sub
 
-    Private Sub SSTab_Selecting(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlCancelEventArgs)
+    Private Sub SSTab_Selecting(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlCancelEventArgs) Handles SSTab.Selecting
         If iSelectTab = 1 Then
             ' A tab change goes through only when iSelectTab was set to 1 just before. The flag is
             ' cleared after one change, so the user cannot switch tabs by clicking.

@@ -318,7 +318,7 @@ MyError:
 
     End Sub
 
-    Private Sub btnDesactualizar_Click(sender As Object, e As EventArgs)
+    Private Sub btnDesactualizar_Click(sender As Object, e As EventArgs) Handles btnDesactualizar.Click
         Dim sTipo As String = ""
         Dim sMovto As String = ""
         Dim sId_Sucursal As String = ""
@@ -365,7 +365,7 @@ MyError:
     Private Sub GridArti_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridArti.CellContentClick
 
     End Sub
-    Private Sub Grid_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub Grid_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridEnviados.CellContentClick
         If e.RowIndex >= 0 Then
             ' Both ColEPoliza and ColECPoliza open the accounting entry, each reading its own
             ' column.

@@ -107,7 +107,7 @@ Partial Public Class FrmTraspasosRecibidos
         dpFecha1.Value = Pub_Muestra_Fecha(Now.Date, 0)
 
         Call pubRellenarCboSucursalesTrapasos(cboSucursalDesConsultaR, Glb_Id_Empresa, Glb_GrupoUsuario, 1, True, "")
-        Call pubRellenarCboSucursalesTrapasos(cboSucursalDesConsultaR, Glb_Id_Empresa, Glb_GrupoUsuario, 2, False, "")
+        Call pubRellenarCboSucursalesTrapasos(CboSucursalOriConsultaR, Glb_Id_Empresa, Glb_GrupoUsuario, 2, False, "")
         Call pubRellenarCboSucursales(cboOrigen, False, Glb_TipoSucursales_Almacen)
         Call pubRellenarCboSucursales(cboDestino, False, Glb_TipoSucursales_Almacen)
 

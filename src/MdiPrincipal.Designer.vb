@@ -26,6 +26,8 @@ Partial Class MdiPrincipal
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuTraspasos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuTraspasosTodoTipoSuc = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuTraspasosEnviados = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuTraspasosRecibidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
@@ -83,7 +85,7 @@ Partial Class MdiPrincipal
         '
         'MnuTraspasos
         '
-        Me.MnuTraspasos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuTraspasosTodoTipoSuc})
+        Me.MnuTraspasos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuTraspasosTodoTipoSuc, Me.MnuTraspasosEnviados, Me.MnuTraspasosRecibidos})
         Me.MnuTraspasos.Name = "MnuTraspasos"
         Me.MnuTraspasos.Text = "&Traspasos"
         '
@@ -91,6 +93,16 @@ Partial Class MdiPrincipal
         '
         Me.MnuTraspasosTodoTipoSuc.Name = "MnuTraspasosTodoTipoSuc"
         Me.MnuTraspasosTodoTipoSuc.Text = "Traspasos entre Sucursales (todos los tipos)"
+        '
+        'MnuTraspasosEnviados
+        '
+        Me.MnuTraspasosEnviados.Name = "MnuTraspasosEnviados"
+        Me.MnuTraspasosEnviados.Text = "Traspasos Enviados"
+        '
+        'MnuTraspasosRecibidos
+        '
+        Me.MnuTraspasosRecibidos.Name = "MnuTraspasosRecibidos"
+        Me.MnuTraspasosRecibidos.Text = "Traspasos Recibidos"
         'MnuSeguimientoPedidos
         '
         Me.MnuSeguimientoPedidos.Name = "MnuSeguimientoPedidos"
@@ -229,6 +241,8 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuTraspasos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuTraspasosTodoTipoSuc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuTraspasosEnviados As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuTraspasosRecibidos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSeguimientoPedidos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem

@@ -35,6 +35,14 @@ Public Class MdiPrincipal
         Abrir(FrmTraspasosTodoTipoSuc)
     End Sub
 
+    Private Sub MnuTraspasosEnviados_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosEnviados.Click
+        Abrir(FrmTraspasosEnviados)
+    End Sub
+
+    Private Sub MnuTraspasosRecibidos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosRecibidos.Click
+        Abrir(FrmTraspasosRecibidos)
+    End Sub
+
     Private Sub MnuMovtosDiariosAlmacen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuMovtosDiariosAlmacen.Click
         Abrir(frmMovtosDiariosAlmacen)
     End Sub
