@@ -34,7 +34,7 @@ Partial Public Class FrmTraspasosEnviados
         Else
             sEstatus = CboEstatusConsulta.Text
         End If
-        reg_Poliza = ALM_SP_Rpt_TraEnv(sSucursalOri, sSucursalDes, Trim(txtMovimientoConsulta.Text), _
+        reg_Poliza = ALM_SP_Rpt_TraEnv(sSucursalDes, sSucursalOri, Trim(txtMovimientoConsulta.Text), _
                                     Pub_FechayHora_Str(DpFechaIni.Value, 1), Pub_FechayHora_Str(DpFechaFin.Value, 2), _
                                     Trim(sEstatus))
 

@@ -488,6 +488,7 @@
         Me.DpFechaIni.Name = "DpFechaIni"
         Me.DpFechaIni.Size = New System.Drawing.Size(150, 22)
         Me.DpFechaIni.TabIndex = 25
+        Me.DpFechaIni.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '
         'Label4
         '
@@ -504,6 +505,7 @@
         Me.DpFechaFin.Name = "DpFechaFin"
         Me.DpFechaFin.Size = New System.Drawing.Size(150, 22)
         Me.DpFechaFin.TabIndex = 27
+        Me.DpFechaFin.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '
         'Label6
         '
@@ -688,6 +690,7 @@
         Me.DpFecha.Name = "DpFecha"
         Me.DpFecha.Size = New System.Drawing.Size(200, 22)
         Me.DpFecha.TabIndex = 50
+        Me.DpFecha.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '
         'Label18
         '
@@ -725,6 +728,7 @@
         Me.dpFecha1.Name = "dpFecha1"
         Me.dpFecha1.Size = New System.Drawing.Size(200, 22)
         Me.dpFecha1.TabIndex = 55
+        Me.dpFecha1.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '
         'Label16
         '
@@ -1136,7 +1140,7 @@
         'ColEEstatus
         '
         Me.ColEEstatus.HeaderText = "Estatus"
-        Me.ColEEstatus.Name = "ColEEstatus"
+        Me.ColEEstatus.Name = "ColEestatus"
         Me.ColEEstatus.ReadOnly = True
         '
         'ColEPoliza
@@ -1264,14 +1268,14 @@
         '
         Me.iva.DataPropertyName = "iva"
         Me.iva.HeaderText = "% IVA"
-        Me.iva.Name = "iva"
+        Me.iva.Name = "Iva"
         Me.iva.ReadOnly = True
         '
         'ImpIVA
         '
         Me.ImpIVA.DataPropertyName = "impiva"
         Me.ImpIVA.HeaderText = "Imp. IVA"
-        Me.ImpIVA.Name = "ImpIVA"
+        Me.ImpIVA.Name = "ImpIva"
         Me.ImpIVA.ReadOnly = True
         '
         'Importe
@@ -1299,7 +1303,7 @@
         '
         Me.subtotal.DataPropertyName = "subtotal"
         Me.subtotal.HeaderText = "Subtotal"
-        Me.subtotal.Name = "subtotal"
+        Me.subtotal.Name = "Subtotal"
         Me.subtotal.ReadOnly = True
         '
         'Movimientodet

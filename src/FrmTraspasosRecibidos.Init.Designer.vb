@@ -419,6 +419,7 @@
         Me.DpFechaIni.Name = "DpFechaIni"
         Me.DpFechaIni.Size = New System.Drawing.Size(150, 22)
         Me.DpFechaIni.TabIndex = 24
+        Me.DpFechaIni.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '
         'Label4
         '
@@ -435,6 +436,7 @@
         Me.DpFechaFin.Name = "DpFechaFin"
         Me.DpFechaFin.Size = New System.Drawing.Size(150, 22)
         Me.DpFechaFin.TabIndex = 26
+        Me.DpFechaFin.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '
         'Label6
         '
@@ -660,6 +662,7 @@
         Me.dpFecha.Name = "dpFecha"
         Me.dpFecha.Size = New System.Drawing.Size(200, 22)
         Me.dpFecha.TabIndex = 54
+        Me.dpFecha.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '
         'Label18
         '
@@ -697,6 +700,7 @@
         Me.dpFecha1.Name = "dpFecha1"
         Me.dpFecha1.Size = New System.Drawing.Size(200, 22)
         Me.dpFecha1.TabIndex = 59
+        Me.dpFecha1.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '
         'Label46
         '
@@ -829,7 +833,7 @@
         'ColREstatus
         '
         Me.ColREstatus.HeaderText = "Estatus"
-        Me.ColREstatus.Name = "ColREstatus"
+        Me.ColREstatus.Name = "ColRestatus"
         Me.ColREstatus.ReadOnly = True
         '
         'ColRPoliza
@@ -969,14 +973,14 @@
         '
         Me.iva.DataPropertyName = "iva"
         Me.iva.HeaderText = "% IVA"
-        Me.iva.Name = "iva"
+        Me.iva.Name = "Iva"
         Me.iva.ReadOnly = True
         '
         'ImpIVA
         '
         Me.ImpIVA.DataPropertyName = "impiva"
         Me.ImpIVA.HeaderText = "Imp. IVA"
-        Me.ImpIVA.Name = "ImpIVA"
+        Me.ImpIVA.Name = "ImpIva"
         Me.ImpIVA.ReadOnly = True
         '
         'Importe
@@ -1004,7 +1008,7 @@
         '
         Me.subtotal.DataPropertyName = "subtotal"
         Me.subtotal.HeaderText = "Subtotal"
-        Me.subtotal.Name = "subtotal"
+        Me.subtotal.Name = "Subtotal"
         Me.subtotal.ReadOnly = True
         '
         'Movimientodet

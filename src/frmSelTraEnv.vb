@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Picks a posted sent transfer (TRAENV) of the current company that the destination branch
-''' (Txt_Id_Sucursal_Des) has not received yet, from the origin branch (Txt_Id_Sucursal_Ori) when
+''' (Txt_Id_Sucursal_Des) has not received yet (no TRAREC but a cancelled one), from the origin branch (Txt_Id_Sucursal_Ori) when
 ''' one is given. Aceptar or a double click leaves it in sTraEnv_Sel, sConceptoTraEnv_Sel and
 ''' dFechaTraEnv_Sel; Cancelar leaves sTraEnv_Sel empty.
 ''' </summary>
@@ -19,7 +19,9 @@ Public Class frmSelTraEnv
     Private Sub Buscar()
         Dim Cmd As New SqlCommand("Select Movimiento, Folio, Id_Sucursal As Origen, Id_Sucursal1 As Destino, Fecha, Coalesce(Coment1, '') As Concepto" &
                                   " From MovtosInvent Where Id_Empresa = @Id_Empresa And Tipo = 'TRAENV' And Estatus = 'ACTUALIZAD'" &
-                                  " And Coalesce(Movimiento1, '') = '' And Id_Sucursal1 = @Destino And (@Origen = '' Or Id_Sucursal = @Origen)" &
+                                  " And Coalesce(Movimiento1, '') = '' And Not Exists (Select 1 From MovtosInvent R Where R.Id_Empresa = MovtosInvent.Id_Empresa" &
+                                  " And R.Movimiento1 = MovtosInvent.Movimiento And R.Tipo = 'TRAREC' And R.Estatus <> 'CANCELADO')" &
+                                  " And Id_Sucursal1 = @Destino And (@Origen = '' Or Id_Sucursal = @Origen)" &
                                   " Order By Fecha, Movimiento", Glb_cnnServer)
         Cmd.Parameters.AddWithValue("@Id_Empresa", Trim(Glb_Id_Empresa))
         Cmd.Parameters.AddWithValue("@Destino", Txt_Id_Sucursal_Des.Text.Trim)

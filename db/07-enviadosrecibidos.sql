@@ -1,0 +1,82 @@
+-- Sent transfers (FrmTraspasosEnviados) and received transfers (FrmTraspasosRecibidos), on the
+-- movement procedures of 06-traspasos.sql. Loaded after it.
+--   TRAENV captured on its own screen: id_sucursal = sender, id_sucursal1 = receiver; its lines
+--     keep in Pendiente what is still to be received.
+--   TRAREC of the received-transfers screen: it is sent to ALM_SP_Insertar_MovtosInvent as the
+--     screens send every transfer (origin, destination) with Movimiento1 = the TRAENV it receives,
+--     and lives at the receiving branch (id_sucursal = receiver), as the TRAREC of 06-traspasos.sql.
+
+-- A TRAREC given with the sending branch first is placed at the receiving one.
+CREATE FUNCTION dbo.alm_trarec_en_destino() RETURNS trigger
+LANGUAGE plpgsql AS $$
+DECLARE
+    vorigen text;
+BEGIN
+    SELECT e.id_sucursal INTO vorigen FROM dbo.movtosinvent e
+     WHERE e.id_empresa = NEW.id_empresa AND e.movimiento = NEW.movimiento1 AND e.tipo = 'TRAENV';
+    IF vorigen IS NOT NULL AND NEW.id_sucursal = vorigen AND coalesce(NEW.id_sucursal1, '') <> '' THEN
+        NEW.id_sucursal := NEW.id_sucursal1;
+        NEW.id_sucursal1 := vorigen;
+        NEW.cve_sucursal1 := dbo.alm_tienda(NEW.id_empresa, vorigen);
+    END IF;
+    RETURN NEW;
+END $$;
+
+CREATE TRIGGER trarec_en_destino BEFORE INSERT ON dbo.movtosinvent
+FOR EACH ROW WHEN (NEW.tipo = 'TRAREC') EXECUTE FUNCTION dbo.alm_trarec_en_destino();
+
+-- The lines of a TRAENV are pending to be received as they are saved.
+CREATE FUNCTION dbo.alm_traenv_pendiente() RETURNS trigger
+LANGUAGE plpgsql AS $$
+BEGIN
+    IF EXISTS (SELECT 1 FROM dbo.movtosinvent m WHERE m.id_empresa = NEW.id_empresa AND m.movimiento = NEW.movimiento AND m.tipo = 'TRAENV') THEN
+        NEW.pendiente := NEW.cantidad;
+    END IF;
+    RETURN NEW;
+END $$;
+
+CREATE TRIGGER traenv_pendiente BEFORE INSERT ON dbo.movtosinventdet
+FOR EACH ROW EXECUTE FUNCTION dbo.alm_traenv_pendiente();
+
+-- The sent list of 06-traspasos.sql (the requests that reached the sending branch) and, after
+-- them, the TRAENV captured on their own (not sent from a request), every status, each with the
+-- TRAREC that receives it (Movimiento1; X is empty while there is none). p1 filters the receiving
+-- branch and p2 the sending one, as for the requests.
+CREATE OR REPLACE FUNCTION dbo.alm_sp_rpt_traenv(pempresa text, p1 text DEFAULT '', p2 text DEFAULT '', pmovimiento text DEFAULT '',
+    pfechaini timestamp DEFAULT NULL, pfechafin timestamp DEFAULT NULL, pestatus text DEFAULT '')
+RETURNS TABLE (sucorigen text, movimiento text, tipomovimiento text, folioalmacen text, sucdestino text, movimiento1 text,
+               tipomovimiento1 text, folioalmacen1 text, estatus text, poliza text, fecha timestamp, concepto text, renglones int,
+               cantart numeric, subtotal numeric, impiva numeric, importe numeric, fum timestamp, id_usuario text,
+               entrada_salida text, cfdi_traslado text, xml_traslado text, x text)
+LANGUAGE sql STABLE AS $$
+    SELECT s.id_sucursal, s.movimiento, s.tipo, coalesce(s.folio, ''), coalesce(s.id_sucursal1, ''), coalesce(e.movimiento, ''),
+           coalesce(e.tipo, ''), coalesce(e.folio, ''), s.estatus,
+           coalesce((SELECT min(d.poliza) FROM dbo.movtosinventdet d WHERE d.id_empresa = e.id_empresa AND d.movimiento = e.movimiento), ''),
+           s.fecha, coalesce(s.coment1, ''), s.renglones, s.cantart, s.costo, s.ivacosto, s.costo + s.ivacosto,
+           coalesce(s.fum, s.fecha), coalesce(s.id_usuario, ''), coalesce(o.entrada_salida, ''), ''::text, ''::text, coalesce(e.movimiento, '')
+    FROM dbo.movtosinvent s
+    LEFT JOIN dbo.movtosinvent e ON e.id_empresa = s.id_empresa AND e.movimiento = s.movimiento1 AND e.tipo = 'TRAENV'
+    LEFT JOIN dbo.operacionesinv o ON o.id_empresa = s.id_empresa AND o.id_sucursal = s.id_sucursal AND o.tipo = s.tipo
+    WHERE s.id_empresa = pempresa AND s.tipo = 'SOLTRA' AND s.estatus <> 'CAPTURA'
+      AND (coalesce(p1, '') = '' OR s.id_sucursal1 = p1) AND (coalesce(p2, '') = '' OR s.id_sucursal = p2)
+      AND (coalesce(pmovimiento, '') = '' OR s.movimiento = pmovimiento OR e.movimiento = pmovimiento)
+      AND (pfechaini IS NULL OR s.fecha >= pfechaini) AND (pfechafin IS NULL OR s.fecha <= pfechafin)
+      AND (coalesce(pestatus, '') = '' OR s.estatus = pestatus)
+    UNION ALL
+    SELECT t.id_sucursal, t.movimiento, t.tipo, coalesce(t.folio, ''), coalesce(t.id_sucursal1, ''), coalesce(r.movimiento, ''),
+           coalesce(r.tipo, ''), coalesce(r.folio, ''), t.estatus,
+           coalesce((SELECT min(d.poliza) FROM dbo.movtosinventdet d WHERE d.id_empresa = t.id_empresa AND d.movimiento = t.movimiento), ''),
+           t.fecha, coalesce(t.coment1, ''), t.renglones, t.cantart, t.costo, t.ivacosto, t.costo + t.ivacosto,
+           coalesce(t.fum, t.fecha), coalesce(t.id_usuario, ''), coalesce(o.entrada_salida, ''), ''::text, ''::text, coalesce(r.movimiento, '')
+    FROM dbo.movtosinvent t
+    LEFT JOIN LATERAL (SELECT x.movimiento, x.tipo, x.folio FROM dbo.movtosinvent x
+                        WHERE x.id_empresa = t.id_empresa AND x.movimiento1 = t.movimiento AND x.tipo = 'TRAREC' AND x.estatus <> 'CANCELADO'
+                        ORDER BY x.fecha DESC, x.movimiento DESC LIMIT 1) r ON true
+    LEFT JOIN dbo.operacionesinv o ON o.id_empresa = t.id_empresa AND o.id_sucursal = t.id_sucursal AND o.tipo = t.tipo
+    WHERE t.id_empresa = pempresa AND t.tipo = 'TRAENV' AND coalesce(t.tipofactura, '') <> 'SOLTRA'
+      AND (coalesce(p1, '') = '' OR t.id_sucursal1 = p1) AND (coalesce(p2, '') = '' OR t.id_sucursal = p2)
+      AND (coalesce(pmovimiento, '') = '' OR t.movimiento = pmovimiento OR r.movimiento = pmovimiento)
+      AND (pfechaini IS NULL OR t.fecha >= pfechaini) AND (pfechafin IS NULL OR t.fecha <= pfechafin)
+      AND (coalesce(pestatus, '') = '' OR t.estatus = pestatus)
+    ORDER BY 11, 2;
+$$;

@@ -1,0 +1,241 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports Excel = Microsoft.Office.Interop.Excel
+
+''' <summary>
+''' Sent transfers (TRAENV) and received transfers (TRAREC) between MTY (store 01) and GDL (store
+''' 02), through the two screens as the main window's Traspasos menu opens them. Every test
+''' leaves the stock as it found it: what it posts it unposts again.
+''' </summary>
+<Collection("Pantallas")>
+Public Class EnviadosRecibidosTests
+
+    Private Shared Function Abrir(Of T As Form)(ByVal Menu As Func(Of MdiPrincipal, ToolStripMenuItem)) As T
+        Dim P As New Pantalla(Sub(f)
+                                  Pantalla.Control(Of TextBox)(f, "txtUsuario").Text = "ROOT"
+                                  Pantalla.Control(Of TextBox)(f, "txtPassword").Text = "A"
+                                  Pantalla.Control(Of Button)(f, "btnVerificar").PerformClick()
+                              End Sub)
+        Dim Acceso As Boolean
+        P.Correr(Sub() Acceso = Global.calvaTix.My.MyApplication.Acceder())
+        Assert.True(Acceso)
+        Dim Principal As MdiPrincipal = Global.calvaTix.My.MyProject.Forms.MdiPrincipal
+        Principal.Show()
+        Menu(Principal).PerformClick()
+        Return Principal.MdiChildren.OfType(Of T)().Single()
+    End Function
+
+    Private Shared Function Boton(ByVal Forma As Form, ByVal Nombre As String) As Button
+        Return Pantalla.Control(Of Button)(Forma, Nombre)
+    End Function
+
+    Private Shared Function Valor(ByVal Sql As String, ByVal Movimiento As String) As Object
+        Dim Cmd As New SqlCommand(Sql, Glb_cnnServer)
+        Cmd.Parameters.AddWithValue("@M", Movimiento)
+        Return Cmd.ExecuteScalar()
+    End Function
+
+    Private Shared Function Existencia(ByVal Tienda As String, ByVal Articulo As String) As Decimal
+        Dim Cmd As New SqlCommand("Select Coalesce(Sum(Existencia), 0) From Existencias Where Id_Empresa = 'EAGLE' And Tienda = @T And Articulo = @A", Glb_cnnServer)
+        Cmd.Parameters.AddWithValue("@T", Tienda)
+        Cmd.Parameters.AddWithValue("@A", Articulo)
+        Return CDec(Cmd.ExecuteScalar())
+    End Function
+
+    Private Shared Function Estatus(ByVal Movimiento As String) As String
+        Return CStr(Valor("Select Estatus From MovtosInvent Where Movimiento = @M", Movimiento))
+    End Function
+
+    ''' <summary>Makes the grid's row of the movement (in the column given) the current one.</summary>
+    Private Shared Sub Fila(ByVal Grid As DataGridView, ByVal Columna As String, ByVal Movimiento As String)
+        Dim R As DataGridViewRow = Grid.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells(Columna).Value) = Movimiento)
+        Grid.CurrentCell = R.Cells(Columna)
+    End Sub
+
+    ''' <summary>A new sent transfer MTY to GDL with its lines (article, quantity), still in CAPTURA.</summary>
+    Private Shared Function Capturar(ByVal F As FrmTraspasosEnviados, ByVal P As Pantalla, ByVal Concepto As String, ByVal ParamArray Lineas() As Object) As String
+        P.Correr(Sub() Boton(F, "cmdNuevo").PerformClick())
+        F.cboOrigen.Text = "MTY"
+        F.cboDestino.Text = "GDL"
+        F.TxtConcepto.Text = Concepto
+        P.Correr(Sub() Boton(F, "CmdAceptar").PerformClick())
+        Dim Movimiento As String = F.txtMovimiento.Text
+        Assert.Equal("CAPTURA", Estatus(Movimiento))
+        For i As Integer = 0 To Lineas.Length - 1 Step 2
+            F.TxtCodigoArticulo.Text = CStr(Lineas(i))
+            P.Correr(Sub() GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.TxtCodigoArticulo, {EventArgs.Empty}))
+            F.CmbCantidad.Text = CStr(Lineas(i + 1))
+            P.Correr(Sub() Boton(F, "cmdAgregaaArt").PerformClick())
+        Next
+        Return Movimiento
+    End Function
+
+    Private Shared Function Enviados(ByVal F As FrmTraspasosEnviados, ByVal P As Pantalla) As DataGridView
+        F.CboSucursalOriConsultaE.Text = "MTY"
+        P.Correr(Sub() Boton(F, "cmdRefrescar").PerformClick())
+        Return F.GridEnviados
+    End Function
+
+    <Fact>
+    Public Sub DosArticulosSeEnvianSeActualizanYSeDesactualizan()
+        Dim F = Abrir(Of FrmTraspasosEnviados)(Function(m) m.MnuTraspasosEnviados)
+        Try
+            Dim Antes As Decimal() = {Existencia("01", "100001"), Existencia("01", "200001")}
+            Dim P As New Pantalla
+            Dim Movimiento As String = Capturar(F, P, "Envio de prueba", "100001", 2, "200001", 1)
+            Assert.Equal(2, F.GridArti.Rows.Count)
+            ' Saving the lines offers to post the transfer at once.
+            P.Correr(Sub() Boton(F, "CmdAceptar").PerformClick())
+            Assert.Contains(P.Mensajes, Function(m) m.StartsWith("Deseas Actualizar  el Movimiento : TRAENV-" & Movimiento))
+            Assert.Equal("ACTUALIZAD", Estatus(Movimiento))
+            Assert.Equal({Antes(0) - 2, Antes(1) - 1}, {Existencia("01", "100001"), Existencia("01", "200001")})
+            Assert.Equal(3D, CDec(Valor("Select CantArt From MovtosInvent Where Movimiento = @M", Movimiento)))
+
+            Fila(Enviados(F, P), "ColEMovimiento", Movimiento)
+            P.Correr(Sub() Boton(F, "btnDesactualizar").PerformClick())
+            Assert.Equal("CAPTURA", Estatus(Movimiento))
+            Assert.Equal(Antes, {Existencia("01", "100001"), Existencia("01", "200001")})
+
+            ' Cancelled while in CAPTURA.
+            Fila(F.GridEnviados, "ColEMovimiento", Movimiento)
+            P.Correr(Sub() Boton(F, "cmdEliminar").PerformClick())
+            Assert.Equal("CANCELADO", Estatus(Movimiento))
+            Assert.Contains("El Movimiento se Elimino satisfactoriamente ", P.Mensajes)
+        Finally
+            F.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnEnvioSeImprimeYLaListaSeExportaAExcel()
+        Dim F = Abrir(Of FrmTraspasosEnviados)(Function(m) m.MnuTraspasosEnviados)
+        Try
+            Dim P As New Pantalla
+            Dim Movimiento As String = Capturar(F, P, "Envio para imprimir", "100001", 1)
+            P.Correr(Sub() Boton(F, "CmdAceptar").PerformClick())
+            Fila(Enviados(F, P), "ColEMovimiento", Movimiento)
+            P.Correr(Sub() Boton(F, "CmdReporteResumido").PerformClick())
+            Dim Visor As FrmReporte = Application.OpenForms.OfType(Of FrmReporte)().Last()
+            Assert.StartsWith("Reporte: rptTraspasos_", Pantalla.Control(Of Label)(Visor, "LblReporte").Text)
+            Dim Datos = Pantalla.Control(Of DataGridView)(Visor, "GridDatos")
+            Assert.Equal("100001", Datos.Rows.Cast(Of DataGridViewRow).Single().Cells("Articulo").Value)
+            Visor.Close()
+
+            P.Correr(Sub() Boton(F, "BtnExportarAExcel").PerformClick())
+            Dim Ruta As String = P.Mensajes.Last().Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).Last()
+            Dim Hoja As Excel.Worksheet = New Excel.Application().Workbooks.Open(Ruta, False, True).Worksheets(1)
+            Assert.Equal("Movimiento", CStr(Hoja.Cells(1, 2).Value))
+            Assert.Contains(Movimiento, Enumerable.Range(2, F.GridEnviados.Rows.Count).Select(Function(r) CStr(Hoja.Cells(r, 2).Value)))
+
+            Fila(F.GridEnviados, "ColEMovimiento", Movimiento)
+            P.Correr(Sub() Boton(F, "btnDesactualizar").PerformClick())
+            Fila(F.GridEnviados, "ColEMovimiento", Movimiento)
+            P.Correr(Sub() Boton(F, "cmdEliminar").PerformClick())
+            Assert.Equal("CANCELADO", Estatus(Movimiento))
+        Finally
+            F.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SinConceptoNoSeGuardaNiSePasaDeLoDisponibleYNoSeActualizaDosVeces()
+        Dim F = Abrir(Of FrmTraspasosEnviados)(Function(m) m.MnuTraspasosEnviados)
+        Try
+            Dim P As New Pantalla
+            P.Correr(Sub() Boton(F, "cmdNuevo").PerformClick())
+            F.cboOrigen.Text = "MTY"
+            F.cboDestino.Text = "GDL"
+            P.Correr(Sub() Boton(F, "CmdAceptar").PerformClick())
+            Assert.Equal({"El Campo Concepto es obligatorio"}, P.Mensajes)
+            Assert.Equal("", F.txtMovimiento.Text)
+
+            Dim Antes As Decimal = Existencia("01", "100001")
+            Dim Movimiento As String = Capturar(F, P, "Envio de mas", "100001", Antes + 1)
+            Assert.Contains(P.Mensajes, Function(m) m.StartsWith("La cantidad solicitada supera la disponible"))
+            Assert.Equal(0, F.GridArti.Rows.Count)
+            F.TxtCodigoArticulo.Text = "100001"
+            P.Correr(Sub() GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.TxtCodigoArticulo, {EventArgs.Empty}))
+            F.CmbCantidad.Text = "1"
+            P.Correr(Sub() Boton(F, "cmdAgregaaArt").PerformClick())
+            P.Correr(Sub() Boton(F, "CmdAceptar").PerformClick())
+            Assert.Equal("ACTUALIZAD", Estatus(Movimiento))
+
+            ' Posting it again is refused and the stock stays as the first post left it.
+            P.Mensajes.Clear()
+            Fila(Enviados(F, P), "ColEMovimiento", Movimiento)
+            P.Correr(Sub() Boton(F, "BtnActualizar").PerformClick())
+            Assert.Equal("El Movimiento no cuenta con un estatus CAPTURA", P.Mensajes.Last())
+            Assert.Equal(Antes - 1, Existencia("01", "100001"))
+            ' Nor is a posted one deleted.
+            P.Correr(Sub() Boton(F, "cmdEliminar").PerformClick())
+            Assert.Equal("El Movimiento no cuenta con un estatus CAPTURA", P.Mensajes.Last())
+
+            P.Correr(Sub() Boton(F, "btnDesactualizar").PerformClick())
+            Assert.Equal(Antes, Existencia("01", "100001"))
+            Fila(F.GridEnviados, "ColEMovimiento", Movimiento)
+            P.Correr(Sub() Boton(F, "cmdEliminar").PerformClick())
+        Finally
+            F.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnEnvioSeRecibeEnElDestinoYSeActualiza()
+        Dim F = Abrir(Of FrmTraspasosRecibidos)(Function(m) m.MnuTraspasosRecibidos)
+        ' The sent transfer MTY to GDL, posted.
+        Dim Envio As String() = ALM_SP_Insertar_MovtosInvent({"EAGLE", "MTY", "GDL", Pub_FechayHora_Str(Now, 0), "0", "TRAENV", "Envio a recibir", "", "0", "", "", ""}, Nothing)
+        Dim Lineas As New DataTable
+        Lineas.Columns.Add("Articulo")
+        Lineas.Columns.Add("enviada", GetType(Decimal))
+        Lineas.Columns.Add("costo", GetType(Decimal))
+        Lineas.Columns.Add("iva", GetType(Decimal))
+        Lineas.Rows.Add("100001", 3, 850, 16)
+        Lineas.Rows.Add("200001", 2, 320, 16)
+        Assert.Equal("0", ALM_SP_Modifica_MovtosInvent({Envio(0), Pub_FechayHora_Str(Now, 0), "", "Envio a recibir", "", "", "", "", "", "ROOT"}, Lineas)(0))
+        Assert.True(ALM_SP_Actualizar_MovtosInvent("EAGLE", "MTY", Envio(0)))
+        Dim Antes As Decimal() = {Existencia("02", "100001"), Existencia("02", "200001")}
+
+        Try
+            Dim P As New Pantalla(Sub(d)
+                                      Dim Lista = Pantalla.Control(Of DataGridView)(d, "Grid")
+                                      Fila(Lista, "Movimiento", Envio(0))
+                                      Pantalla.Control(Of Button)(d, "CmdAceptar").PerformClick()
+                                  End Sub)
+            P.Correr(Sub() Boton(F, "btnRecepcionar").PerformClick())
+            F.cboOrigen.Text = "MTY"
+            F.cboDestino.Text = "GDL"
+            P.Correr(Sub() Boton(F, "btnBuscaOC").PerformClick())
+            Assert.Equal(Envio(0), F.txtMovTraEnv.Text)
+            Assert.Equal("Envio a recibir", F.TxtConcepto.Text)
+            ' The whole sent quantity is proposed as received.
+            Assert.Equal({3D, 2D}, F.GridArti.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(r.Cells("Recibida").Value)).ToArray())
+            P.Correr(Sub() Boton(F, "CmdAceptar").PerformClick())
+            Dim Recibo As String = CStr(Valor("Select Movimiento From MovtosInvent Where Tipo = 'TRAREC' And Movimiento1 = @M", Envio(0)))
+            Assert.Equal("GDL", CStr(Valor("Select Id_Sucursal From MovtosInvent Where Movimiento = @M", Recibo)))
+            Assert.Equal("CAPTURA", Estatus(Recibo))
+
+            ' Under Mono the screen's CboUsuarios.SelectedValue = 0 finds no "TODOS" (its value is text),
+            ' so the user picks it, as on screen.
+            F.CboUsuarios.SelectedIndex = 0
+            P.Correr(Sub() Boton(F, "cmdRefrescar").PerformClick())
+            Fila(F.GridRecibidos, "colRMovimiento1", Recibo)
+            Assert.Equal(Envio(0), F.GridRecibidos.CurrentRow.Cells("ColRMovimiento").Value)
+            P.Correr(Sub() Boton(F, "BtnActualizar").PerformClick())
+            Assert.Equal("ACTUALIZAD", Estatus(Recibo))
+            Assert.Equal({Antes(0) + 3, Antes(1) + 2}, {Existencia("02", "100001"), Existencia("02", "200001")})
+
+            ' Unposting the receipt takes the stock out of GDL again; then it is cancelled.
+            Fila(F.GridRecibidos, "colRMovimiento1", Recibo)
+            P.Correr(Sub() Boton(F, "btnDesactualizar").PerformClick())
+            Assert.Equal(Antes, {Existencia("02", "100001"), Existencia("02", "200001")})
+            Fila(F.GridRecibidos, "colRMovimiento1", Recibo)
+            P.Correr(Sub() Boton(F, "cmdEliminar").PerformClick())
+            Assert.Equal("CANCELADO", Estatus(Recibo))
+        Finally
+            F.Close()
+            SP_DesactualizarMovtoInvent("EAGLE", "MTY", Envio(0))
+            SP_EliminarMovtoInvent("EAGLE", "MTY", Envio(0))
+        End Try
+    End Sub
+
+End Class
