@@ -194,6 +194,7 @@ Public Class EnviadosRecibidosTests
         Assert.Equal("0", ALM_SP_Modifica_MovtosInvent({Envio(0), Pub_FechayHora_Str(Now, 0), "", "Envio a recibir", "", "", "", "", "", "ROOT"}, Lineas)(0))
         Assert.True(ALM_SP_Actualizar_MovtosInvent("EAGLE", "MTY", Envio(0)))
         Dim Antes As Decimal() = {Existencia("02", "100001"), Existencia("02", "200001")}
+        Dim Nuevo As Boolean = CInt(Valor("Select Count(*) From Existencias Where Tienda = '02' And Articulo = @M", "200001")) = 0
 
         Try
             Dim P As New Pantalla(Sub(d)
@@ -235,6 +236,8 @@ Public Class EnviadosRecibidosTests
             F.Close()
             SP_DesactualizarMovtoInvent("EAGLE", "MTY", Envio(0))
             SP_EliminarMovtoInvent("EAGLE", "MTY", Envio(0))
+            ' The stock row that the receipt opened at GDL goes again, as the physical counts list them.
+            If Nuevo Then Valor("Delete From Existencias Where Tienda = '02' And Articulo = @M And Existencia = 0", "200001")
         End Try
     End Sub
 
