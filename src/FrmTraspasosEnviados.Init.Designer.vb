@@ -172,9 +172,9 @@
         Me.Panel1.Controls.Add(Me.Label45)
         Me.Panel1.Controls.Add(Me.TxtTotImpIva)
         Me.Panel1.Controls.Add(Me.txtTotImporte)
-        Me.Panel1.Location = New System.Drawing.Point(4, 596)
+        Me.Panel1.Location = New System.Drawing.Point(4, 550)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(1150, 40)
+        Me.Panel1.Size = New System.Drawing.Size(970, 40)
         Me.Panel1.TabIndex = 0
         '
         'GridArti
@@ -185,9 +185,9 @@
         Me.GridArti.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.GridArti.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColRenglon, Me.Articulo, Me.Descripcion, Me.UnidadVta, Me.Enviada, Me.Recibida, Me.Pendiente, Me.CostoUnitario, Me.iva, Me.ImpIVA, Me.Importe, Me.PorcDscto, Me.Dscto, Me.subtotal, Me.Movimientodet})
         Me.GridArti.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.GridArti.Location = New System.Drawing.Point(4, 260)
+        Me.GridArti.Location = New System.Drawing.Point(4, 326)
         Me.GridArti.Name = "GridArti"
-        Me.GridArti.Size = New System.Drawing.Size(1150, 330)
+        Me.GridArti.Size = New System.Drawing.Size(970, 220)
         Me.GridArti.TabIndex = 1
         '
         'FrameArticulos
@@ -230,7 +230,7 @@
         Me.FrameArticulos.Controls.Add(Me.txtDisponible)
         Me.FrameArticulos.Location = New System.Drawing.Point(4, 158)
         Me.FrameArticulos.Name = "FrameArticulos"
-        Me.FrameArticulos.Size = New System.Drawing.Size(1150, 136)
+        Me.FrameArticulos.Size = New System.Drawing.Size(970, 164)
         Me.FrameArticulos.TabIndex = 2
         Me.FrameArticulos.Text = "Articulos"
         '
@@ -241,9 +241,9 @@
         Me.gpoRec.Controls.Add(Me.txtFolio1)
         Me.gpoRec.Controls.Add(Me.txtMovimiento1)
         Me.gpoRec.Controls.Add(Me.dpFecha1)
-        Me.gpoRec.Location = New System.Drawing.Point(570, 76)
+        Me.gpoRec.Location = New System.Drawing.Point(500, 76)
         Me.gpoRec.Name = "gpoRec"
-        Me.gpoRec.Size = New System.Drawing.Size(570, 70)
+        Me.gpoRec.Size = New System.Drawing.Size(465, 70)
         Me.gpoRec.TabIndex = 3
         Me.gpoRec.Text = "TRASPASO RECIBIDO"
         '
@@ -257,7 +257,7 @@
         Me.gpoEnv.Controls.Add(Me.DpFecha)
         Me.gpoEnv.Location = New System.Drawing.Point(4, 76)
         Me.gpoEnv.Name = "gpoEnv"
-        Me.gpoEnv.Size = New System.Drawing.Size(560, 70)
+        Me.gpoEnv.Size = New System.Drawing.Size(490, 70)
         Me.gpoEnv.TabIndex = 4
         Me.gpoEnv.Text = "TRASPASO ENVIADO"
         '
@@ -275,7 +275,7 @@
         Me.FrameVenta.Controls.Add(Me.txtComentarios)
         Me.FrameVenta.Location = New System.Drawing.Point(4, 4)
         Me.FrameVenta.Name = "FrameVenta"
-        Me.FrameVenta.Size = New System.Drawing.Size(1150, 150)
+        Me.FrameVenta.Size = New System.Drawing.Size(970, 150)
         Me.FrameVenta.TabIndex = 5
         Me.FrameVenta.Text = "Traspaso"
         '
@@ -286,9 +286,9 @@
         Me.GridEnviados.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.GridEnviados.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColESucursalOri, Me.ColEMovimiento, Me.ColETipoMovimiento, Me.ColEFolioAlmacen, Me.ColESucursalDes, Me.colEMovimiento1, Me.ColETipoMovimiento1, Me.ColEFolio1Almacen, Me.ColEEstatus, Me.ColEPoliza, Me.ColEFecha, Me.ColEConcepto, Me.ColERenglones, Me.ColECantidadArt, Me.ColESubtotal, Me.ColEImpIva, Me.ColEImporte, Me.ColEFum, Me.ColEId_Usuario, Me.ColEES})
         Me.GridEnviados.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.GridEnviados.Location = New System.Drawing.Point(4, 90)
+        Me.GridEnviados.Location = New System.Drawing.Point(4, 88)
         Me.GridEnviados.Name = "GridEnviados"
-        Me.GridEnviados.Size = New System.Drawing.Size(1150, 540)
+        Me.GridEnviados.Size = New System.Drawing.Size(970, 480)
         Me.GridEnviados.TabIndex = 6
         '
         'FrameConsultas
@@ -308,7 +308,7 @@
         Me.FrameConsultas.Controls.Add(Me.Barra)
         Me.FrameConsultas.Location = New System.Drawing.Point(4, 4)
         Me.FrameConsultas.Name = "FrameConsultas"
-        Me.FrameConsultas.Size = New System.Drawing.Size(1150, 80)
+        Me.FrameConsultas.Size = New System.Drawing.Size(970, 80)
         Me.FrameConsultas.TabIndex = 7
         Me.FrameConsultas.Text = "Filtros"
         '
@@ -320,7 +320,7 @@
         Me.TabCaptura.Controls.Add(Me.FrameVenta)
         Me.TabCaptura.Location = New System.Drawing.Point(4, 22)
         Me.TabCaptura.Name = "TabCaptura"
-        Me.TabCaptura.Size = New System.Drawing.Size(1162, 644)
+        Me.TabCaptura.Size = New System.Drawing.Size(982, 594)
         Me.TabCaptura.TabIndex = 8
         Me.TabCaptura.Text = "Captura"
         Me.TabCaptura.UseVisualStyleBackColor = True
@@ -331,18 +331,18 @@
         Me.TabConsulta.Controls.Add(Me.FrameConsultas)
         Me.TabConsulta.Location = New System.Drawing.Point(4, 22)
         Me.TabConsulta.Name = "TabConsulta"
-        Me.TabConsulta.Size = New System.Drawing.Size(1162, 644)
+        Me.TabConsulta.Size = New System.Drawing.Size(982, 594)
         Me.TabConsulta.TabIndex = 9
         Me.TabConsulta.Text = "Consulta"
         Me.TabConsulta.UseVisualStyleBackColor = True
         '
         'SSTab
         '
-        Me.SSTab.Controls.Add(Me.TabCaptura)
         Me.SSTab.Controls.Add(Me.TabConsulta)
-        Me.SSTab.Location = New System.Drawing.Point(4, 60)
+        Me.SSTab.Controls.Add(Me.TabCaptura)
+        Me.SSTab.Location = New System.Drawing.Point(4, 56)
         Me.SSTab.Name = "SSTab"
-        Me.SSTab.Size = New System.Drawing.Size(1170, 670)
+        Me.SSTab.Size = New System.Drawing.Size(990, 620)
         Me.SSTab.TabIndex = 10
         '
         'FrameAcciones
@@ -361,7 +361,7 @@
         Me.FrameAcciones.Controls.Add(Me.CmdSalir)
         Me.FrameAcciones.Location = New System.Drawing.Point(4, 0)
         Me.FrameAcciones.Name = "FrameAcciones"
-        Me.FrameAcciones.Size = New System.Drawing.Size(1170, 80)
+        Me.FrameAcciones.Size = New System.Drawing.Size(990, 52)
         Me.FrameAcciones.TabIndex = 11
         Me.FrameAcciones.Text = "Acciones"
         '
@@ -369,106 +369,106 @@
         '
         Me.cmdNuevo.Location = New System.Drawing.Point(8, 20)
         Me.cmdNuevo.Name = "cmdNuevo"
-        Me.cmdNuevo.Size = New System.Drawing.Size(95, 22)
+        Me.cmdNuevo.Size = New System.Drawing.Size(74, 22)
         Me.cmdNuevo.TabIndex = 12
         Me.cmdNuevo.Text = "Nuevo"
         Me.cmdNuevo.UseVisualStyleBackColor = True
         '
         'cmdModificar
         '
-        Me.cmdModificar.Location = New System.Drawing.Point(109, 20)
+        Me.cmdModificar.Location = New System.Drawing.Point(88, 20)
         Me.cmdModificar.Name = "cmdModificar"
-        Me.cmdModificar.Size = New System.Drawing.Size(95, 22)
+        Me.cmdModificar.Size = New System.Drawing.Size(74, 22)
         Me.cmdModificar.TabIndex = 13
         Me.cmdModificar.Text = "Modificar"
         Me.cmdModificar.UseVisualStyleBackColor = True
         '
         'cmdConsultar
         '
-        Me.cmdConsultar.Location = New System.Drawing.Point(210, 20)
+        Me.cmdConsultar.Location = New System.Drawing.Point(168, 20)
         Me.cmdConsultar.Name = "cmdConsultar"
-        Me.cmdConsultar.Size = New System.Drawing.Size(95, 22)
+        Me.cmdConsultar.Size = New System.Drawing.Size(74, 22)
         Me.cmdConsultar.TabIndex = 14
         Me.cmdConsultar.Text = "Consultar"
         Me.cmdConsultar.UseVisualStyleBackColor = True
         '
         'cmdEliminar
         '
-        Me.cmdEliminar.Location = New System.Drawing.Point(311, 20)
+        Me.cmdEliminar.Location = New System.Drawing.Point(248, 20)
         Me.cmdEliminar.Name = "cmdEliminar"
-        Me.cmdEliminar.Size = New System.Drawing.Size(95, 22)
+        Me.cmdEliminar.Size = New System.Drawing.Size(74, 22)
         Me.cmdEliminar.TabIndex = 15
         Me.cmdEliminar.Text = "Eliminar"
         Me.cmdEliminar.UseVisualStyleBackColor = True
         '
         'CmdAceptar
         '
-        Me.CmdAceptar.Location = New System.Drawing.Point(412, 20)
+        Me.CmdAceptar.Location = New System.Drawing.Point(328, 20)
         Me.CmdAceptar.Name = "CmdAceptar"
-        Me.CmdAceptar.Size = New System.Drawing.Size(95, 22)
+        Me.CmdAceptar.Size = New System.Drawing.Size(74, 22)
         Me.CmdAceptar.TabIndex = 16
         Me.CmdAceptar.Text = "Aceptar"
         Me.CmdAceptar.UseVisualStyleBackColor = True
         '
         'CmdCancela
         '
-        Me.CmdCancela.Location = New System.Drawing.Point(513, 20)
+        Me.CmdCancela.Location = New System.Drawing.Point(408, 20)
         Me.CmdCancela.Name = "CmdCancela"
-        Me.CmdCancela.Size = New System.Drawing.Size(95, 22)
+        Me.CmdCancela.Size = New System.Drawing.Size(74, 22)
         Me.CmdCancela.TabIndex = 17
         Me.CmdCancela.Text = "Cancelar"
         Me.CmdCancela.UseVisualStyleBackColor = True
         '
         'cmdRefrescar
         '
-        Me.cmdRefrescar.Location = New System.Drawing.Point(614, 20)
+        Me.cmdRefrescar.Location = New System.Drawing.Point(488, 20)
         Me.cmdRefrescar.Name = "cmdRefrescar"
-        Me.cmdRefrescar.Size = New System.Drawing.Size(95, 22)
+        Me.cmdRefrescar.Size = New System.Drawing.Size(74, 22)
         Me.cmdRefrescar.TabIndex = 18
         Me.cmdRefrescar.Text = "Refrescar"
         Me.cmdRefrescar.UseVisualStyleBackColor = True
         '
         'BtnActualizar
         '
-        Me.BtnActualizar.Location = New System.Drawing.Point(715, 20)
+        Me.BtnActualizar.Location = New System.Drawing.Point(568, 20)
         Me.BtnActualizar.Name = "BtnActualizar"
-        Me.BtnActualizar.Size = New System.Drawing.Size(95, 22)
+        Me.BtnActualizar.Size = New System.Drawing.Size(74, 22)
         Me.BtnActualizar.TabIndex = 19
         Me.BtnActualizar.Text = "Actualizar"
         Me.BtnActualizar.UseVisualStyleBackColor = True
         '
         'btnDesactualizar
         '
-        Me.btnDesactualizar.Location = New System.Drawing.Point(816, 20)
+        Me.btnDesactualizar.Location = New System.Drawing.Point(648, 20)
         Me.btnDesactualizar.Name = "btnDesactualizar"
-        Me.btnDesactualizar.Size = New System.Drawing.Size(95, 22)
+        Me.btnDesactualizar.Size = New System.Drawing.Size(74, 22)
         Me.btnDesactualizar.TabIndex = 20
         Me.btnDesactualizar.Text = "Desactualizar"
         Me.btnDesactualizar.UseVisualStyleBackColor = True
         '
         'CmdReporteResumido
         '
-        Me.CmdReporteResumido.Location = New System.Drawing.Point(917, 20)
+        Me.CmdReporteResumido.Location = New System.Drawing.Point(728, 20)
         Me.CmdReporteResumido.Name = "CmdReporteResumido"
-        Me.CmdReporteResumido.Size = New System.Drawing.Size(95, 22)
+        Me.CmdReporteResumido.Size = New System.Drawing.Size(74, 22)
         Me.CmdReporteResumido.TabIndex = 21
         Me.CmdReporteResumido.Text = "Imprimir"
         Me.CmdReporteResumido.UseVisualStyleBackColor = True
         '
         'BtnExportarAExcel
         '
-        Me.BtnExportarAExcel.Location = New System.Drawing.Point(1018, 20)
+        Me.BtnExportarAExcel.Location = New System.Drawing.Point(808, 20)
         Me.BtnExportarAExcel.Name = "BtnExportarAExcel"
-        Me.BtnExportarAExcel.Size = New System.Drawing.Size(95, 22)
+        Me.BtnExportarAExcel.Size = New System.Drawing.Size(74, 22)
         Me.BtnExportarAExcel.TabIndex = 22
         Me.BtnExportarAExcel.Text = "Excel"
         Me.BtnExportarAExcel.UseVisualStyleBackColor = True
         '
         'CmdSalir
         '
-        Me.CmdSalir.Location = New System.Drawing.Point(8, 48)
+        Me.CmdSalir.Location = New System.Drawing.Point(888, 20)
         Me.CmdSalir.Name = "CmdSalir"
-        Me.CmdSalir.Size = New System.Drawing.Size(95, 22)
+        Me.CmdSalir.Size = New System.Drawing.Size(74, 22)
         Me.CmdSalir.TabIndex = 23
         Me.CmdSalir.Text = "Salir"
         Me.CmdSalir.UseVisualStyleBackColor = True
@@ -477,14 +477,14 @@
         '
         Me.Label14.Location = New System.Drawing.Point(8, 20)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(95, 22)
+        Me.Label14.Size = New System.Drawing.Size(80, 22)
         Me.Label14.TabIndex = 24
         Me.Label14.Text = "Fecha Inicial"
         Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'DpFechaIni
         '
-        Me.DpFechaIni.Location = New System.Drawing.Point(109, 20)
+        Me.DpFechaIni.Location = New System.Drawing.Point(94, 20)
         Me.DpFechaIni.Name = "DpFechaIni"
         Me.DpFechaIni.Size = New System.Drawing.Size(150, 22)
         Me.DpFechaIni.TabIndex = 25
@@ -492,16 +492,16 @@
         '
         'Label4
         '
-        Me.Label4.Location = New System.Drawing.Point(265, 20)
+        Me.Label4.Location = New System.Drawing.Point(250, 20)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(95, 22)
+        Me.Label4.Size = New System.Drawing.Size(80, 22)
         Me.Label4.TabIndex = 26
         Me.Label4.Text = "Fecha Final"
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'DpFechaFin
         '
-        Me.DpFechaFin.Location = New System.Drawing.Point(366, 20)
+        Me.DpFechaFin.Location = New System.Drawing.Point(336, 20)
         Me.DpFechaFin.Name = "DpFechaFin"
         Me.DpFechaFin.Size = New System.Drawing.Size(150, 22)
         Me.DpFechaFin.TabIndex = 27
@@ -509,9 +509,9 @@
         '
         'Label6
         '
-        Me.Label6.Location = New System.Drawing.Point(522, 20)
+        Me.Label6.Location = New System.Drawing.Point(492, 20)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(95, 22)
+        Me.Label6.Size = New System.Drawing.Size(80, 22)
         Me.Label6.TabIndex = 28
         Me.Label6.Text = "Estatus"
         Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -521,62 +521,62 @@
         Me.CboEstatusConsulta.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.CboEstatusConsulta.FormattingEnabled = True
         Me.CboEstatusConsulta.Items.AddRange(New Object() {"TODOS", "CAPTURA", "ACTUALIZAD", "CANCELADO", "PENDIENTE", "ACEPTADO", "ENVIADO", "RECHAZADO"})
-        Me.CboEstatusConsulta.Location = New System.Drawing.Point(623, 20)
+        Me.CboEstatusConsulta.Location = New System.Drawing.Point(578, 20)
         Me.CboEstatusConsulta.Name = "CboEstatusConsulta"
-        Me.CboEstatusConsulta.Size = New System.Drawing.Size(130, 22)
+        Me.CboEstatusConsulta.Size = New System.Drawing.Size(120, 22)
         Me.CboEstatusConsulta.TabIndex = 29
         '
         'Label47
         '
-        Me.Label47.Location = New System.Drawing.Point(759, 20)
+        Me.Label47.Location = New System.Drawing.Point(704, 20)
         Me.Label47.Name = "Label47"
-        Me.Label47.Size = New System.Drawing.Size(95, 22)
+        Me.Label47.Size = New System.Drawing.Size(80, 22)
         Me.Label47.TabIndex = 30
         Me.Label47.Text = "Movimiento"
         Me.Label47.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtMovimientoConsulta
         '
-        Me.txtMovimientoConsulta.Location = New System.Drawing.Point(860, 20)
+        Me.txtMovimientoConsulta.Location = New System.Drawing.Point(790, 20)
         Me.txtMovimientoConsulta.Name = "txtMovimientoConsulta"
-        Me.txtMovimientoConsulta.Size = New System.Drawing.Size(110, 22)
+        Me.txtMovimientoConsulta.Size = New System.Drawing.Size(100, 22)
         Me.txtMovimientoConsulta.TabIndex = 31
         '
         'Label5
         '
         Me.Label5.Location = New System.Drawing.Point(8, 48)
         Me.Label5.Name = "Label5"
-        Me.Label5.Size = New System.Drawing.Size(95, 22)
+        Me.Label5.Size = New System.Drawing.Size(80, 22)
         Me.Label5.TabIndex = 32
         Me.Label5.Text = "Suc. Origen"
         Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'CboSucursalOriConsultaE
         '
-        Me.CboSucursalOriConsultaE.Location = New System.Drawing.Point(109, 48)
+        Me.CboSucursalOriConsultaE.Location = New System.Drawing.Point(94, 48)
         Me.CboSucursalOriConsultaE.Name = "CboSucursalOriConsultaE"
-        Me.CboSucursalOriConsultaE.Size = New System.Drawing.Size(130, 22)
+        Me.CboSucursalOriConsultaE.Size = New System.Drawing.Size(120, 22)
         Me.CboSucursalOriConsultaE.TabIndex = 33
         '
         'Label9
         '
-        Me.Label9.Location = New System.Drawing.Point(245, 48)
+        Me.Label9.Location = New System.Drawing.Point(220, 48)
         Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(95, 22)
+        Me.Label9.Size = New System.Drawing.Size(80, 22)
         Me.Label9.TabIndex = 34
         Me.Label9.Text = "Suc. Destino"
         Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'cboSucursalDesConsultaE
         '
-        Me.cboSucursalDesConsultaE.Location = New System.Drawing.Point(346, 48)
+        Me.cboSucursalDesConsultaE.Location = New System.Drawing.Point(306, 48)
         Me.cboSucursalDesConsultaE.Name = "cboSucursalDesConsultaE"
-        Me.cboSucursalDesConsultaE.Size = New System.Drawing.Size(130, 22)
+        Me.cboSucursalDesConsultaE.Size = New System.Drawing.Size(120, 22)
         Me.cboSucursalDesConsultaE.TabIndex = 35
         '
         'Barra
         '
-        Me.Barra.Location = New System.Drawing.Point(482, 48)
+        Me.Barra.Location = New System.Drawing.Point(432, 48)
         Me.Barra.Name = "Barra"
         Me.Barra.Size = New System.Drawing.Size(200, 22)
         Me.Barra.TabIndex = 36
@@ -585,46 +585,46 @@
         '
         Me.Label3.Location = New System.Drawing.Point(8, 20)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(95, 22)
+        Me.Label3.Size = New System.Drawing.Size(80, 22)
         Me.Label3.TabIndex = 37
         Me.Label3.Text = "Suc. Origen"
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'cboOrigen
         '
-        Me.cboOrigen.Location = New System.Drawing.Point(109, 20)
+        Me.cboOrigen.Location = New System.Drawing.Point(94, 20)
         Me.cboOrigen.Name = "cboOrigen"
-        Me.cboOrigen.Size = New System.Drawing.Size(130, 22)
+        Me.cboOrigen.Size = New System.Drawing.Size(120, 22)
         Me.cboOrigen.TabIndex = 38
         '
         'Label36
         '
-        Me.Label36.Location = New System.Drawing.Point(245, 20)
+        Me.Label36.Location = New System.Drawing.Point(220, 20)
         Me.Label36.Name = "Label36"
-        Me.Label36.Size = New System.Drawing.Size(95, 22)
+        Me.Label36.Size = New System.Drawing.Size(80, 22)
         Me.Label36.TabIndex = 39
         Me.Label36.Text = "Suc. Destino"
         Me.Label36.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'cboDestino
         '
-        Me.cboDestino.Location = New System.Drawing.Point(346, 20)
+        Me.cboDestino.Location = New System.Drawing.Point(306, 20)
         Me.cboDestino.Name = "cboDestino"
-        Me.cboDestino.Size = New System.Drawing.Size(130, 22)
+        Me.cboDestino.Size = New System.Drawing.Size(120, 22)
         Me.cboDestino.TabIndex = 40
         '
         'Label8
         '
-        Me.Label8.Location = New System.Drawing.Point(482, 20)
+        Me.Label8.Location = New System.Drawing.Point(432, 20)
         Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(95, 22)
+        Me.Label8.Size = New System.Drawing.Size(80, 22)
         Me.Label8.TabIndex = 41
         Me.Label8.Text = "Concepto"
         Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtConcepto
         '
-        Me.TxtConcepto.Location = New System.Drawing.Point(583, 20)
+        Me.TxtConcepto.Location = New System.Drawing.Point(518, 20)
         Me.TxtConcepto.Name = "TxtConcepto"
         Me.TxtConcepto.Size = New System.Drawing.Size(300, 22)
         Me.TxtConcepto.TabIndex = 42
@@ -633,14 +633,14 @@
         '
         Me.Label23.Location = New System.Drawing.Point(8, 48)
         Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(95, 22)
+        Me.Label23.Size = New System.Drawing.Size(80, 22)
         Me.Label23.TabIndex = 43
         Me.Label23.Text = "Comentarios"
         Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtComentarios
         '
-        Me.txtComentarios.Location = New System.Drawing.Point(109, 48)
+        Me.txtComentarios.Location = New System.Drawing.Point(94, 48)
         Me.txtComentarios.Name = "txtComentarios"
         Me.txtComentarios.Size = New System.Drawing.Size(560, 22)
         Me.txtComentarios.TabIndex = 44
@@ -649,37 +649,37 @@
         '
         Me.Label27.Location = New System.Drawing.Point(8, 20)
         Me.Label27.Name = "Label27"
-        Me.Label27.Size = New System.Drawing.Size(95, 22)
+        Me.Label27.Size = New System.Drawing.Size(80, 22)
         Me.Label27.TabIndex = 45
         Me.Label27.Text = "Tipo"
         Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtTipo
         '
-        Me.txtTipo.Location = New System.Drawing.Point(109, 20)
+        Me.txtTipo.Location = New System.Drawing.Point(94, 20)
         Me.txtTipo.Name = "txtTipo"
         Me.txtTipo.Size = New System.Drawing.Size(70, 22)
         Me.txtTipo.TabIndex = 46
         '
         'Label37
         '
-        Me.Label37.Location = New System.Drawing.Point(185, 20)
+        Me.Label37.Location = New System.Drawing.Point(170, 20)
         Me.Label37.Name = "Label37"
-        Me.Label37.Size = New System.Drawing.Size(95, 22)
+        Me.Label37.Size = New System.Drawing.Size(80, 22)
         Me.Label37.TabIndex = 47
         Me.Label37.Text = "Folio"
         Me.Label37.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtFolio
         '
-        Me.txtFolio.Location = New System.Drawing.Point(286, 20)
+        Me.txtFolio.Location = New System.Drawing.Point(256, 20)
         Me.txtFolio.Name = "txtFolio"
         Me.txtFolio.Size = New System.Drawing.Size(70, 22)
         Me.txtFolio.TabIndex = 48
         '
         'txtMovimiento
         '
-        Me.txtMovimiento.Location = New System.Drawing.Point(362, 20)
+        Me.txtMovimiento.Location = New System.Drawing.Point(332, 20)
         Me.txtMovimiento.Name = "txtMovimiento"
         Me.txtMovimiento.Size = New System.Drawing.Size(120, 22)
         Me.txtMovimiento.TabIndex = 49
@@ -696,28 +696,28 @@
         '
         Me.Label18.Location = New System.Drawing.Point(8, 20)
         Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(95, 22)
+        Me.Label18.Size = New System.Drawing.Size(80, 22)
         Me.Label18.TabIndex = 51
         Me.Label18.Text = "Tipo / Folio"
         Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtTipo1
         '
-        Me.txtTipo1.Location = New System.Drawing.Point(109, 20)
+        Me.txtTipo1.Location = New System.Drawing.Point(94, 20)
         Me.txtTipo1.Name = "txtTipo1"
         Me.txtTipo1.Size = New System.Drawing.Size(70, 22)
         Me.txtTipo1.TabIndex = 52
         '
         'txtFolio1
         '
-        Me.txtFolio1.Location = New System.Drawing.Point(185, 20)
+        Me.txtFolio1.Location = New System.Drawing.Point(170, 20)
         Me.txtFolio1.Name = "txtFolio1"
         Me.txtFolio1.Size = New System.Drawing.Size(70, 22)
         Me.txtFolio1.TabIndex = 53
         '
         'txtMovimiento1
         '
-        Me.txtMovimiento1.Location = New System.Drawing.Point(261, 20)
+        Me.txtMovimiento1.Location = New System.Drawing.Point(246, 20)
         Me.txtMovimiento1.Name = "txtMovimiento1"
         Me.txtMovimiento1.Size = New System.Drawing.Size(120, 22)
         Me.txtMovimiento1.TabIndex = 54
@@ -734,21 +734,21 @@
         '
         Me.Label16.Location = New System.Drawing.Point(8, 20)
         Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(95, 22)
+        Me.Label16.Size = New System.Drawing.Size(80, 22)
         Me.Label16.TabIndex = 56
         Me.Label16.Text = "Articulo"
         Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtCodigoArticulo
         '
-        Me.TxtCodigoArticulo.Location = New System.Drawing.Point(109, 20)
+        Me.TxtCodigoArticulo.Location = New System.Drawing.Point(94, 20)
         Me.TxtCodigoArticulo.Name = "TxtCodigoArticulo"
-        Me.TxtCodigoArticulo.Size = New System.Drawing.Size(110, 22)
+        Me.TxtCodigoArticulo.Size = New System.Drawing.Size(100, 22)
         Me.TxtCodigoArticulo.TabIndex = 57
         '
         'BtnBuscarArticulo
         '
-        Me.BtnBuscarArticulo.Location = New System.Drawing.Point(225, 20)
+        Me.BtnBuscarArticulo.Location = New System.Drawing.Point(200, 20)
         Me.BtnBuscarArticulo.Name = "BtnBuscarArticulo"
         Me.BtnBuscarArticulo.Size = New System.Drawing.Size(30, 22)
         Me.BtnBuscarArticulo.TabIndex = 58
@@ -757,48 +757,48 @@
         '
         'TxtNombreArticulo
         '
-        Me.TxtNombreArticulo.Location = New System.Drawing.Point(261, 20)
+        Me.TxtNombreArticulo.Location = New System.Drawing.Point(236, 20)
         Me.TxtNombreArticulo.Name = "TxtNombreArticulo"
         Me.TxtNombreArticulo.Size = New System.Drawing.Size(260, 22)
         Me.TxtNombreArticulo.TabIndex = 59
         '
         'Label22
         '
-        Me.Label22.Location = New System.Drawing.Point(527, 20)
+        Me.Label22.Location = New System.Drawing.Point(502, 20)
         Me.Label22.Name = "Label22"
-        Me.Label22.Size = New System.Drawing.Size(95, 22)
+        Me.Label22.Size = New System.Drawing.Size(80, 22)
         Me.Label22.TabIndex = 60
         Me.Label22.Text = "Cantidad"
         Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'CmbCantidad
         '
-        Me.CmbCantidad.Location = New System.Drawing.Point(628, 20)
+        Me.CmbCantidad.Location = New System.Drawing.Point(588, 20)
         Me.CmbCantidad.Name = "CmbCantidad"
         Me.CmbCantidad.Size = New System.Drawing.Size(70, 22)
         Me.CmbCantidad.TabIndex = 61
         '
         'TxtUnidadVta
         '
-        Me.TxtUnidadVta.Location = New System.Drawing.Point(704, 20)
+        Me.TxtUnidadVta.Location = New System.Drawing.Point(664, 20)
         Me.TxtUnidadVta.Name = "TxtUnidadVta"
-        Me.TxtUnidadVta.Size = New System.Drawing.Size(110, 22)
+        Me.TxtUnidadVta.Size = New System.Drawing.Size(100, 22)
         Me.TxtUnidadVta.TabIndex = 62
         '
         'cmdAgregaaArt
         '
-        Me.cmdAgregaaArt.Location = New System.Drawing.Point(820, 20)
+        Me.cmdAgregaaArt.Location = New System.Drawing.Point(770, 20)
         Me.cmdAgregaaArt.Name = "cmdAgregaaArt"
-        Me.cmdAgregaaArt.Size = New System.Drawing.Size(95, 22)
+        Me.cmdAgregaaArt.Size = New System.Drawing.Size(74, 22)
         Me.cmdAgregaaArt.TabIndex = 63
         Me.cmdAgregaaArt.Text = "Agregar"
         Me.cmdAgregaaArt.UseVisualStyleBackColor = True
         '
         'cmdQuitarArt
         '
-        Me.cmdQuitarArt.Location = New System.Drawing.Point(921, 20)
+        Me.cmdQuitarArt.Location = New System.Drawing.Point(850, 20)
         Me.cmdQuitarArt.Name = "cmdQuitarArt"
-        Me.cmdQuitarArt.Size = New System.Drawing.Size(95, 22)
+        Me.cmdQuitarArt.Size = New System.Drawing.Size(74, 22)
         Me.cmdQuitarArt.TabIndex = 64
         Me.cmdQuitarArt.Text = "Quitar"
         Me.cmdQuitarArt.UseVisualStyleBackColor = True
@@ -807,101 +807,101 @@
         '
         Me.Label42.Location = New System.Drawing.Point(8, 48)
         Me.Label42.Name = "Label42"
-        Me.Label42.Size = New System.Drawing.Size(95, 22)
+        Me.Label42.Size = New System.Drawing.Size(80, 22)
         Me.Label42.TabIndex = 65
         Me.Label42.Text = "Costo"
         Me.Label42.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtCosto
         '
-        Me.TxtCosto.Location = New System.Drawing.Point(109, 48)
+        Me.TxtCosto.Location = New System.Drawing.Point(94, 48)
         Me.TxtCosto.Name = "TxtCosto"
         Me.TxtCosto.Size = New System.Drawing.Size(80, 22)
         Me.TxtCosto.TabIndex = 66
         '
         'Label10
         '
-        Me.Label10.Location = New System.Drawing.Point(195, 48)
+        Me.Label10.Location = New System.Drawing.Point(180, 48)
         Me.Label10.Name = "Label10"
-        Me.Label10.Size = New System.Drawing.Size(95, 22)
+        Me.Label10.Size = New System.Drawing.Size(80, 22)
         Me.Label10.TabIndex = 67
         Me.Label10.Text = "% IVA"
         Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'CboIVA
         '
-        Me.CboIVA.Location = New System.Drawing.Point(296, 48)
+        Me.CboIVA.Location = New System.Drawing.Point(266, 48)
         Me.CboIVA.Name = "CboIVA"
         Me.CboIVA.Size = New System.Drawing.Size(60, 22)
         Me.CboIVA.TabIndex = 68
         '
         'Label11
         '
-        Me.Label11.Location = New System.Drawing.Point(362, 48)
+        Me.Label11.Location = New System.Drawing.Point(332, 48)
         Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(95, 22)
+        Me.Label11.Size = New System.Drawing.Size(80, 22)
         Me.Label11.TabIndex = 69
         Me.Label11.Text = "Importe"
         Me.Label11.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtImporte
         '
-        Me.TxtImporte.Location = New System.Drawing.Point(463, 48)
+        Me.TxtImporte.Location = New System.Drawing.Point(418, 48)
         Me.TxtImporte.Name = "TxtImporte"
         Me.TxtImporte.Size = New System.Drawing.Size(80, 22)
         Me.TxtImporte.TabIndex = 70
         '
         'Label12
         '
-        Me.Label12.Location = New System.Drawing.Point(549, 48)
+        Me.Label12.Location = New System.Drawing.Point(504, 48)
         Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(95, 22)
+        Me.Label12.Size = New System.Drawing.Size(80, 22)
         Me.Label12.TabIndex = 71
         Me.Label12.Text = "IVA"
         Me.Label12.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtImpIva
         '
-        Me.TxtImpIva.Location = New System.Drawing.Point(650, 48)
+        Me.TxtImpIva.Location = New System.Drawing.Point(590, 48)
         Me.TxtImpIva.Name = "TxtImpIva"
         Me.TxtImpIva.Size = New System.Drawing.Size(80, 22)
         Me.TxtImpIva.TabIndex = 72
         '
         'Label15
         '
-        Me.Label15.Location = New System.Drawing.Point(736, 48)
+        Me.Label15.Location = New System.Drawing.Point(676, 48)
         Me.Label15.Name = "Label15"
-        Me.Label15.Size = New System.Drawing.Size(95, 22)
+        Me.Label15.Size = New System.Drawing.Size(80, 22)
         Me.Label15.TabIndex = 73
         Me.Label15.Text = "Subtotal"
         Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtSubTotal
         '
-        Me.TxtSubTotal.Location = New System.Drawing.Point(837, 48)
+        Me.TxtSubTotal.Location = New System.Drawing.Point(762, 48)
         Me.TxtSubTotal.Name = "TxtSubTotal"
         Me.TxtSubTotal.Size = New System.Drawing.Size(80, 22)
         Me.TxtSubTotal.TabIndex = 74
         '
         'Label1
         '
-        Me.Label1.Location = New System.Drawing.Point(923, 48)
+        Me.Label1.Location = New System.Drawing.Point(848, 48)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(95, 22)
+        Me.Label1.Size = New System.Drawing.Size(80, 22)
         Me.Label1.TabIndex = 75
         Me.Label1.Text = "Costo Min/Max"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtCostoMin
         '
-        Me.txtCostoMin.Location = New System.Drawing.Point(1024, 48)
+        Me.txtCostoMin.Location = New System.Drawing.Point(8, 76)
         Me.txtCostoMin.Name = "txtCostoMin"
         Me.txtCostoMin.Size = New System.Drawing.Size(60, 22)
         Me.txtCostoMin.TabIndex = 76
         '
         'txtCostoMax
         '
-        Me.txtCostoMax.Location = New System.Drawing.Point(8, 76)
+        Me.txtCostoMax.Location = New System.Drawing.Point(74, 76)
         Me.txtCostoMax.Name = "txtCostoMax"
         Me.txtCostoMax.Size = New System.Drawing.Size(60, 22)
         Me.txtCostoMax.TabIndex = 77
@@ -910,110 +910,110 @@
         '
         Me.Label49.Location = New System.Drawing.Point(8, 104)
         Me.Label49.Name = "Label49"
-        Me.Label49.Size = New System.Drawing.Size(95, 22)
+        Me.Label49.Size = New System.Drawing.Size(80, 22)
         Me.Label49.TabIndex = 78
         Me.Label49.Text = "Division"
         Me.Label49.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtDivision
         '
-        Me.txtDivision.Location = New System.Drawing.Point(109, 104)
+        Me.txtDivision.Location = New System.Drawing.Point(94, 104)
         Me.txtDivision.Name = "txtDivision"
         Me.txtDivision.Size = New System.Drawing.Size(60, 22)
         Me.txtDivision.TabIndex = 79
         '
         'Label50
         '
-        Me.Label50.Location = New System.Drawing.Point(175, 104)
+        Me.Label50.Location = New System.Drawing.Point(160, 104)
         Me.Label50.Name = "Label50"
-        Me.Label50.Size = New System.Drawing.Size(95, 22)
+        Me.Label50.Size = New System.Drawing.Size(80, 22)
         Me.Label50.TabIndex = 80
         Me.Label50.Text = "Depto"
         Me.Label50.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtDepto
         '
-        Me.txtDepto.Location = New System.Drawing.Point(276, 104)
+        Me.txtDepto.Location = New System.Drawing.Point(246, 104)
         Me.txtDepto.Name = "txtDepto"
         Me.txtDepto.Size = New System.Drawing.Size(60, 22)
         Me.txtDepto.TabIndex = 81
         '
         'Label51
         '
-        Me.Label51.Location = New System.Drawing.Point(342, 104)
+        Me.Label51.Location = New System.Drawing.Point(312, 104)
         Me.Label51.Name = "Label51"
-        Me.Label51.Size = New System.Drawing.Size(95, 22)
+        Me.Label51.Size = New System.Drawing.Size(80, 22)
         Me.Label51.TabIndex = 82
         Me.Label51.Text = "Familia"
         Me.Label51.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtFamilia
         '
-        Me.txtFamilia.Location = New System.Drawing.Point(443, 104)
+        Me.txtFamilia.Location = New System.Drawing.Point(398, 104)
         Me.txtFamilia.Name = "txtFamilia"
         Me.txtFamilia.Size = New System.Drawing.Size(60, 22)
         Me.txtFamilia.TabIndex = 83
         '
         'Label17
         '
-        Me.Label17.Location = New System.Drawing.Point(509, 104)
+        Me.Label17.Location = New System.Drawing.Point(464, 104)
         Me.Label17.Name = "Label17"
-        Me.Label17.Size = New System.Drawing.Size(95, 22)
+        Me.Label17.Size = New System.Drawing.Size(80, 22)
         Me.Label17.TabIndex = 84
         Me.Label17.Text = "Inventariable"
         Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtInventariable
         '
-        Me.txtInventariable.Location = New System.Drawing.Point(610, 104)
+        Me.txtInventariable.Location = New System.Drawing.Point(550, 104)
         Me.txtInventariable.Name = "txtInventariable"
         Me.txtInventariable.Size = New System.Drawing.Size(30, 22)
         Me.txtInventariable.TabIndex = 85
         '
         'Label19
         '
-        Me.Label19.Location = New System.Drawing.Point(646, 104)
+        Me.Label19.Location = New System.Drawing.Point(586, 104)
         Me.Label19.Name = "Label19"
-        Me.Label19.Size = New System.Drawing.Size(95, 22)
+        Me.Label19.Size = New System.Drawing.Size(80, 22)
         Me.Label19.TabIndex = 86
         Me.Label19.Text = "Existencia"
         Me.Label19.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtExistencia
         '
-        Me.TxtExistencia.Location = New System.Drawing.Point(747, 104)
+        Me.TxtExistencia.Location = New System.Drawing.Point(672, 104)
         Me.TxtExistencia.Name = "TxtExistencia"
         Me.TxtExistencia.Size = New System.Drawing.Size(60, 22)
         Me.TxtExistencia.TabIndex = 87
         '
         'Label35
         '
-        Me.Label35.Location = New System.Drawing.Point(813, 104)
+        Me.Label35.Location = New System.Drawing.Point(738, 104)
         Me.Label35.Name = "Label35"
-        Me.Label35.Size = New System.Drawing.Size(95, 22)
+        Me.Label35.Size = New System.Drawing.Size(80, 22)
         Me.Label35.TabIndex = 88
         Me.Label35.Text = "Pedida"
         Me.Label35.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtPedida
         '
-        Me.txtPedida.Location = New System.Drawing.Point(914, 104)
+        Me.txtPedida.Location = New System.Drawing.Point(824, 104)
         Me.txtPedida.Name = "txtPedida"
         Me.txtPedida.Size = New System.Drawing.Size(60, 22)
         Me.txtPedida.TabIndex = 89
         '
         'Label20
         '
-        Me.Label20.Location = New System.Drawing.Point(980, 104)
+        Me.Label20.Location = New System.Drawing.Point(8, 132)
         Me.Label20.Name = "Label20"
-        Me.Label20.Size = New System.Drawing.Size(95, 22)
+        Me.Label20.Size = New System.Drawing.Size(80, 22)
         Me.Label20.TabIndex = 90
         Me.Label20.Text = "Disponible"
         Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtDisponible
         '
-        Me.txtDisponible.Location = New System.Drawing.Point(1081, 104)
+        Me.txtDisponible.Location = New System.Drawing.Point(94, 132)
         Me.txtDisponible.Name = "txtDisponible"
         Me.txtDisponible.Size = New System.Drawing.Size(60, 22)
         Me.txtDisponible.TabIndex = 91
@@ -1022,69 +1022,69 @@
         '
         Me.Label46.Location = New System.Drawing.Point(8, 8)
         Me.Label46.Name = "Label46"
-        Me.Label46.Size = New System.Drawing.Size(95, 22)
+        Me.Label46.Size = New System.Drawing.Size(80, 22)
         Me.Label46.TabIndex = 92
         Me.Label46.Text = "Renglones"
         Me.Label46.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtTotRenglones
         '
-        Me.TxtTotRenglones.Location = New System.Drawing.Point(109, 8)
+        Me.TxtTotRenglones.Location = New System.Drawing.Point(94, 8)
         Me.TxtTotRenglones.Name = "TxtTotRenglones"
         Me.TxtTotRenglones.Size = New System.Drawing.Size(60, 22)
         Me.TxtTotRenglones.TabIndex = 93
         '
         'Label34
         '
-        Me.Label34.Location = New System.Drawing.Point(175, 8)
+        Me.Label34.Location = New System.Drawing.Point(160, 8)
         Me.Label34.Name = "Label34"
-        Me.Label34.Size = New System.Drawing.Size(95, 22)
+        Me.Label34.Size = New System.Drawing.Size(80, 22)
         Me.Label34.TabIndex = 94
         Me.Label34.Text = "Articulos"
         Me.Label34.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtTotArticulos
         '
-        Me.TxtTotArticulos.Location = New System.Drawing.Point(276, 8)
+        Me.TxtTotArticulos.Location = New System.Drawing.Point(246, 8)
         Me.TxtTotArticulos.Name = "TxtTotArticulos"
         Me.TxtTotArticulos.Size = New System.Drawing.Size(60, 22)
         Me.TxtTotArticulos.TabIndex = 95
         '
         'Label44
         '
-        Me.Label44.Location = New System.Drawing.Point(342, 8)
+        Me.Label44.Location = New System.Drawing.Point(312, 8)
         Me.Label44.Name = "Label44"
-        Me.Label44.Size = New System.Drawing.Size(95, 22)
+        Me.Label44.Size = New System.Drawing.Size(80, 22)
         Me.Label44.TabIndex = 96
         Me.Label44.Text = "Subtotal"
         Me.Label44.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtTotSubTotal
         '
-        Me.TxtTotSubTotal.Location = New System.Drawing.Point(443, 8)
+        Me.TxtTotSubTotal.Location = New System.Drawing.Point(398, 8)
         Me.TxtTotSubTotal.Name = "TxtTotSubTotal"
-        Me.TxtTotSubTotal.Size = New System.Drawing.Size(110, 22)
+        Me.TxtTotSubTotal.Size = New System.Drawing.Size(100, 22)
         Me.TxtTotSubTotal.TabIndex = 97
         '
         'Label45
         '
-        Me.Label45.Location = New System.Drawing.Point(559, 8)
+        Me.Label45.Location = New System.Drawing.Point(504, 8)
         Me.Label45.Name = "Label45"
-        Me.Label45.Size = New System.Drawing.Size(95, 22)
+        Me.Label45.Size = New System.Drawing.Size(80, 22)
         Me.Label45.TabIndex = 98
         Me.Label45.Text = "IVA"
         Me.Label45.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtTotImpIva
         '
-        Me.TxtTotImpIva.Location = New System.Drawing.Point(660, 8)
+        Me.TxtTotImpIva.Location = New System.Drawing.Point(590, 8)
         Me.TxtTotImpIva.Name = "TxtTotImpIva"
-        Me.TxtTotImpIva.Size = New System.Drawing.Size(110, 22)
+        Me.TxtTotImpIva.Size = New System.Drawing.Size(100, 22)
         Me.TxtTotImpIva.TabIndex = 99
         '
         'txtTotImporte
         '
-        Me.txtTotImporte.Location = New System.Drawing.Point(776, 8)
+        Me.txtTotImporte.Location = New System.Drawing.Point(696, 8)
         Me.txtTotImporte.Name = "txtTotImporte"
         Me.txtTotImporte.Size = New System.Drawing.Size(110, 22)
         Me.txtTotImporte.TabIndex = 100
@@ -1317,7 +1317,7 @@
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1180, 740)
+        Me.ClientSize = New System.Drawing.Size(1000, 690)
         Me.Controls.Add(Me.SSTab)
         Me.Controls.Add(Me.FrameAcciones)
         Me.Name = "FrmTraspasosEnviados"

@@ -143,9 +143,9 @@
         Me.Panel2.Controls.Add(Me.TxtTotImpIva)
         Me.Panel2.Controls.Add(Me.Label5)
         Me.Panel2.Controls.Add(Me.txtTotImporte)
-        Me.Panel2.Location = New System.Drawing.Point(4, 596)
+        Me.Panel2.Location = New System.Drawing.Point(4, 512)
         Me.Panel2.Name = "Panel2"
-        Me.Panel2.Size = New System.Drawing.Size(1150, 40)
+        Me.Panel2.Size = New System.Drawing.Size(970, 40)
         Me.Panel2.TabIndex = 0
         '
         'GridArti
@@ -156,9 +156,9 @@
         Me.GridArti.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.GridArti.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColRenglon, Me.Articulo, Me.Descripcion, Me.UnidadVta, Me.Enviada, Me.Recibida, Me.Pendiente, Me.CostoUnitario, Me.iva, Me.ImpIVA, Me.Importe, Me.PorcDscto, Me.Dscto, Me.subtotal, Me.Movimientodet})
         Me.GridArti.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.GridArti.Location = New System.Drawing.Point(4, 160)
+        Me.GridArti.Location = New System.Drawing.Point(4, 158)
         Me.GridArti.Name = "GridArti"
-        Me.GridArti.Size = New System.Drawing.Size(1150, 430)
+        Me.GridArti.Size = New System.Drawing.Size(970, 350)
         Me.GridArti.TabIndex = 1
         '
         'gpoRec
@@ -168,9 +168,9 @@
         Me.gpoRec.Controls.Add(Me.txtFolio1)
         Me.gpoRec.Controls.Add(Me.txtMovTraRec)
         Me.gpoRec.Controls.Add(Me.dpFecha1)
-        Me.gpoRec.Location = New System.Drawing.Point(570, 76)
+        Me.gpoRec.Location = New System.Drawing.Point(500, 76)
         Me.gpoRec.Name = "gpoRec"
-        Me.gpoRec.Size = New System.Drawing.Size(570, 70)
+        Me.gpoRec.Size = New System.Drawing.Size(465, 70)
         Me.gpoRec.TabIndex = 2
         Me.gpoRec.Text = "TRASPASO RECIBIDO"
         '
@@ -184,7 +184,7 @@
         Me.gpoEnv.Controls.Add(Me.dpFecha)
         Me.gpoEnv.Location = New System.Drawing.Point(4, 76)
         Me.gpoEnv.Name = "gpoEnv"
-        Me.gpoEnv.Size = New System.Drawing.Size(560, 70)
+        Me.gpoEnv.Size = New System.Drawing.Size(490, 70)
         Me.gpoEnv.TabIndex = 3
         Me.gpoEnv.Text = "TRASPASO ENVIADO"
         '
@@ -203,7 +203,7 @@
         Me.FrameVenta.Controls.Add(Me.txtComentarios)
         Me.FrameVenta.Location = New System.Drawing.Point(4, 4)
         Me.FrameVenta.Name = "FrameVenta"
-        Me.FrameVenta.Size = New System.Drawing.Size(1150, 150)
+        Me.FrameVenta.Size = New System.Drawing.Size(970, 150)
         Me.FrameVenta.TabIndex = 4
         Me.FrameVenta.Text = "Recepcion de Traspaso"
         '
@@ -214,9 +214,9 @@
         Me.GridRecibidos.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.GridRecibidos.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.ColRSucursalOri, Me.ColRMovimiento, Me.ColRTipoMovimiento, Me.ColRFolioAlmacen, Me.ColRSucursalDes, Me.colRMovimiento1, Me.ColRTipoMovimiento1, Me.ColRFolio1Almacen, Me.ColREstatus, Me.ColRPoliza, Me.ColRDoctoOrigen, Me.ColRFolioDoctoOrigen, Me.ColRFecha, Me.ColRConcepto, Me.ColRRenglones, Me.ColRCantidadArt, Me.ColRSubtotal, Me.ColRImpIva, Me.ColRImporte, Me.ColRFum, Me.ColRId_Usuario, Me.ColRES})
         Me.GridRecibidos.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.GridRecibidos.Location = New System.Drawing.Point(4, 90)
+        Me.GridRecibidos.Location = New System.Drawing.Point(4, 116)
         Me.GridRecibidos.Name = "GridRecibidos"
-        Me.GridRecibidos.Size = New System.Drawing.Size(1150, 540)
+        Me.GridRecibidos.Size = New System.Drawing.Size(970, 480)
         Me.GridRecibidos.TabIndex = 5
         '
         'FrameConsultas
@@ -240,7 +240,7 @@
         Me.FrameConsultas.Controls.Add(Me.Barra)
         Me.FrameConsultas.Location = New System.Drawing.Point(4, 4)
         Me.FrameConsultas.Name = "FrameConsultas"
-        Me.FrameConsultas.Size = New System.Drawing.Size(1150, 80)
+        Me.FrameConsultas.Size = New System.Drawing.Size(970, 108)
         Me.FrameConsultas.TabIndex = 6
         Me.FrameConsultas.Text = "Filtros"
         '
@@ -251,7 +251,7 @@
         Me.TabCaptura.Controls.Add(Me.FrameVenta)
         Me.TabCaptura.Location = New System.Drawing.Point(4, 22)
         Me.TabCaptura.Name = "TabCaptura"
-        Me.TabCaptura.Size = New System.Drawing.Size(1162, 644)
+        Me.TabCaptura.Size = New System.Drawing.Size(982, 594)
         Me.TabCaptura.TabIndex = 7
         Me.TabCaptura.Text = "Captura"
         Me.TabCaptura.UseVisualStyleBackColor = True
@@ -262,18 +262,18 @@
         Me.TabConsulta.Controls.Add(Me.FrameConsultas)
         Me.TabConsulta.Location = New System.Drawing.Point(4, 22)
         Me.TabConsulta.Name = "TabConsulta"
-        Me.TabConsulta.Size = New System.Drawing.Size(1162, 644)
+        Me.TabConsulta.Size = New System.Drawing.Size(982, 594)
         Me.TabConsulta.TabIndex = 8
         Me.TabConsulta.Text = "Consulta"
         Me.TabConsulta.UseVisualStyleBackColor = True
         '
         'SSTab
         '
-        Me.SSTab.Controls.Add(Me.TabCaptura)
         Me.SSTab.Controls.Add(Me.TabConsulta)
-        Me.SSTab.Location = New System.Drawing.Point(4, 60)
+        Me.SSTab.Controls.Add(Me.TabCaptura)
+        Me.SSTab.Location = New System.Drawing.Point(4, 56)
         Me.SSTab.Name = "SSTab"
-        Me.SSTab.Size = New System.Drawing.Size(1170, 670)
+        Me.SSTab.Size = New System.Drawing.Size(990, 620)
         Me.SSTab.TabIndex = 9
         '
         'FrameAcciones
@@ -292,7 +292,7 @@
         Me.FrameAcciones.Controls.Add(Me.CmdSalir)
         Me.FrameAcciones.Location = New System.Drawing.Point(4, 0)
         Me.FrameAcciones.Name = "FrameAcciones"
-        Me.FrameAcciones.Size = New System.Drawing.Size(1170, 80)
+        Me.FrameAcciones.Size = New System.Drawing.Size(990, 52)
         Me.FrameAcciones.TabIndex = 10
         Me.FrameAcciones.Text = "Acciones"
         '
@@ -300,106 +300,106 @@
         '
         Me.btnRecepcionar.Location = New System.Drawing.Point(8, 20)
         Me.btnRecepcionar.Name = "btnRecepcionar"
-        Me.btnRecepcionar.Size = New System.Drawing.Size(95, 22)
+        Me.btnRecepcionar.Size = New System.Drawing.Size(74, 22)
         Me.btnRecepcionar.TabIndex = 11
         Me.btnRecepcionar.Text = "Recepcionar"
         Me.btnRecepcionar.UseVisualStyleBackColor = True
         '
         'cmdModificar
         '
-        Me.cmdModificar.Location = New System.Drawing.Point(109, 20)
+        Me.cmdModificar.Location = New System.Drawing.Point(88, 20)
         Me.cmdModificar.Name = "cmdModificar"
-        Me.cmdModificar.Size = New System.Drawing.Size(95, 22)
+        Me.cmdModificar.Size = New System.Drawing.Size(74, 22)
         Me.cmdModificar.TabIndex = 12
         Me.cmdModificar.Text = "Modificar"
         Me.cmdModificar.UseVisualStyleBackColor = True
         '
         'cmdConsultar
         '
-        Me.cmdConsultar.Location = New System.Drawing.Point(210, 20)
+        Me.cmdConsultar.Location = New System.Drawing.Point(168, 20)
         Me.cmdConsultar.Name = "cmdConsultar"
-        Me.cmdConsultar.Size = New System.Drawing.Size(95, 22)
+        Me.cmdConsultar.Size = New System.Drawing.Size(74, 22)
         Me.cmdConsultar.TabIndex = 13
         Me.cmdConsultar.Text = "Consultar"
         Me.cmdConsultar.UseVisualStyleBackColor = True
         '
         'cmdEliminar
         '
-        Me.cmdEliminar.Location = New System.Drawing.Point(311, 20)
+        Me.cmdEliminar.Location = New System.Drawing.Point(248, 20)
         Me.cmdEliminar.Name = "cmdEliminar"
-        Me.cmdEliminar.Size = New System.Drawing.Size(95, 22)
+        Me.cmdEliminar.Size = New System.Drawing.Size(74, 22)
         Me.cmdEliminar.TabIndex = 14
         Me.cmdEliminar.Text = "Eliminar"
         Me.cmdEliminar.UseVisualStyleBackColor = True
         '
         'CmdAceptar
         '
-        Me.CmdAceptar.Location = New System.Drawing.Point(412, 20)
+        Me.CmdAceptar.Location = New System.Drawing.Point(328, 20)
         Me.CmdAceptar.Name = "CmdAceptar"
-        Me.CmdAceptar.Size = New System.Drawing.Size(95, 22)
+        Me.CmdAceptar.Size = New System.Drawing.Size(74, 22)
         Me.CmdAceptar.TabIndex = 15
         Me.CmdAceptar.Text = "Aceptar"
         Me.CmdAceptar.UseVisualStyleBackColor = True
         '
         'CmdCancela
         '
-        Me.CmdCancela.Location = New System.Drawing.Point(513, 20)
+        Me.CmdCancela.Location = New System.Drawing.Point(408, 20)
         Me.CmdCancela.Name = "CmdCancela"
-        Me.CmdCancela.Size = New System.Drawing.Size(95, 22)
+        Me.CmdCancela.Size = New System.Drawing.Size(74, 22)
         Me.CmdCancela.TabIndex = 16
         Me.CmdCancela.Text = "Cancelar"
         Me.CmdCancela.UseVisualStyleBackColor = True
         '
         'cmdRefrescar
         '
-        Me.cmdRefrescar.Location = New System.Drawing.Point(614, 20)
+        Me.cmdRefrescar.Location = New System.Drawing.Point(488, 20)
         Me.cmdRefrescar.Name = "cmdRefrescar"
-        Me.cmdRefrescar.Size = New System.Drawing.Size(95, 22)
+        Me.cmdRefrescar.Size = New System.Drawing.Size(74, 22)
         Me.cmdRefrescar.TabIndex = 17
         Me.cmdRefrescar.Text = "Refrescar"
         Me.cmdRefrescar.UseVisualStyleBackColor = True
         '
         'BtnActualizar
         '
-        Me.BtnActualizar.Location = New System.Drawing.Point(715, 20)
+        Me.BtnActualizar.Location = New System.Drawing.Point(568, 20)
         Me.BtnActualizar.Name = "BtnActualizar"
-        Me.BtnActualizar.Size = New System.Drawing.Size(95, 22)
+        Me.BtnActualizar.Size = New System.Drawing.Size(74, 22)
         Me.BtnActualizar.TabIndex = 18
         Me.BtnActualizar.Text = "Actualizar"
         Me.BtnActualizar.UseVisualStyleBackColor = True
         '
         'btnDesactualizar
         '
-        Me.btnDesactualizar.Location = New System.Drawing.Point(816, 20)
+        Me.btnDesactualizar.Location = New System.Drawing.Point(648, 20)
         Me.btnDesactualizar.Name = "btnDesactualizar"
-        Me.btnDesactualizar.Size = New System.Drawing.Size(95, 22)
+        Me.btnDesactualizar.Size = New System.Drawing.Size(74, 22)
         Me.btnDesactualizar.TabIndex = 19
         Me.btnDesactualizar.Text = "Desactualizar"
         Me.btnDesactualizar.UseVisualStyleBackColor = True
         '
         'CmdReporteResumido
         '
-        Me.CmdReporteResumido.Location = New System.Drawing.Point(917, 20)
+        Me.CmdReporteResumido.Location = New System.Drawing.Point(728, 20)
         Me.CmdReporteResumido.Name = "CmdReporteResumido"
-        Me.CmdReporteResumido.Size = New System.Drawing.Size(95, 22)
+        Me.CmdReporteResumido.Size = New System.Drawing.Size(74, 22)
         Me.CmdReporteResumido.TabIndex = 20
         Me.CmdReporteResumido.Text = "Imprimir"
         Me.CmdReporteResumido.UseVisualStyleBackColor = True
         '
         'BtnExportarAExcel
         '
-        Me.BtnExportarAExcel.Location = New System.Drawing.Point(1018, 20)
+        Me.BtnExportarAExcel.Location = New System.Drawing.Point(808, 20)
         Me.BtnExportarAExcel.Name = "BtnExportarAExcel"
-        Me.BtnExportarAExcel.Size = New System.Drawing.Size(95, 22)
+        Me.BtnExportarAExcel.Size = New System.Drawing.Size(74, 22)
         Me.BtnExportarAExcel.TabIndex = 21
         Me.BtnExportarAExcel.Text = "Excel"
         Me.BtnExportarAExcel.UseVisualStyleBackColor = True
         '
         'CmdSalir
         '
-        Me.CmdSalir.Location = New System.Drawing.Point(8, 48)
+        Me.CmdSalir.Location = New System.Drawing.Point(888, 20)
         Me.CmdSalir.Name = "CmdSalir"
-        Me.CmdSalir.Size = New System.Drawing.Size(95, 22)
+        Me.CmdSalir.Size = New System.Drawing.Size(74, 22)
         Me.CmdSalir.TabIndex = 22
         Me.CmdSalir.Text = "Salir"
         Me.CmdSalir.UseVisualStyleBackColor = True
@@ -408,14 +408,14 @@
         '
         Me.Label14.Location = New System.Drawing.Point(8, 20)
         Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(95, 22)
+        Me.Label14.Size = New System.Drawing.Size(80, 22)
         Me.Label14.TabIndex = 23
         Me.Label14.Text = "Fecha Inicial"
         Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'DpFechaIni
         '
-        Me.DpFechaIni.Location = New System.Drawing.Point(109, 20)
+        Me.DpFechaIni.Location = New System.Drawing.Point(94, 20)
         Me.DpFechaIni.Name = "DpFechaIni"
         Me.DpFechaIni.Size = New System.Drawing.Size(150, 22)
         Me.DpFechaIni.TabIndex = 24
@@ -423,16 +423,16 @@
         '
         'Label4
         '
-        Me.Label4.Location = New System.Drawing.Point(265, 20)
+        Me.Label4.Location = New System.Drawing.Point(250, 20)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(95, 22)
+        Me.Label4.Size = New System.Drawing.Size(80, 22)
         Me.Label4.TabIndex = 25
         Me.Label4.Text = "Fecha Final"
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'DpFechaFin
         '
-        Me.DpFechaFin.Location = New System.Drawing.Point(366, 20)
+        Me.DpFechaFin.Location = New System.Drawing.Point(336, 20)
         Me.DpFechaFin.Name = "DpFechaFin"
         Me.DpFechaFin.Size = New System.Drawing.Size(150, 22)
         Me.DpFechaFin.TabIndex = 26
@@ -440,9 +440,9 @@
         '
         'Label6
         '
-        Me.Label6.Location = New System.Drawing.Point(522, 20)
+        Me.Label6.Location = New System.Drawing.Point(492, 20)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(95, 22)
+        Me.Label6.Size = New System.Drawing.Size(80, 22)
         Me.Label6.TabIndex = 27
         Me.Label6.Text = "Estatus"
         Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -452,94 +452,94 @@
         Me.CboEstatusConsulta.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.CboEstatusConsulta.FormattingEnabled = True
         Me.CboEstatusConsulta.Items.AddRange(New Object() {"TODOS", "CAPTURA", "ACTUALIZAD", "CANCELADO"})
-        Me.CboEstatusConsulta.Location = New System.Drawing.Point(623, 20)
+        Me.CboEstatusConsulta.Location = New System.Drawing.Point(578, 20)
         Me.CboEstatusConsulta.Name = "CboEstatusConsulta"
-        Me.CboEstatusConsulta.Size = New System.Drawing.Size(130, 22)
+        Me.CboEstatusConsulta.Size = New System.Drawing.Size(120, 22)
         Me.CboEstatusConsulta.TabIndex = 28
         '
         'Label2
         '
-        Me.Label2.Location = New System.Drawing.Point(759, 20)
+        Me.Label2.Location = New System.Drawing.Point(704, 20)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(95, 22)
+        Me.Label2.Size = New System.Drawing.Size(80, 22)
         Me.Label2.TabIndex = 29
         Me.Label2.Text = "Usuario"
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'CboUsuarios
         '
-        Me.CboUsuarios.Location = New System.Drawing.Point(860, 20)
+        Me.CboUsuarios.Location = New System.Drawing.Point(790, 20)
         Me.CboUsuarios.Name = "CboUsuarios"
-        Me.CboUsuarios.Size = New System.Drawing.Size(130, 22)
+        Me.CboUsuarios.Size = New System.Drawing.Size(120, 22)
         Me.CboUsuarios.TabIndex = 30
         '
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(8, 48)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(95, 22)
+        Me.Label1.Size = New System.Drawing.Size(80, 22)
         Me.Label1.TabIndex = 31
         Me.Label1.Text = "Suc. Recibe"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'CboSucursalOriConsultaR
         '
-        Me.CboSucursalOriConsultaR.Location = New System.Drawing.Point(109, 48)
+        Me.CboSucursalOriConsultaR.Location = New System.Drawing.Point(94, 48)
         Me.CboSucursalOriConsultaR.Name = "CboSucursalOriConsultaR"
-        Me.CboSucursalOriConsultaR.Size = New System.Drawing.Size(130, 22)
+        Me.CboSucursalOriConsultaR.Size = New System.Drawing.Size(120, 22)
         Me.CboSucursalOriConsultaR.TabIndex = 32
         '
         'Label7
         '
-        Me.Label7.Location = New System.Drawing.Point(245, 48)
+        Me.Label7.Location = New System.Drawing.Point(220, 48)
         Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(95, 22)
+        Me.Label7.Size = New System.Drawing.Size(80, 22)
         Me.Label7.TabIndex = 33
         Me.Label7.Text = "Suc. Envia"
         Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'cboSucursalDesConsultaR
         '
-        Me.cboSucursalDesConsultaR.Location = New System.Drawing.Point(346, 48)
+        Me.cboSucursalDesConsultaR.Location = New System.Drawing.Point(306, 48)
         Me.cboSucursalDesConsultaR.Name = "cboSucursalDesConsultaR"
-        Me.cboSucursalDesConsultaR.Size = New System.Drawing.Size(130, 22)
+        Me.cboSucursalDesConsultaR.Size = New System.Drawing.Size(120, 22)
         Me.cboSucursalDesConsultaR.TabIndex = 34
         '
         'Label23
         '
-        Me.Label23.Location = New System.Drawing.Point(482, 48)
+        Me.Label23.Location = New System.Drawing.Point(432, 48)
         Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(95, 22)
+        Me.Label23.Size = New System.Drawing.Size(80, 22)
         Me.Label23.TabIndex = 35
         Me.Label23.Text = "Trasp. Enviado"
         Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtMovimientoEnvConsulta
         '
-        Me.txtMovimientoEnvConsulta.Location = New System.Drawing.Point(583, 48)
+        Me.txtMovimientoEnvConsulta.Location = New System.Drawing.Point(518, 48)
         Me.txtMovimientoEnvConsulta.Name = "txtMovimientoEnvConsulta"
-        Me.txtMovimientoEnvConsulta.Size = New System.Drawing.Size(110, 22)
+        Me.txtMovimientoEnvConsulta.Size = New System.Drawing.Size(100, 22)
         Me.txtMovimientoEnvConsulta.TabIndex = 36
         '
         'Label13
         '
-        Me.Label13.Location = New System.Drawing.Point(699, 48)
+        Me.Label13.Location = New System.Drawing.Point(624, 48)
         Me.Label13.Name = "Label13"
-        Me.Label13.Size = New System.Drawing.Size(95, 22)
+        Me.Label13.Size = New System.Drawing.Size(80, 22)
         Me.Label13.TabIndex = 37
         Me.Label13.Text = "Trasp. Recibido"
         Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtMovimientoRecConsulta
         '
-        Me.txtMovimientoRecConsulta.Location = New System.Drawing.Point(800, 48)
+        Me.txtMovimientoRecConsulta.Location = New System.Drawing.Point(710, 48)
         Me.txtMovimientoRecConsulta.Name = "txtMovimientoRecConsulta"
-        Me.txtMovimientoRecConsulta.Size = New System.Drawing.Size(110, 22)
+        Me.txtMovimientoRecConsulta.Size = New System.Drawing.Size(100, 22)
         Me.txtMovimientoRecConsulta.TabIndex = 38
         '
         'Barra
         '
-        Me.Barra.Location = New System.Drawing.Point(916, 48)
+        Me.Barra.Location = New System.Drawing.Point(8, 76)
         Me.Barra.Name = "Barra"
         Me.Barra.Size = New System.Drawing.Size(150, 22)
         Me.Barra.TabIndex = 39
@@ -548,55 +548,55 @@
         '
         Me.Label27.Location = New System.Drawing.Point(8, 20)
         Me.Label27.Name = "Label27"
-        Me.Label27.Size = New System.Drawing.Size(95, 22)
+        Me.Label27.Size = New System.Drawing.Size(80, 22)
         Me.Label27.TabIndex = 40
         Me.Label27.Text = "Suc. Origen"
         Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'cboOrigen
         '
-        Me.cboOrigen.Location = New System.Drawing.Point(109, 20)
+        Me.cboOrigen.Location = New System.Drawing.Point(94, 20)
         Me.cboOrigen.Name = "cboOrigen"
-        Me.cboOrigen.Size = New System.Drawing.Size(130, 22)
+        Me.cboOrigen.Size = New System.Drawing.Size(120, 22)
         Me.cboOrigen.TabIndex = 41
         '
         'Label3
         '
-        Me.Label3.Location = New System.Drawing.Point(245, 20)
+        Me.Label3.Location = New System.Drawing.Point(220, 20)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(95, 22)
+        Me.Label3.Size = New System.Drawing.Size(80, 22)
         Me.Label3.TabIndex = 42
         Me.Label3.Text = "Suc. Destino"
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'cboDestino
         '
-        Me.cboDestino.Location = New System.Drawing.Point(346, 20)
+        Me.cboDestino.Location = New System.Drawing.Point(306, 20)
         Me.cboDestino.Name = "cboDestino"
-        Me.cboDestino.Size = New System.Drawing.Size(130, 22)
+        Me.cboDestino.Size = New System.Drawing.Size(120, 22)
         Me.cboDestino.TabIndex = 43
         '
         'btnBuscaOC
         '
-        Me.btnBuscaOC.Location = New System.Drawing.Point(482, 20)
+        Me.btnBuscaOC.Location = New System.Drawing.Point(432, 20)
         Me.btnBuscaOC.Name = "btnBuscaOC"
-        Me.btnBuscaOC.Size = New System.Drawing.Size(95, 22)
+        Me.btnBuscaOC.Size = New System.Drawing.Size(74, 22)
         Me.btnBuscaOC.TabIndex = 44
         Me.btnBuscaOC.Text = "Traspaso..."
         Me.btnBuscaOC.UseVisualStyleBackColor = True
         '
         'Label8
         '
-        Me.Label8.Location = New System.Drawing.Point(583, 20)
+        Me.Label8.Location = New System.Drawing.Point(512, 20)
         Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(95, 22)
+        Me.Label8.Size = New System.Drawing.Size(80, 22)
         Me.Label8.TabIndex = 45
         Me.Label8.Text = "Concepto"
         Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtConcepto
         '
-        Me.TxtConcepto.Location = New System.Drawing.Point(684, 20)
+        Me.TxtConcepto.Location = New System.Drawing.Point(598, 20)
         Me.TxtConcepto.Name = "TxtConcepto"
         Me.TxtConcepto.Size = New System.Drawing.Size(300, 22)
         Me.TxtConcepto.TabIndex = 46
@@ -605,14 +605,14 @@
         '
         Me.Label9.Location = New System.Drawing.Point(8, 48)
         Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(95, 22)
+        Me.Label9.Size = New System.Drawing.Size(80, 22)
         Me.Label9.TabIndex = 47
         Me.Label9.Text = "Comentarios"
         Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtComentarios
         '
-        Me.txtComentarios.Location = New System.Drawing.Point(109, 48)
+        Me.txtComentarios.Location = New System.Drawing.Point(94, 48)
         Me.txtComentarios.Name = "txtComentarios"
         Me.txtComentarios.Size = New System.Drawing.Size(560, 22)
         Me.txtComentarios.TabIndex = 48
@@ -621,37 +621,37 @@
         '
         Me.Label36.Location = New System.Drawing.Point(8, 20)
         Me.Label36.Name = "Label36"
-        Me.Label36.Size = New System.Drawing.Size(95, 22)
+        Me.Label36.Size = New System.Drawing.Size(80, 22)
         Me.Label36.TabIndex = 49
         Me.Label36.Text = "Tipo"
         Me.Label36.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtTipo
         '
-        Me.txtTipo.Location = New System.Drawing.Point(109, 20)
+        Me.txtTipo.Location = New System.Drawing.Point(94, 20)
         Me.txtTipo.Name = "txtTipo"
         Me.txtTipo.Size = New System.Drawing.Size(70, 22)
         Me.txtTipo.TabIndex = 50
         '
         'Label37
         '
-        Me.Label37.Location = New System.Drawing.Point(185, 20)
+        Me.Label37.Location = New System.Drawing.Point(170, 20)
         Me.Label37.Name = "Label37"
-        Me.Label37.Size = New System.Drawing.Size(95, 22)
+        Me.Label37.Size = New System.Drawing.Size(80, 22)
         Me.Label37.TabIndex = 51
         Me.Label37.Text = "Folio"
         Me.Label37.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtFolio
         '
-        Me.txtFolio.Location = New System.Drawing.Point(286, 20)
+        Me.txtFolio.Location = New System.Drawing.Point(256, 20)
         Me.txtFolio.Name = "txtFolio"
         Me.txtFolio.Size = New System.Drawing.Size(70, 22)
         Me.txtFolio.TabIndex = 52
         '
         'txtMovTraEnv
         '
-        Me.txtMovTraEnv.Location = New System.Drawing.Point(362, 20)
+        Me.txtMovTraEnv.Location = New System.Drawing.Point(332, 20)
         Me.txtMovTraEnv.Name = "txtMovTraEnv"
         Me.txtMovTraEnv.Size = New System.Drawing.Size(120, 22)
         Me.txtMovTraEnv.TabIndex = 53
@@ -668,28 +668,28 @@
         '
         Me.Label18.Location = New System.Drawing.Point(8, 20)
         Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(95, 22)
+        Me.Label18.Size = New System.Drawing.Size(80, 22)
         Me.Label18.TabIndex = 55
         Me.Label18.Text = "Tipo / Folio"
         Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtTipo1
         '
-        Me.txtTipo1.Location = New System.Drawing.Point(109, 20)
+        Me.txtTipo1.Location = New System.Drawing.Point(94, 20)
         Me.txtTipo1.Name = "txtTipo1"
         Me.txtTipo1.Size = New System.Drawing.Size(70, 22)
         Me.txtTipo1.TabIndex = 56
         '
         'txtFolio1
         '
-        Me.txtFolio1.Location = New System.Drawing.Point(185, 20)
+        Me.txtFolio1.Location = New System.Drawing.Point(170, 20)
         Me.txtFolio1.Name = "txtFolio1"
         Me.txtFolio1.Size = New System.Drawing.Size(70, 22)
         Me.txtFolio1.TabIndex = 57
         '
         'txtMovTraRec
         '
-        Me.txtMovTraRec.Location = New System.Drawing.Point(261, 20)
+        Me.txtMovTraRec.Location = New System.Drawing.Point(246, 20)
         Me.txtMovTraRec.Name = "txtMovTraRec"
         Me.txtMovTraRec.Size = New System.Drawing.Size(120, 22)
         Me.txtMovTraRec.TabIndex = 58
@@ -706,78 +706,78 @@
         '
         Me.Label46.Location = New System.Drawing.Point(8, 8)
         Me.Label46.Name = "Label46"
-        Me.Label46.Size = New System.Drawing.Size(95, 22)
+        Me.Label46.Size = New System.Drawing.Size(80, 22)
         Me.Label46.TabIndex = 60
         Me.Label46.Text = "Renglones"
         Me.Label46.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtTotRenglones
         '
-        Me.TxtTotRenglones.Location = New System.Drawing.Point(109, 8)
+        Me.TxtTotRenglones.Location = New System.Drawing.Point(94, 8)
         Me.TxtTotRenglones.Name = "TxtTotRenglones"
         Me.TxtTotRenglones.Size = New System.Drawing.Size(60, 22)
         Me.TxtTotRenglones.TabIndex = 61
         '
         'Label34
         '
-        Me.Label34.Location = New System.Drawing.Point(175, 8)
+        Me.Label34.Location = New System.Drawing.Point(160, 8)
         Me.Label34.Name = "Label34"
-        Me.Label34.Size = New System.Drawing.Size(95, 22)
+        Me.Label34.Size = New System.Drawing.Size(80, 22)
         Me.Label34.TabIndex = 62
         Me.Label34.Text = "Articulos"
         Me.Label34.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtTotArticulos
         '
-        Me.TxtTotArticulos.Location = New System.Drawing.Point(276, 8)
+        Me.TxtTotArticulos.Location = New System.Drawing.Point(246, 8)
         Me.TxtTotArticulos.Name = "TxtTotArticulos"
         Me.TxtTotArticulos.Size = New System.Drawing.Size(60, 22)
         Me.TxtTotArticulos.TabIndex = 63
         '
         'Label44
         '
-        Me.Label44.Location = New System.Drawing.Point(342, 8)
+        Me.Label44.Location = New System.Drawing.Point(312, 8)
         Me.Label44.Name = "Label44"
-        Me.Label44.Size = New System.Drawing.Size(95, 22)
+        Me.Label44.Size = New System.Drawing.Size(80, 22)
         Me.Label44.TabIndex = 64
         Me.Label44.Text = "Subtotal"
         Me.Label44.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtTotSubTotal
         '
-        Me.TxtTotSubTotal.Location = New System.Drawing.Point(443, 8)
+        Me.TxtTotSubTotal.Location = New System.Drawing.Point(398, 8)
         Me.TxtTotSubTotal.Name = "TxtTotSubTotal"
-        Me.TxtTotSubTotal.Size = New System.Drawing.Size(110, 22)
+        Me.TxtTotSubTotal.Size = New System.Drawing.Size(100, 22)
         Me.TxtTotSubTotal.TabIndex = 65
         '
         'Label45
         '
-        Me.Label45.Location = New System.Drawing.Point(559, 8)
+        Me.Label45.Location = New System.Drawing.Point(504, 8)
         Me.Label45.Name = "Label45"
-        Me.Label45.Size = New System.Drawing.Size(95, 22)
+        Me.Label45.Size = New System.Drawing.Size(80, 22)
         Me.Label45.TabIndex = 66
         Me.Label45.Text = "IVA"
         Me.Label45.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TxtTotImpIva
         '
-        Me.TxtTotImpIva.Location = New System.Drawing.Point(660, 8)
+        Me.TxtTotImpIva.Location = New System.Drawing.Point(590, 8)
         Me.TxtTotImpIva.Name = "TxtTotImpIva"
-        Me.TxtTotImpIva.Size = New System.Drawing.Size(110, 22)
+        Me.TxtTotImpIva.Size = New System.Drawing.Size(100, 22)
         Me.TxtTotImpIva.TabIndex = 67
         '
         'Label5
         '
-        Me.Label5.Location = New System.Drawing.Point(776, 8)
+        Me.Label5.Location = New System.Drawing.Point(696, 8)
         Me.Label5.Name = "Label5"
-        Me.Label5.Size = New System.Drawing.Size(95, 22)
+        Me.Label5.Size = New System.Drawing.Size(80, 22)
         Me.Label5.TabIndex = 68
         Me.Label5.Text = "Total"
         Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txtTotImporte
         '
-        Me.txtTotImporte.Location = New System.Drawing.Point(877, 8)
+        Me.txtTotImporte.Location = New System.Drawing.Point(782, 8)
         Me.txtTotImporte.Name = "txtTotImporte"
         Me.txtTotImporte.Size = New System.Drawing.Size(110, 22)
         Me.txtTotImporte.TabIndex = 69
@@ -1022,7 +1022,7 @@
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1180, 740)
+        Me.ClientSize = New System.Drawing.Size(1000, 690)
         Me.Controls.Add(Me.SSTab)
         Me.Controls.Add(Me.FrameAcciones)
         Me.Name = "FrmTraspasosRecibidos"
