@@ -30,14 +30,20 @@ Partial Class MdiPrincipal
         Me.MnuTraspasosRecibidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuPedidosServicioTaller = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuEntregaArtRegalo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuCRM = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuActividadesUsuario = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInvFisicos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuOrdenesReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPeriodosEntrega = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuConfiguracionEntrega = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuEntregas = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuSalidas = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRenta = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRentaAbrir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuVehiculoRentaGuardar = New System.Windows.Forms.ToolStripMenuItem()
@@ -48,6 +54,8 @@ Partial Class MdiPrincipal
         Me.MnuKardexPorArticulo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuKardexPedimentoArticulo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuOperPorEstructura = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuActivos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuGasolinas = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -55,7 +63,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuTraspasos, Me.MnuInventarios, Me.MnuReparto, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuTraspasos, Me.MnuInventarios, Me.MnuReparto, Me.MnuActivos, Me.MnuCRM, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -74,7 +82,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder, Me.MnuMovtosDiariosAlmacen, Me.MnuKardexPorArticulo, Me.MnuKardexPedimentoArticulo, Me.MnuOperPorEstructura})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder, Me.MnuMovtosDiariosAlmacen, Me.MnuKardexPorArticulo, Me.MnuKardexPedimentoArticulo, Me.MnuOperPorEstructura, Me.MnuPedidosServicioTaller, Me.MnuEntregaArtRegalo})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -113,6 +121,16 @@ Partial Class MdiPrincipal
         Me.MnuPedidosVtaBackOrder.Name = "MnuPedidosVtaBackOrder"
         Me.MnuPedidosVtaBackOrder.Text = "Pedidos de Venta en Back Order"
         '
+        'MnuPedidosServicioTaller
+        '
+        Me.MnuPedidosServicioTaller.Name = "MnuPedidosServicioTaller"
+        Me.MnuPedidosServicioTaller.Text = "Pedidos de Servicio de Taller"
+        '
+        'MnuEntregaArtRegalo
+        '
+        Me.MnuEntregaArtRegalo.Name = "MnuEntregaArtRegalo"
+        Me.MnuEntregaArtRegalo.Text = "Entrega de Articulos de Regalo"
+        '
         'MnuInventarios
         '
         Me.MnuInventarios.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuExistenciasvsObjetivo, Me.MnuInvFisicos})
@@ -124,6 +142,17 @@ Partial Class MdiPrincipal
         Me.MnuExistenciasvsObjetivo.Name = "MnuExistenciasvsObjetivo"
         Me.MnuExistenciasvsObjetivo.Text = "Existencias vs Objetivo"
         '
+        'MnuCRM
+        '
+        Me.MnuCRM.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuActividadesUsuario})
+        Me.MnuCRM.Name = "MnuCRM"
+        Me.MnuCRM.Text = "&CRM"
+        '
+        'MnuActividadesUsuario
+        '
+        Me.MnuActividadesUsuario.Name = "MnuActividadesUsuario"
+        Me.MnuActividadesUsuario.Text = "Actividades y Encargos"
+        '
         'MnuInvFisicos
         '
         Me.MnuInvFisicos.Name = "MnuInvFisicos"
@@ -131,7 +160,7 @@ Partial Class MdiPrincipal
         '
         'MnuReparto
         '
-        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuOrdenesReparto, Me.MnuPeriodosEntrega, Me.MnuConfiguracionReparto, Me.MnuConfiguracionEntrega, Me.MnuVehiculoRenta})
+        Me.MnuReparto.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuOrdenesReparto, Me.MnuPeriodosEntrega, Me.MnuConfiguracionReparto, Me.MnuConfiguracionEntrega, Me.MnuVehiculoRenta, Me.MnuEntregas, Me.MnuSalidas})
         Me.MnuReparto.Name = "MnuReparto"
         Me.MnuReparto.Text = "&Reparto"
         '
@@ -154,6 +183,16 @@ Partial Class MdiPrincipal
         '
         Me.MnuConfiguracionEntrega.Name = "MnuConfiguracionEntrega"
         Me.MnuConfiguracionEntrega.Text = "Configuración de una entrega..."
+        '
+        'MnuEntregas
+        '
+        Me.MnuEntregas.Name = "MnuEntregas"
+        Me.MnuEntregas.Text = "Planeación de entregas"
+        '
+        'MnuSalidas
+        '
+        Me.MnuSalidas.Name = "MnuSalidas"
+        Me.MnuSalidas.Text = "Salidas de reparto"
         '
         'MnuVehiculoRenta
         '
@@ -206,6 +245,17 @@ Partial Class MdiPrincipal
         Me.MnuOperPorEstructura.Name = "MnuOperPorEstructura"
         Me.MnuOperPorEstructura.Text = "Operaciones por Estructura"
         '
+        'MnuActivos
+        '
+        Me.MnuActivos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuGasolinas})
+        Me.MnuActivos.Name = "MnuActivos"
+        Me.MnuActivos.Text = "A&ctivos"
+        '
+        'MnuGasolinas
+        '
+        Me.MnuGasolinas.Name = "MnuGasolinas"
+        Me.MnuGasolinas.Text = "Solicitudes de Gasolina"
+        '
         'LblEmpresa
         '
         Me.LblEmpresa.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
@@ -247,12 +297,18 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuPedidosServicioTaller As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuEntregaArtRegalo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuCRM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuActividadesUsuario As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInvFisicos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuOrdenesReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPeriodosEntrega As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuConfiguracionEntrega As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuEntregas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSalidas As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRenta As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRentaAbrir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuVehiculoRentaGuardar As System.Windows.Forms.ToolStripMenuItem
@@ -263,6 +319,8 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuKardexPorArticulo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuKardexPedimentoArticulo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuOperPorEstructura As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuActivos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuGasolinas As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class
