@@ -38,8 +38,8 @@ END $$;
 CREATE TRIGGER traenv_pendiente BEFORE INSERT ON dbo.movtosinventdet
 FOR EACH ROW EXECUTE FUNCTION dbo.alm_traenv_pendiente();
 
--- The sent list of 06-traspasos.sql (the requests that reached the sending branch) and, after
--- them, the TRAENV captured on their own (not sent from a request), every status, each with the
+-- The sent list of 06-traspasos.sql (the requests that reached the sending branch, in the same
+-- order) and, after them, the TRAENV captured on their own (not sent from a request), every status, each with the
 -- TRAREC that receives it (Movimiento1; X is empty while there is none). p1 filters the receiving
 -- branch and p2 the sending one, as for the requests.
 CREATE OR REPLACE FUNCTION dbo.alm_sp_rpt_traenv(pempresa text, p1 text DEFAULT '', p2 text DEFAULT '', pmovimiento text DEFAULT '',
@@ -49,6 +49,7 @@ RETURNS TABLE (sucorigen text, movimiento text, tipomovimiento text, folioalmace
                cantart numeric, subtotal numeric, impiva numeric, importe numeric, fum timestamp, id_usuario text,
                entrada_salida text, cfdi_traslado text, xml_traslado text, x text)
 LANGUAGE sql STABLE AS $$
+    SELECT * FROM (
     SELECT s.id_sucursal, s.movimiento, s.tipo, coalesce(s.folio, ''), coalesce(s.id_sucursal1, ''), coalesce(e.movimiento, ''),
            coalesce(e.tipo, ''), coalesce(e.folio, ''), s.estatus,
            coalesce((SELECT min(d.poliza) FROM dbo.movtosinventdet d WHERE d.id_empresa = e.id_empresa AND d.movimiento = e.movimiento), ''),
@@ -78,5 +79,6 @@ LANGUAGE sql STABLE AS $$
       AND (coalesce(pmovimiento, '') = '' OR t.movimiento = pmovimiento OR r.movimiento = pmovimiento)
       AND (pfechaini IS NULL OR t.fecha >= pfechaini) AND (pfechafin IS NULL OR t.fecha <= pfechafin)
       AND (coalesce(pestatus, '') = '' OR t.estatus = pestatus)
-    ORDER BY 11, 2;
+    ) u (c1, movimiento, tipo, c4, c5, c6, c7, c8, c9, c10, fecha, c12, c13, c14, c15, c16, c17, c18, c19, c20, c21, c22, c23)
+    ORDER BY u.tipo <> 'SOLTRA', u.fecha, u.movimiento;
 $$;
