@@ -39,10 +39,13 @@ CREATE TRIGGER traenv_pendiente BEFORE INSERT ON dbo.movtosinventdet
 FOR EACH ROW EXECUTE FUNCTION dbo.alm_traenv_pendiente();
 
 -- The sent list of 06-traspasos.sql (the requests that reached the sending branch, in the same
--- order) and, after them, the TRAENV captured on their own (not sent from a request), every status, each with the
+-- order) keeps its body under another name; the list that the screens call gives it and, after
+-- it, the TRAENV captured on their own (not sent from a request), every status, each with the
 -- TRAREC that receives it (Movimiento1; X is empty while there is none). p1 filters the receiving
 -- branch and p2 the sending one, as for the requests.
-CREATE OR REPLACE FUNCTION dbo.alm_sp_rpt_traenv(pempresa text, p1 text DEFAULT '', p2 text DEFAULT '', pmovimiento text DEFAULT '',
+ALTER FUNCTION dbo.alm_sp_rpt_traenv(text, text, text, text, timestamp, timestamp, text) RENAME TO alm_sp_rpt_traenv_soltra;
+
+CREATE FUNCTION dbo.alm_sp_rpt_traenv(pempresa text, p1 text DEFAULT '', p2 text DEFAULT '', pmovimiento text DEFAULT '',
     pfechaini timestamp DEFAULT NULL, pfechafin timestamp DEFAULT NULL, pestatus text DEFAULT '')
 RETURNS TABLE (sucorigen text, movimiento text, tipomovimiento text, folioalmacen text, sucdestino text, movimiento1 text,
                tipomovimiento1 text, folioalmacen1 text, estatus text, poliza text, fecha timestamp, concepto text, renglones int,
@@ -50,19 +53,7 @@ RETURNS TABLE (sucorigen text, movimiento text, tipomovimiento text, folioalmace
                entrada_salida text, cfdi_traslado text, xml_traslado text, x text)
 LANGUAGE sql STABLE AS $$
     SELECT * FROM (
-    SELECT s.id_sucursal, s.movimiento, s.tipo, coalesce(s.folio, ''), coalesce(s.id_sucursal1, ''), coalesce(e.movimiento, ''),
-           coalesce(e.tipo, ''), coalesce(e.folio, ''), s.estatus,
-           coalesce((SELECT min(d.poliza) FROM dbo.movtosinventdet d WHERE d.id_empresa = e.id_empresa AND d.movimiento = e.movimiento), ''),
-           s.fecha, coalesce(s.coment1, ''), s.renglones, s.cantart, s.costo, s.ivacosto, s.costo + s.ivacosto,
-           coalesce(s.fum, s.fecha), coalesce(s.id_usuario, ''), coalesce(o.entrada_salida, ''), ''::text, ''::text, coalesce(e.movimiento, '')
-    FROM dbo.movtosinvent s
-    LEFT JOIN dbo.movtosinvent e ON e.id_empresa = s.id_empresa AND e.movimiento = s.movimiento1 AND e.tipo = 'TRAENV'
-    LEFT JOIN dbo.operacionesinv o ON o.id_empresa = s.id_empresa AND o.id_sucursal = s.id_sucursal AND o.tipo = s.tipo
-    WHERE s.id_empresa = pempresa AND s.tipo = 'SOLTRA' AND s.estatus <> 'CAPTURA'
-      AND (coalesce(p1, '') = '' OR s.id_sucursal1 = p1) AND (coalesce(p2, '') = '' OR s.id_sucursal = p2)
-      AND (coalesce(pmovimiento, '') = '' OR s.movimiento = pmovimiento OR e.movimiento = pmovimiento)
-      AND (pfechaini IS NULL OR s.fecha >= pfechaini) AND (pfechafin IS NULL OR s.fecha <= pfechafin)
-      AND (coalesce(pestatus, '') = '' OR s.estatus = pestatus)
+    SELECT * FROM dbo.alm_sp_rpt_traenv_soltra(pempresa, p1, p2, pmovimiento, pfechaini, pfechafin, pestatus)
     UNION ALL
     SELECT t.id_sucursal, t.movimiento, t.tipo, coalesce(t.folio, ''), coalesce(t.id_sucursal1, ''), coalesce(r.movimiento, ''),
            coalesce(r.tipo, ''), coalesce(r.folio, ''), t.estatus,
