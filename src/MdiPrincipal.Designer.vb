@@ -27,6 +27,8 @@ Partial Class MdiPrincipal
         Me.MnuTraspasos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuTraspasosTodoTipoSuc = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuTraspasosSucursal = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuTraspasosEnviados = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuTraspasosRecibidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPedidosServicioTaller = New System.Windows.Forms.ToolStripMenuItem()
@@ -92,7 +94,7 @@ Partial Class MdiPrincipal
         '
         'MnuTraspasos
         '
-        Me.MnuTraspasos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuTraspasosTodoTipoSuc, Me.MnuTraspasosSucursal})
+        Me.MnuTraspasos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuTraspasosTodoTipoSuc, Me.MnuTraspasosSucursal, Me.MnuTraspasosEnviados, Me.MnuTraspasosRecibidos})
         Me.MnuTraspasos.Name = "MnuTraspasos"
         Me.MnuTraspasos.Text = "&Traspasos"
         '
@@ -105,6 +107,15 @@ Partial Class MdiPrincipal
         '
         Me.MnuTraspasosSucursal.Name = "MnuTraspasosSucursal"
         Me.MnuTraspasosSucursal.Text = "Solicitudes, Envíos y Recepciones (CFDI Traslado)"
+        'MnuTraspasosEnviados
+        '
+        Me.MnuTraspasosEnviados.Name = "MnuTraspasosEnviados"
+        Me.MnuTraspasosEnviados.Text = "Traspasos Enviados"
+        '
+        'MnuTraspasosRecibidos
+        '
+        Me.MnuTraspasosRecibidos.Name = "MnuTraspasosRecibidos"
+        Me.MnuTraspasosRecibidos.Text = "Traspasos Recibidos"
         'MnuSeguimientoPedidos
         '
         Me.MnuSeguimientoPedidos.Name = "MnuSeguimientoPedidos"
@@ -286,6 +297,8 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuTraspasos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuTraspasosTodoTipoSuc As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuTraspasosSucursal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuTraspasosEnviados As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuTraspasosRecibidos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSeguimientoPedidos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
