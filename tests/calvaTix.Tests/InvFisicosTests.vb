@@ -14,6 +14,9 @@ Public Class InvFisicosTests
 
     Private Function Abrir() As frmInvFisicos
         CargaDatosUsuario("ROOT")
+        ' The seed stock of the counted articles, whatever other screens' tests moved.
+        Sql("Update Existencias Set Existencia = Case When Tienda = '01' And Articulo = '100001' Then 50 When Tienda = '01' And Articulo = '100002' Then 10 " &
+            "When Tienda = '01' And Articulo = '200001' Then 30 Else Existencia End Where Tienda = '01'")
         Principal = New MdiPrincipal
         Principal.Show()
         Principal.MnuInvFisicos.PerformClick()
