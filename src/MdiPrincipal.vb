@@ -35,6 +35,18 @@ Public Class MdiPrincipal
         Abrir(FrmTraspasosTodoTipoSuc)
     End Sub
 
+    Private Sub MnuTraspasosSucursal_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosSucursal.Click
+        Abrir(FrmTraspasos)
+    End Sub
+
+    Private Sub MnuTraspasosEnviados_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosEnviados.Click
+        Abrir(FrmTraspasosEnviados)
+    End Sub
+
+    Private Sub MnuTraspasosRecibidos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosRecibidos.Click
+        Abrir(FrmTraspasosRecibidos)
+    End Sub
+
     Private Sub MnuMovtosDiariosAlmacen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuMovtosDiariosAlmacen.Click
         Abrir(frmMovtosDiariosAlmacen)
     End Sub
@@ -63,6 +75,10 @@ Public Class MdiPrincipal
         Abrir(frmOperPorEstructura)
     End Sub
 
+    Private Sub MnuGasolinas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuGasolinas.Click
+        Abrir(FrmGasolinas)
+    End Sub
+
     Private Sub MnuSeguimientoPedidos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSeguimientoPedidos.Click
         Abrir(FrmSeguimiento_Pedidos)
     End Sub
@@ -75,6 +91,18 @@ Public Class MdiPrincipal
         Abrir(FrmExistenciasvsObjetivo)
     End Sub
 
+    Private Sub MnuPedidosServicioTaller_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuPedidosServicioTaller.Click
+        Abrir(FrmPedidosServicioTaller)
+    End Sub
+
+    Private Sub MnuEntregaArtRegalo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuEntregaArtRegalo.Click
+        Abrir(FrmEntregaArtRegalo)
+    End Sub
+
+    Private Sub MnuActividadesUsuario_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuActividadesUsuario.Click
+        Abrir(frmActividadesUsuario)
+    End Sub
+
     Private Sub MnuInvFisicos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuInvFisicos.Click
         Abrir(frmInvFisicos)
     End Sub
@@ -83,8 +111,16 @@ Public Class MdiPrincipal
         Abrir(New frmConfiguracionOpciones)
     End Sub
 
-    ' The day's deliveries and the vehicles list open these two with their record; until those
-    ' screens exist, the record is asked for here. The delivery's configuration is a dialog.
+    Private Sub MnuEntregas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuEntregas.Click
+        Abrir(New frmEntregasPrincipal)
+    End Sub
+
+    Private Sub MnuSalidas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalidas.Click
+        Abrir(New frmSalidasPrincipal)
+    End Sub
+
+    ' These two ask for their record here: the day's deliveries (Planeación de entregas) open only
+    ' today's request, and there is no vehicles list yet. The delivery's configuration is a dialog.
     Private Sub MnuConfiguracionEntrega_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuConfiguracionEntrega.Click
         Dim Solicitud As String = InputBox("Solicitud:", "Configuración de una entrega").Trim
         If Solicitud = "" Then Exit Sub
