@@ -29,7 +29,7 @@ Public Module Conexiones
     ''' Sets the globals of the user that logged in.
     ''' </summary>
     Public Sub CargaDatosUsuario(ByVal sUsuario As String)
-        Dim Cmd As New SqlCommand("Select Id, Usuario, Grupo, Perfil, TipoPerfil From Gob_Usuarios Where Usuario = @Usuario", Glb_cnnServer)
+        Dim Cmd As New SqlCommand("Select Id, Usuario, Grupo, Perfil, TipoPerfil, Id_Sucursal From Gob_Usuarios Where Usuario = @Usuario", Glb_cnnServer)
         Cmd.Parameters.AddWithValue("@Usuario", sUsuario)
         Using Dr As SqlDataReader = Cmd.ExecuteReader()
             Dr.Read()
@@ -38,6 +38,7 @@ Public Module Conexiones
             Glb_GrupoUsuario = Dr("Grupo")
             Glb_PerfilUsuario = Dr("Perfil").ToString.Trim
             Glb_TipoPerfil = Dr("TipoPerfil").ToString.Trim
+            Glb_Id_Sucursal = Dr("Id_Sucursal").ToString.Trim
         End Using
     End Sub
 
@@ -123,11 +124,11 @@ Public Module Conexiones
     ' ---------------------------------------------------------------------------------------
 
     ''' <summary>
-    ''' Fills a combo with the companies (value and text: Id_Empresa). bTodas puts a first
-    ''' "TODAS" entry of value 0.
+    ''' Fills a combo with the companies (value: Gob_Empresas.Id, the key that the workshop tables
+    ''' keep; text: Id_Empresa). bTodas puts a first "TODAS" entry of value 0.
     ''' </summary>
     Public Sub pubRellenarCboEmpresas(ByVal Cbo As ComboBox, ByVal bTodas As Boolean)
-        Dim Cmd As New SqlCommand("Select Id_Empresa As Valor, Id_Empresa As Texto From Gob_Empresas Order By Id", Glb_cnnServer)
+        Dim Cmd As New SqlCommand("Select Id As Valor, Id_Empresa As Texto From Gob_Empresas Order By Id", Glb_cnnServer)
         LlenaCombo(Cbo, Cmd, If(bTodas, "TODAS", ""))
     End Sub
 
@@ -502,7 +503,7 @@ Public Module Conexiones
     ''' Binds a combo to the two columns (value, text) of Cmd's rows; sTodos, when given, is a
     ''' first entry of value 0 with that text.
     ''' </summary>
-    Private Sub LlenaCombo(ByVal Cbo As ComboBox, ByVal Cmd As SqlCommand, ByVal sTodos As String)
+    Friend Sub LlenaCombo(ByVal Cbo As ComboBox, ByVal Cmd As SqlCommand, ByVal sTodos As String)
         Dim Dt As New DataTable
         Using Da As New SqlDataAdapter(Cmd)
             Da.Fill(Dt)
