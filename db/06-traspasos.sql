@@ -84,8 +84,8 @@ $$;
 
 -- Posts (psigno 1) or unposts (psigno -1) a movement's lines in the stock of its branch. An entry
 -- (E, TE) adds its quantity at the line's cost and averages the cost; an exit (S, TS) takes it
--- out at the average cost, which the line keeps. Returns '' or why it cannot be done.
-CREATE FUNCTION dbo.alm_postea(pempresa text, pmovimiento text, psigno int) RETURNS text
+-- out at the average cost, which the line keeps. Raises why it cannot be done (no stock...).
+CREATE FUNCTION dbo.alm_postea(pempresa text, pmovimiento text, psigno int) RETURNS void
 LANGUAGE plpgsql AS $$
 DECLARE
     m record;
@@ -99,7 +99,7 @@ BEGIN
     SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND movimiento = pmovimiento;
     SELECT entrada_salida INTO es FROM dbo.operacionesinv WHERE id_empresa = pempresa AND id_sucursal = m.id_sucursal AND tipo = m.tipo;
     IF es IS NULL THEN
-        RETURN 'El tipo de movimiento ' || m.tipo || ' no esta dado de alta en la sucursal ' || m.id_sucursal;
+        RAISE EXCEPTION 'El tipo de movimiento % no esta dado de alta en la sucursal %', m.tipo, m.id_sucursal;
     END IF;
     vtienda := dbo.alm_tienda(pempresa, m.id_sucursal);
     entra := es IN ('E', 'TE');
@@ -113,7 +113,7 @@ BEGIN
              WHERE id_empresa = pempresa AND existencias.tienda = vtienda AND articulo = d.articulo;
         ELSE
             IF e.existencia < d.cantidad THEN
-                RETURN 'No hay existencia suficiente del articulo ' || d.articulo || ' en la sucursal ' || m.id_sucursal || ' (' || e.existencia::numeric(18,2) || ')';
+                RAISE EXCEPTION 'No hay existencia suficiente del articulo % en la sucursal % (%)', d.articulo, m.id_sucursal, e.existencia::numeric(18,2);
             END IF;
             nueva := e.existencia - d.cantidad;
             UPDATE dbo.existencias SET existencia = nueva,
@@ -133,7 +133,52 @@ BEGIN
     END LOOP;
     UPDATE dbo.movtosinvent SET estatus = CASE WHEN psigno = 1 THEN 'ACTUALIZAD' ELSE 'CAPTURA' END, fum = LOCALTIMESTAMP
      WHERE id_empresa = pempresa AND movimiento = pmovimiento;
-    RETURN '';
+END $$;
+
+-- The movement of type ptipo that follows pmovimiento (the TRAENV of a request, the TRAREC of a
+-- sent transfer): in the branch psucursal towards psucursal1, pmovimiento as its origin document,
+-- with its lines that move something (at their cost, or at the average cost they left with when
+-- pcostoprom), posted. Returns its number; an error (no stock...) undoes it all.
+CREATE FUNCTION dbo.alm_genera_posteado(pempresa text, pmovimiento text, ptipo text, psucursal text, psucursal1 text,
+    pmovimiento1 text, pusuario text, pcostoprom boolean) RETURNS text
+LANGUAGE plpgsql AS $$
+DECLARE
+    m record;
+    nuevo text;
+BEGIN
+    SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND movimiento = pmovimiento;
+    SELECT x.pmovto INTO nuevo FROM dbo.alm_sp_insertar_movtosinvent(pempresa, psucursal, psucursal1, LOCALTIMESTAMP, ptipo,
+        m.coment1, m.coment2, pmovimiento1, coalesce(nullif(pusuario, ''), m.id_usuario)) x;
+    UPDATE dbo.movtosinvent SET tipofactura = m.tipo, numerofactura = m.folio, fechafactura = m.fecha WHERE id_empresa = pempresa AND movimiento = nuevo;
+    INSERT INTO dbo.movtosinventdet (id_empresa, movimiento, renglon, renglon1, id_sucursal, id_sucursal1, cve_sucursal, cve_sucursal1,
+                                     articulo, cantidad, pedida, costoneto, iva, fum, id_usuario)
+    SELECT pempresa, nuevo, row_number() OVER (ORDER BY d.renglon), d.renglon, psucursal, psucursal1,
+           dbo.alm_tienda(pempresa, psucursal), dbo.alm_tienda(pempresa, psucursal1),
+           d.articulo, d.cantidad, d.pedida, CASE WHEN pcostoprom THEN d.costoprom ELSE d.costoneto END, d.iva, LOCALTIMESTAMP, d.id_usuario
+    FROM dbo.movtosinventdet d WHERE d.id_empresa = pempresa AND d.movimiento = pmovimiento AND d.cantidad > 0;
+    PERFORM dbo.alm_totales(pempresa, nuevo);
+    PERFORM dbo.alm_postea(pempresa, nuevo, 1);
+    RETURN nuevo;
+END $$;
+
+-- Why a step cannot be done on a movement (ierror 0 and '' when it can): the movement of the
+-- company (of that branch and type, when given) must exist with one of the statuses pestatus;
+-- paccion names the step in the message.
+CREATE FUNCTION dbo.alm_no_procede(pempresa text, psucursal text, pmovimiento text, ptipo text, pestatus text[], paccion text,
+    OUT ierror int, OUT msg text)
+LANGUAGE plpgsql STABLE AS $$
+DECLARE
+    m record;
+BEGIN
+    ierror := 0;
+    msg := '';
+    SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND movimiento = pmovimiento
+       AND (psucursal IS NULL OR id_sucursal = psucursal) AND (ptipo IS NULL OR tipo = ptipo);
+    IF NOT FOUND THEN
+        ierror := 1; msg := 'El movimiento ' || coalesce(ptipo || ' ', '') || pmovimiento || ' no existe' || coalesce(' en la sucursal ' || psucursal, '');
+    ELSIF NOT (m.estatus::text = ANY (pestatus)) THEN
+        ierror := 2; msg := 'El movimiento ' || pmovimiento || ' tiene estatus ' || m.estatus || ', solo ' || paccion || ' ' || array_to_string(pestatus, ' o ');
+    END IF;
 END $$;
 
 -- A new movement in CAPTURA, with its lines when the screen sends them.
@@ -161,16 +206,9 @@ END $$;
 CREATE FUNCTION dbo.alm_sp_modifica_movtosinvent(pempresa text, pmovimiento text, pfecha timestamp, pconcepto text,
     pcomentarios text, pusuario text DEFAULT '', pdetalle jsonb DEFAULT NULL, OUT ierror int, OUT msg text)
 LANGUAGE plpgsql AS $$
-DECLARE
-    m record;
 BEGIN
-    SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND movimiento = pmovimiento;
-    IF NOT FOUND THEN
-        ierror := 1; msg := 'El movimiento ' || pmovimiento || ' no existe'; RETURN;
-    END IF;
-    IF m.estatus <> 'CAPTURA' THEN
-        ierror := 2; msg := 'El movimiento ' || pmovimiento || ' tiene estatus ' || m.estatus || ', solo se modifica en CAPTURA'; RETURN;
-    END IF;
+    SELECT * INTO ierror, msg FROM dbo.alm_no_procede(pempresa, NULL, pmovimiento, NULL, '{CAPTURA}', 'se modifica en');
+    IF ierror <> 0 THEN RETURN; END IF;
     UPDATE dbo.movtosinvent SET fecha = coalesce(pfecha, fecha), coment1 = pconcepto, coment2 = pcomentarios,
            id_usuario = coalesce(nullif(pusuario, ''), id_usuario), fum = LOCALTIMESTAMP
      WHERE id_empresa = pempresa AND movimiento = pmovimiento;
@@ -178,8 +216,6 @@ BEGIN
         PERFORM dbo.alm_guarda_detalle(pempresa, pmovimiento, pdetalle);
     END IF;
     PERFORM dbo.alm_totales(pempresa, pmovimiento);
-    ierror := 0;
-    msg := '';
 END $$;
 
 -- The sending branch accepts a PENDIENTE request with the quantities it will send (the lines'
@@ -187,16 +223,9 @@ END $$;
 CREATE FUNCTION dbo.alm_sp_acepta_soltra(pempresa text, pmovimiento text, pfecha timestamp, pconcepto text,
     pcomentarios text, pusuario text DEFAULT '', pdetalle jsonb DEFAULT NULL, OUT ierror int, OUT msg text)
 LANGUAGE plpgsql AS $$
-DECLARE
-    m record;
 BEGIN
-    SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND movimiento = pmovimiento;
-    IF NOT FOUND OR m.tipo <> 'SOLTRA' THEN
-        ierror := 1; msg := 'La solicitud de traspaso ' || pmovimiento || ' no existe'; RETURN;
-    END IF;
-    IF m.estatus <> 'PENDIENTE' THEN
-        ierror := 2; msg := 'La solicitud ' || pmovimiento || ' tiene estatus ' || m.estatus || ', solo se acepta PENDIENTE'; RETURN;
-    END IF;
+    SELECT * INTO ierror, msg FROM dbo.alm_no_procede(pempresa, NULL, pmovimiento, 'SOLTRA', '{PENDIENTE}', 'se acepta');
+    IF ierror <> 0 THEN RETURN; END IF;
     UPDATE dbo.movtosinventdet d SET cantidad = greatest(least(x.enviada, d.pedida), 0), pendiente = d.pedida - greatest(least(x.enviada, d.pedida), 0)
     FROM (SELECT trim(r->>'articulo') AS articulo, coalesce(nullif(r->>'enviada', ''), '0')::numeric AS enviada
           FROM jsonb_array_elements(coalesce(pdetalle, '[]')) r) x
@@ -206,8 +235,6 @@ BEGIN
     END IF;
     UPDATE dbo.movtosinvent SET estatus = 'ACEPTADO', coment2 = pcomentarios, id_usuario = coalesce(nullif(pusuario, ''), id_usuario), fum = LOCALTIMESTAMP
      WHERE id_empresa = pempresa AND movimiento = pmovimiento;
-    ierror := 0;
-    msg := '';
 END $$;
 
 -- The requesting branch sends a request in CAPTURA that has lines: PENDIENTE, with the requested
@@ -215,17 +242,10 @@ END $$;
 CREATE FUNCTION dbo.alm_sp_solicitar_traspaso(pempresa text, psucursal text, pmovimiento text, pusuario text DEFAULT '',
     OUT ierror int, OUT msg text)
 LANGUAGE plpgsql AS $$
-DECLARE
-    m record;
 BEGIN
-    SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND id_sucursal = psucursal AND movimiento = pmovimiento;
-    IF NOT FOUND OR m.tipo <> 'SOLTRA' THEN
-        ierror := 1; msg := 'La solicitud de traspaso ' || pmovimiento || ' no existe'; RETURN;
-    END IF;
-    IF m.estatus <> 'CAPTURA' THEN
-        ierror := 2; msg := 'La solicitud ' || pmovimiento || ' tiene estatus ' || m.estatus || ', solo se solicita en CAPTURA'; RETURN;
-    END IF;
-    IF coalesce(m.id_sucursal1, '') = '' THEN
+    SELECT * INTO ierror, msg FROM dbo.alm_no_procede(pempresa, psucursal, pmovimiento, 'SOLTRA', '{CAPTURA}', 'se solicita en');
+    IF ierror <> 0 THEN RETURN; END IF;
+    IF coalesce((SELECT id_sucursal1 FROM dbo.movtosinvent WHERE id_empresa = pempresa AND movimiento = pmovimiento), '') = '' THEN
         ierror := 3; msg := 'La solicitud ' || pmovimiento || ' no tiene la sucursal que solicita'; RETURN;
     END IF;
     IF NOT EXISTS (SELECT 1 FROM dbo.movtosinventdet WHERE id_empresa = pempresa AND movimiento = pmovimiento AND pedida > 0) THEN
@@ -233,27 +253,16 @@ BEGIN
     END IF;
     UPDATE dbo.movtosinventdet SET cantidad = pedida, pendiente = 0 WHERE id_empresa = pempresa AND movimiento = pmovimiento;
     UPDATE dbo.movtosinvent SET estatus = 'PENDIENTE', fum = LOCALTIMESTAMP WHERE id_empresa = pempresa AND movimiento = pmovimiento;
-    ierror := 0;
-    msg := '';
 END $$;
 
 -- The sending branch turns down a PENDIENTE or ACEPTADO request.
 CREATE FUNCTION dbo.alm_sp_rechazar_soltra(pempresa text, psucursal text, pmovimiento text, pusuario text DEFAULT '',
     OUT ierror int, OUT msg text)
 LANGUAGE plpgsql AS $$
-DECLARE
-    m record;
 BEGIN
-    SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND id_sucursal = psucursal AND movimiento = pmovimiento;
-    IF NOT FOUND OR m.tipo <> 'SOLTRA' THEN
-        ierror := 1; msg := 'La solicitud de traspaso ' || pmovimiento || ' no existe'; RETURN;
-    END IF;
-    IF m.estatus NOT IN ('PENDIENTE', 'ACEPTADO') THEN
-        ierror := 2; msg := 'La solicitud ' || pmovimiento || ' tiene estatus ' || m.estatus || ', solo se rechaza PENDIENTE o ACEPTADO'; RETURN;
-    END IF;
+    SELECT * INTO ierror, msg FROM dbo.alm_no_procede(pempresa, psucursal, pmovimiento, 'SOLTRA', '{PENDIENTE,ACEPTADO}', 'se rechaza');
+    IF ierror <> 0 THEN RETURN; END IF;
     UPDATE dbo.movtosinvent SET estatus = 'RECHAZADO', fum = LOCALTIMESTAMP WHERE id_empresa = pempresa AND movimiento = pmovimiento;
-    ierror := 0;
-    msg := '';
 END $$;
 
 -- Posts a movement in CAPTURA. An ACEPTADO request is sent instead: a TRAENV with the accepted
@@ -264,64 +273,28 @@ LANGUAGE plpgsql AS $$
 DECLARE
     m record;
     env text;
-    r text;
 BEGIN
     SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND id_sucursal = psucursal AND movimiento = pmovimiento FOR UPDATE;
-    IF NOT FOUND THEN
-        ierror := 1; msg := 'El movimiento ' || pmovimiento || ' no existe en la sucursal ' || psucursal; RETURN;
-    END IF;
     IF m.tipo = 'SOLTRA' THEN
-        IF m.estatus <> 'ACEPTADO' THEN
-            ierror := 2; msg := 'La solicitud ' || pmovimiento || ' tiene estatus ' || m.estatus || ', solo se envia ACEPTADO'; RETURN;
-        END IF;
-        SELECT x.pmovto INTO env FROM dbo.alm_sp_insertar_movtosinvent(pempresa, m.id_sucursal, m.id_sucursal1, LOCALTIMESTAMP, 'TRAENV',
-            m.coment1, m.coment2, '', coalesce(nullif(pusuario, ''), m.id_usuario)) x;
-        UPDATE dbo.movtosinvent SET tipofactura = m.tipo, numerofactura = m.folio, fechafactura = m.fecha WHERE id_empresa = pempresa AND movimiento = env;
-        INSERT INTO dbo.movtosinventdet (id_empresa, movimiento, renglon, renglon1, id_sucursal, id_sucursal1, cve_sucursal, cve_sucursal1,
-                                         articulo, cantidad, pedida, costoneto, iva, fum, id_usuario)
-        SELECT pempresa, env, row_number() OVER (ORDER BY d.renglon), d.renglon, d.id_sucursal, d.id_sucursal1, d.cve_sucursal, d.cve_sucursal1,
-               d.articulo, d.cantidad, d.pedida, d.costoneto, d.iva, LOCALTIMESTAMP, d.id_usuario
-        FROM dbo.movtosinventdet d WHERE d.id_empresa = pempresa AND d.movimiento = pmovimiento AND d.cantidad > 0;
-        PERFORM dbo.alm_totales(pempresa, env);
-        r := dbo.alm_postea(pempresa, env, 1);
-        IF r <> '' THEN
-            RAISE EXCEPTION '%', r;
-        END IF;
+        SELECT * INTO ierror, msg FROM dbo.alm_no_procede(pempresa, psucursal, pmovimiento, NULL, '{ACEPTADO}', 'se envia');
+        IF ierror <> 0 THEN RETURN; END IF;
+        env := dbo.alm_genera_posteado(pempresa, pmovimiento, 'TRAENV', m.id_sucursal, m.id_sucursal1, '', pusuario, false);
         UPDATE dbo.movtosinvent SET estatus = 'ENVIADO', movimiento1 = env, fum = LOCALTIMESTAMP WHERE id_empresa = pempresa AND movimiento = pmovimiento;
     ELSE
-        IF m.estatus <> 'CAPTURA' THEN
-            ierror := 2; msg := 'El movimiento ' || pmovimiento || ' tiene estatus ' || m.estatus || ', solo se actualiza en CAPTURA'; RETURN;
-        END IF;
-        r := dbo.alm_postea(pempresa, pmovimiento, 1);
-        IF r <> '' THEN
-            RAISE EXCEPTION '%', r;
-        END IF;
+        SELECT * INTO ierror, msg FROM dbo.alm_no_procede(pempresa, psucursal, pmovimiento, NULL, '{CAPTURA}', 'se actualiza en');
+        IF ierror <> 0 THEN RETURN; END IF;
+        PERFORM dbo.alm_postea(pempresa, pmovimiento, 1);
     END IF;
-    ierror := 0;
-    msg := '';
 END $$;
 
 -- Takes a posted movement back to CAPTURA, undoing its stock.
 CREATE FUNCTION dbo.sp_desactualizarmovtoinvent(pempresa text, psucursal text, pmovimiento text, pusuario text DEFAULT '',
     OUT ierror int, OUT msg text)
 LANGUAGE plpgsql AS $$
-DECLARE
-    m record;
-    r text;
 BEGIN
-    SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND id_sucursal = psucursal AND movimiento = pmovimiento FOR UPDATE;
-    IF NOT FOUND THEN
-        ierror := 1; msg := 'El movimiento ' || pmovimiento || ' no existe en la sucursal ' || psucursal; RETURN;
-    END IF;
-    IF m.estatus <> 'ACTUALIZAD' THEN
-        ierror := 2; msg := 'El movimiento ' || pmovimiento || ' tiene estatus ' || m.estatus || ', solo se desactualiza ACTUALIZAD'; RETURN;
-    END IF;
-    r := dbo.alm_postea(pempresa, pmovimiento, -1);
-    IF r <> '' THEN
-        RAISE EXCEPTION '%', r;
-    END IF;
-    ierror := 0;
-    msg := '';
+    SELECT * INTO ierror, msg FROM dbo.alm_no_procede(pempresa, psucursal, pmovimiento, NULL, '{ACTUALIZAD}', 'se desactualiza');
+    IF ierror <> 0 THEN RETURN; END IF;
+    PERFORM dbo.alm_postea(pempresa, pmovimiento, -1);
 END $$;
 
 -- Cancels a movement in CAPTURA (or a PENDIENTE request); deletes one already CANCELADO.
@@ -354,31 +327,16 @@ CREATE FUNCTION dbo.alm_sp_recibir_traenv(pempresa text, psucursal text, pmovimi
 LANGUAGE plpgsql AS $$
 DECLARE
     m record;
-    r text;
 BEGIN
-    SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND id_sucursal = psucursal AND movimiento = pmovimiento FOR UPDATE;
-    IF NOT FOUND OR m.tipo <> 'TRAENV' THEN
-        ierror := 1; msg := 'El traspaso enviado ' || pmovimiento || ' no existe'; ptrarec := ''; RETURN;
+    ptrarec := '';
+    SELECT * INTO ierror, msg FROM dbo.alm_no_procede(pempresa, psucursal, pmovimiento, 'TRAENV', '{ACTUALIZAD}', 'se recibe');
+    IF ierror <> 0 THEN RETURN; END IF;
+    SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND movimiento = pmovimiento FOR UPDATE;
+    IF coalesce(m.movimiento1, '') <> '' THEN
+        ierror := 2; msg := 'El traspaso ' || pmovimiento || ' no esta por recibir (estatus ' || m.estatus || ')'; RETURN;
     END IF;
-    IF m.estatus <> 'ACTUALIZAD' OR coalesce(m.movimiento1, '') <> '' THEN
-        ierror := 2; msg := 'El traspaso ' || pmovimiento || ' no esta por recibir (estatus ' || m.estatus || ')'; ptrarec := ''; RETURN;
-    END IF;
-    SELECT x.pmovto INTO ptrarec FROM dbo.alm_sp_insertar_movtosinvent(pempresa, m.id_sucursal1, m.id_sucursal, LOCALTIMESTAMP, 'TRAREC',
-        m.coment1, m.coment2, m.movimiento, coalesce(nullif(pusuario, ''), m.id_usuario)) x;
-    UPDATE dbo.movtosinvent SET tipofactura = m.tipo, numerofactura = m.folio, fechafactura = m.fecha WHERE id_empresa = pempresa AND movimiento = ptrarec;
-    INSERT INTO dbo.movtosinventdet (id_empresa, movimiento, renglon, renglon1, id_sucursal, id_sucursal1, cve_sucursal, cve_sucursal1,
-                                     articulo, cantidad, pedida, costoneto, iva, fum, id_usuario)
-    SELECT pempresa, ptrarec, d.renglon, d.renglon, m.id_sucursal1, m.id_sucursal, d.cve_sucursal1, d.cve_sucursal,
-           d.articulo, d.cantidad, d.cantidad, d.costoprom, d.iva, LOCALTIMESTAMP, d.id_usuario
-    FROM dbo.movtosinventdet d WHERE d.id_empresa = pempresa AND d.movimiento = pmovimiento;
-    PERFORM dbo.alm_totales(pempresa, ptrarec);
-    r := dbo.alm_postea(pempresa, ptrarec, 1);
-    IF r <> '' THEN
-        RAISE EXCEPTION '%', r;
-    END IF;
+    ptrarec := dbo.alm_genera_posteado(pempresa, pmovimiento, 'TRAREC', m.id_sucursal1, m.id_sucursal, m.movimiento, pusuario, true);
     UPDATE dbo.movtosinvent SET movimiento1 = ptrarec, fum = LOCALTIMESTAMP WHERE id_empresa = pempresa AND movimiento = pmovimiento;
-    ierror := 0;
-    msg := '';
 END $$;
 
 -- The lists of the hubs' three tabs for a company, filtered by the requesting / receiving branch (p1), the
