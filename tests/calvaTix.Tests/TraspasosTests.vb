@@ -32,7 +32,7 @@ Public Class TraspasosTests
     End Sub
 
     ''' <summary>Shows a tab of the hub, refreshes it and makes the row of a movement current.</summary>
-    Private Shared Function Fila(ByVal F As FrmTraspasosTodoTipoSuc, ByVal Tab As String, ByVal Grid As DataGridView, ByVal Columna As String, ByVal Movimiento As String) As DataGridViewRow
+    Private Shared Function Fila(ByVal F As Form, ByVal Tab As String, ByVal Grid As DataGridView, ByVal Columna As String, ByVal Movimiento As String) As DataGridViewRow
         Clic(F, Tab)
         Clic(F, "cmdRefrescar")
         For Each R As DataGridViewRow In Grid.Rows
@@ -151,6 +151,23 @@ Public Class TraspasosTests
         Assert.Equal("ACTUALIZAD", Estatus(R.Cells("colEMovimiento1").Value.ToString))
         Assert.Equal(Antes - 4, Existencia("01", "100001"))
         Assert.Equal(Antes2 - 3, Existencia("01", "200001"))
+    End Sub
+
+    <Fact>
+    Public Sub ElHubDeLasSucursalesDelUsuarioAceptaYEnviaUnaSolicitud()
+        Dim Movimiento As String = Solicitud(1, "200001", 2)
+        Dim Antes As Decimal = Existencia("01", "200001")
+        Global.calvaTix.My.MyProject.Forms.MdiPrincipal.MnuTraspasosSucursal.PerformClick()
+        Dim F As FrmTraspasos = Global.calvaTix.My.MyProject.Forms.FrmTraspasos
+        Clic(F, "btnTabTraEnv")
+        F.CboSucursalOriConsultaE.Text = "MTY"
+        Fila(F, "btnTabTraEnv", F.GridEnviados, "ColEMovimiento", Movimiento)
+        Dim P As New Pantalla(Listo(Sub(d) Clic(d, "CmdAceptar")))
+        P.Correr(Sub() Clic(F, "btnAceptarSol"))
+        P.Correr(Sub() Clic(F, "btnEnviar"))
+        Assert.Equal("ENVIADO", Estatus(Movimiento))
+        Assert.Equal(Antes - 2, Existencia("01", "200001"))
+        F.Close()
     End Sub
 
     <Fact>
