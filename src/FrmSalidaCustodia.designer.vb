@@ -203,13 +203,13 @@ Partial Class FrmSalidaCustodia
         '
         Me.FrameVenta.Location = New System.Drawing.Point(8, 20)
         Me.FrameVenta.Name = "FrameVenta"
-        Me.FrameVenta.Size = New System.Drawing.Size(960, 110)
+        Me.FrameVenta.Size = New System.Drawing.Size(960, 156)
         Me.FrameVenta.Text = "Movimiento"
         Me.TabCaptura.Controls.Add(Me.FrameVenta)
         '
         'FrameArticulos
         '
-        Me.FrameArticulos.Location = New System.Drawing.Point(8, 136)
+        Me.FrameArticulos.Location = New System.Drawing.Point(8, 180)
         Me.FrameArticulos.Name = "FrameArticulos"
         Me.FrameArticulos.Size = New System.Drawing.Size(960, 80)
         Me.FrameArticulos.Text = "Articulo"
@@ -217,9 +217,9 @@ Partial Class FrmSalidaCustodia
         '
         'GridArti
         '
-        Me.GridArti.Location = New System.Drawing.Point(8, 222)
+        Me.GridArti.Location = New System.Drawing.Point(8, 266)
         Me.GridArti.Name = "GridArti"
-        Me.GridArti.Size = New System.Drawing.Size(960, 240)
+        Me.GridArti.Size = New System.Drawing.Size(960, 196)
         Me.GridArti.TabIndex = 3
         Me.TabCaptura.Controls.Add(Me.GridArti)
         '
