@@ -355,7 +355,7 @@ END $$;
 
 -- The sent tab now shows each request's CFDI of transfer and its XML, and the status ACTUALIZAD of a
 -- request whose TRAENV is posted (the status the CFDI of transfer asks for).
-CREATE OR REPLACE FUNCTION dbo.alm_sp_rpt_traenv(pempresa text, p1 text DEFAULT '', p2 text DEFAULT '', pmovimiento text DEFAULT '',
+CREATE OR REPLACE FUNCTION dbo.alm_sp_rpt_traenv_soltra(pempresa text, p1 text DEFAULT '', p2 text DEFAULT '', pmovimiento text DEFAULT '',
     pfechaini timestamp DEFAULT NULL, pfechafin timestamp DEFAULT NULL, pestatus text DEFAULT '')
 RETURNS TABLE (sucorigen text, movimiento text, tipomovimiento text, folioalmacen text, sucdestino text, movimiento1 text,
                tipomovimiento1 text, folioalmacen1 text, estatus text, poliza text, fecha timestamp, concepto text, renglones int,

@@ -76,6 +76,14 @@ Public Class TraspasosTests
         Return Mov
     End Function
 
+    ''' <summary>Puts back the stock that a sent (and received) request moved, for the tests that count it.</summary>
+    Private Shared Sub Deshacer(ByVal Solicitud As String)
+        Dim Envio As String = Valor("Select Movimiento1 From MovtosInvent Where Movimiento = @M", Solicitud).ToString
+        Dim Recibo As String = Valor("Select Coalesce(Movimiento1, '') From MovtosInvent Where Movimiento = @M", Envio).ToString
+        If Recibo <> "" Then Assert.True(SP_DesactualizarMovtoInvent("EAGLE", "GDL", Recibo))
+        Assert.True(SP_DesactualizarMovtoInvent("EAGLE", "MTY", Envio))
+    End Sub
+
     ''' <summary>A step on a modal window, once Mono has enabled it (it shows it first).</summary>
     Private Shared Function Listo(ByVal Paso As Action(Of Form)) As Action(Of Form)
         Return Sub(f)
@@ -151,6 +159,7 @@ Public Class TraspasosTests
         Assert.Equal("ACTUALIZAD", Estatus(R.Cells("colEMovimiento1").Value.ToString))
         Assert.Equal(Antes - 4, Existencia("01", "100001"))
         Assert.Equal(Antes2 - 3, Existencia("01", "200001"))
+        Deshacer(Movimiento)
     End Sub
 
     <Fact>
@@ -167,6 +176,7 @@ Public Class TraspasosTests
         P.Correr(Sub() Clic(F, "btnEnviar"))
         Assert.Equal("ENVIADO", Estatus(Movimiento))
         Assert.Equal(Antes - 2, Existencia("01", "200001"))
+        Deshacer(Movimiento)
         F.Close()
     End Sub
 
@@ -202,6 +212,8 @@ Public Class TraspasosTests
         Assert.False(Otra)
         Assert.Equal({"El traspaso " & Envio & " no esta por recibir (estatus ACTUALIZAD)"}, P.Mensajes)
         Assert.Equal(Gdl + 2, Existencia("02", "100001"))
+        Deshacer(Movimiento)
+        Assert.Equal(Mty + 2, Existencia("01", "100001"))
     End Sub
 
     <Fact>
