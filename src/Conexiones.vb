@@ -330,10 +330,11 @@ Public Module Conexiones
     ''' <summary>
     ''' Fills a combo with the active brands of the current company that are shown for sTipo
     ''' ("ARTICULOS", "MAQUINARIA", "HERRAMIENTA", "VEHICULOS", "EQCOMPUTO" or "MOBILIARIO": the
-    ''' Ver_ flag of Marcas). Value: Id_Marca, text: Marca. bTodos puts a first "TODOS" entry.
+    ''' Ver_ flag of Marcas). Value: Id_Marca as text (as the articles keep it in their Marca
+    ''' column), text: Marca. bTodos puts a first "TODOS" entry.
     ''' </summary>
     Public Sub CargaMarcas(ByVal Cbo As ComboBox, ByVal sTipo As String, ByVal bTodos As Boolean)
-        Dim Cmd As New SqlCommand("Select Id_Marca As Valor, Marca As Texto From Marcas Where Id_Empresa = @Id_Empresa And Estatus = 1", Glb_cnnServer)
+        Dim Cmd As New SqlCommand("Select Cast(Id_Marca As VarChar(10)) As Valor, Marca As Texto From Marcas Where Id_Empresa = @Id_Empresa And Estatus = 1", Glb_cnnServer)
         Cmd.Parameters.AddWithValue("@Id_Empresa", Trim(Glb_Id_Empresa))
         Select Case UCase(Trim(sTipo))
             Case "ARTICULOS", "MAQUINARIA", "HERRAMIENTA", "VEHICULOS", "EQCOMPUTO", "MOBILIARIO"
