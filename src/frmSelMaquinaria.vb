@@ -1,0 +1,69 @@
+Imports System.Data.SqlClient
+
+''' <summary>
+''' Picks a machine of Maquinaria by its type, brand, model or serial number; TxtEstatusTaller
+''' (set by the caller) limits the list to the machines with that workshop status, "TODOS" to
+''' none. Aceptar or a double click leaves the machine in iId_MaquinariaSel, sTipoMaquinaria,
+''' sMarca, sModelo and sSerieMaquinaria; Cancelar leaves iId_MaquinariaSel at 0 and the texts
+''' empty.
+''' </summary>
+Public Class frmSelMaquinaria
+
+    Private Sub frmSelMaquinaria_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.VisibleChanged
+        If Not Visible Then Exit Sub
+        iId_MaquinariaSel = 0
+        sTipoMaquinaria = "" : sMarca = "" : sModelo = "" : sSerieMaquinaria = ""
+        Buscar()
+        ActiveControl = txtBuscar
+    End Sub
+
+    Private Sub Buscar()
+        Dim Cmd As New SqlCommand("Select M.Id_Maquinaria, Coalesce(T.TipoMaquinaria, '') As TipoMaquinaria, Coalesce(Ma.Marca, '') As Marca," &
+                                  " Coalesce(Mo.Modelo, '') As Modelo, Coalesce(M.Serie, '') As Serie" &
+                                  " From Maquinaria M" &
+                                  " Left Join ModeloMaquinaria Mo On Mo.Id_Modelo = M.Id_Modelo" &
+                                  " Left Join TipoMaquinaria T On T.Id_TipoMaquinaria = Mo.Id_TipoMaquinaria" &
+                                  " Left Join Marcas Ma On Ma.Id_Marca = M.Id_Marca" &
+                                  " Where (T.TipoMaquinaria Like @Buscar Or Ma.Marca Like @Buscar Or Mo.Modelo Like @Buscar Or M.Serie Like @Buscar)", Glb_cnnServer)
+        Cmd.Parameters.AddWithValue("@Buscar", "%" & txtBuscar.Text.Trim & "%")
+        If TxtEstatusTaller.Text.Trim <> "" And TxtEstatusTaller.Text.Trim <> "TODOS" Then
+            Cmd.CommandText &= " And M.EstatusTaller = @Estatus"
+            Cmd.Parameters.AddWithValue("@Estatus", TxtEstatusTaller.Text.Trim)
+        End If
+        Cmd.CommandText &= " Order By M.Id_Maquinaria"
+        Dim Dt As New DataTable
+        Using Da As New SqlDataAdapter(Cmd)
+            Da.Fill(Dt)
+        End Using
+        Grid.AutoGenerateColumns = False
+        Grid.DataSource = Dt
+    End Sub
+
+    Private Sub CmdBuscar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdBuscar.Click
+        Buscar()
+    End Sub
+
+    Private Sub CmdAceptar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdAceptar.Click
+        If Grid.CurrentRow Is Nothing Then
+            MsgBox("Selecciona una Maquina de la lista", MsgBoxStyle.Exclamation, "Seleccion de Maquinaria")
+            Exit Sub
+        End If
+        With Grid.CurrentRow
+            iId_MaquinariaSel = CInt(.Cells("ColId_Maquinaria").Value)
+            sTipoMaquinaria = .Cells("ColTipo").Value.ToString.Trim
+            sMarca = .Cells("ColMarca").Value.ToString.Trim
+            sModelo = .Cells("ColModelo").Value.ToString.Trim
+            sSerieMaquinaria = .Cells("ColSerie").Value.ToString.Trim
+        End With
+        Close()
+    End Sub
+
+    Private Sub Grid_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles Grid.CellDoubleClick
+        If e.RowIndex >= 0 Then CmdAceptar.PerformClick()
+    End Sub
+
+    Private Sub CmdCancelar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdCancelar.Click
+        Close()
+    End Sub
+
+End Class
