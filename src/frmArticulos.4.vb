@@ -447,7 +447,7 @@ fallo:
             ' CInt throws on text that is not a whole number. The update is then skipped and the
             ' handler returns False.
             .Parameters.AddWithValue("@Iva", CInt(CmbIva.Text))
-            .Parameters.AddWithValue("@IvaFron", CInt(CmbIva.Text))
+            .Parameters.AddWithValue("@IvaFron", CInt(cmbIvaFron.Text))
 
             .Parameters.AddWithValue("@c_Impuesto", "002")
             .Parameters.AddWithValue("@c_TipoFactor", "Tasa")

@@ -58,19 +58,19 @@ Partial Public Class frmArticulos
         If dtrArticulosDetalle.HasRows Then
             While dtrArticulosDetalle.Read
                 RowTemp = DtArticulos.NewRow
-                RowTemp("Articulo") = Trim(dtrArticulosDetalle("Articulo"))
+                RowTemp("Articulo") = Trim(dtrArticulosDetalle("CodigoSDK"))
                 RowTemp("Nombre") = Trim(dtrArticulosDetalle("Nombre"))
-                RowTemp("Codigo") = Trim(dtrArticulosDetalle("Codigo"))
+                RowTemp("Codigo") = Trim(dtrArticulosDetalle("Consecutivo"))
                 RowTemp("Division") = Trim(dtrArticulosDetalle("Division"))
                 RowTemp("Depto") = Trim(dtrArticulosDetalle("Depto"))
                 RowTemp("UnidadVta") = Trim(dtrArticulosDetalle("UnidadVta"))
                 RowTemp("Marca") = Trim(dtrArticulosDetalle("Marca"))
-                ' FormatNumber stores text using regional settings, e.g. 1234.5 becomes "1,234.50"
-                ' under US settings, so these columns are no longer numeric.
-                RowTemp("Costo_Compra") = FormatNumber(dtrArticulosDetalle("Costo_Compra"))
-                RowTemp("Precio_Venta") = FormatNumber(dtrArticulosDetalle("Precio_Venta"))
+                ' The catalogue query (EstableceSql) returns no cost, price or comments, so these
+                ' report columns stay empty.
+                RowTemp("Costo_Compra") = ""
+                RowTemp("Precio_Venta") = ""
                 RowTemp("Iva") = Trim(dtrArticulosDetalle("Iva"))
-                RowTemp("Comentarios") = Trim(dtrArticulosDetalle("Comentarios"))
+                RowTemp("Comentarios") = ""
                 RowTemp("Estatus") = Trim(dtrArticulosDetalle("Estatus"))
                 DtArticulos.Rows.Add(RowTemp)
                 Contador = Contador + 1
@@ -111,8 +111,8 @@ L0:
 
     Private Sub BtnNuevaMarca_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnNuevaMarca.Click
         frmNuevaFamila.ShowDialog()
-        CargaFamilias(CmbMarca, CmbDivision.SelectedValue, CmbDepartamento.SelectedValue, False)
-        CmbFamilia.Text = Trim(aMarca)
+        CargaFamilias(CmbFamilia, CmbDivision.SelectedValue, CmbDepartamento.SelectedValue, False)
+        CmbFamilia.Text = Trim(aFamilia)
 
     End Sub
     Private Sub CboDivisionConsulta_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CboDivisionConsulta.LostFocus

@@ -58,7 +58,7 @@ Partial Public Class frmArticulosSinInv
         sqlCmd.Parameters.AddWithValue("@Estatus", Trim(CmbEstatus.Text))
         sqlCmd.Parameters.AddWithValue("@Id_Maquinaria", TxtId_Maquinaria_R.Text)
         sqlCmd.Parameters.AddWithValue("@Fum", Format(Now, "yyyy/MM/dd HH:mm:ss"))
-        sqlCmd.Parameters.AddWithValue("@Id_usuario", Trim(TxtCodigo.Text))
+        sqlCmd.Parameters.AddWithValue("@Id_usuario", Glb_Usuario)
         ' The type is declared rather than left to AddWithValue, which infers a type from the
         ' value and has nothing to infer from DBNull, so a missing photo is still passed as a
         ' binary parameter.
@@ -202,19 +202,19 @@ Err_Renamed:
                 RowTemp = DtArticulos.NewRow()
                 ' Trim cannot take a NULL column value, so a NULL in any of these columns jumps to
                 ' the error handler and the report is not shown.
-                RowTemp.Item("Articulo") = Trim(Dr.Item("Articulo"))
+                RowTemp.Item("Articulo") = Trim(Dr.Item("CodigoSDK"))
                 RowTemp.Item("Nombre") = Trim(Dr.Item("Nombre"))
-                RowTemp.Item("Codigo") = Trim(Dr.Item("Codigo"))
+                RowTemp.Item("Codigo") = Trim(Dr.Item("Consecutivo"))
                 RowTemp.Item("Division") = Trim(Dr.Item("Division"))
                 RowTemp.Item("Depto") = Trim(Dr.Item("Depto"))
-                RowTemp.Item("UnidadVta") = Trim(Dr.Item("UnidadVta"))
+                RowTemp.Item("UnidadVta") = Trim(Dr.Item("Unidad_Operacion"))
                 RowTemp.Item("Marca") = Trim(Dr.Item("Marca"))
-                ' FormatNumber turns the amounts into display text using the current regional
-                ' settings, so these columns hold text, not numbers.
-                RowTemp.Item("Costo_Compra") = FormatNumber(Dr.Item("Costo_Compra"))
-                RowTemp.Item("Precio_Venta") = FormatNumber(Dr.Item("Precio_Venta"))
-                RowTemp.Item("Iva") = Trim(Dr.Item("Iva"))
-                RowTemp.Item("Comentarios") = Trim(Dr.Item("Comentarios"))
+                ' The catalogue query (EstableceSql) returns no cost, price, VAT or comments, so
+                ' these report columns stay empty.
+                RowTemp.Item("Costo_Compra") = ""
+                RowTemp.Item("Precio_Venta") = ""
+                RowTemp.Item("Iva") = ""
+                RowTemp.Item("Comentarios") = ""
                 RowTemp.Item("Estatus") = Trim(Dr.Item("Estatus"))
                 DtArticulos.Rows.Add(RowTemp)
 
@@ -258,8 +258,8 @@ Err_Renamed:
 
     Private Sub BtnNuevaMarca_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnNuevaMarca.Click
         frmNuevaFamila.ShowDialog()
-        Call CargaFamilias(CmbMarca, CmbDivision.SelectedValue, CmbDepartamento.SelectedValue, False)
-        CmbFamilia.Text = Trim(aMarca)
+        Call CargaFamilias(CmbFamilia, CmbDivision.SelectedValue, CmbDepartamento.SelectedValue, False)
+        CmbFamilia.Text = Trim(aFamilia)
     End Sub
 
     Private Sub CboDivisionConsulta_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboDivisionConsulta.LostFocus
