@@ -1,0 +1,79 @@
+-- The article, non-inventory article and brand catalogues (frmArticulos, frmArticulosSinInv,
+-- FrmMarcas and their dialogs): units of measure, the machines that an article applies to, the
+-- article dimensions, and the machinery that frmSelMaquinaria lists. The catalogues themselves
+-- (alm.articulos, articulossininv, marcas, divisions, departments, families) are in 01-comun.sql.
+
+-- Units of measure: the SAT unit key and the name that alm.articulos keeps in unidadvta,
+-- unidad_empaque and unidad_operacion.
+CREATE TABLE alm.unidadesmedida (
+    c_claveunidad citext PRIMARY KEY,
+    nombre citext NOT NULL UNIQUE
+);
+
+-- Machinery (the workshop's: own or customers'), its models and types.
+CREATE TABLE IF NOT EXISTS dbo.tipomaquinaria (
+    id_tipomaquinaria int PRIMARY KEY,
+    tipomaquinaria citext NOT NULL DEFAULT ''
+);
+
+CREATE TABLE IF NOT EXISTS dbo.modelomaquinaria (
+    id_modelo int PRIMARY KEY,
+    id_tipomaquinaria int NOT NULL,
+    modelo citext NOT NULL DEFAULT ''
+);
+
+CREATE TABLE IF NOT EXISTS dbo.maquinaria (
+    id_maquinaria int PRIMARY KEY,
+    id_cliente citext NOT NULL DEFAULT '',
+    id_marca int,
+    id_modelo int,
+    serie citext NOT NULL DEFAULT '',
+    es_propia smallint NOT NULL DEFAULT 1
+);
+ALTER TABLE dbo.maquinaria ADD COLUMN IF NOT EXISTS estatustaller citext NOT NULL DEFAULT 'DISPONIBLE';
+
+-- The machines in which an article applies (estatus 1 active, 0 removed), per company.
+CREATE TABLE dbo.aplicaciones_art_maq (
+    id_aplicacion serial PRIMARY KEY,
+    id_empresa citext NOT NULL,
+    articulo citext NOT NULL,
+    id_maquinaria int NOT NULL,
+    estatus int NOT NULL DEFAULT 1,
+    fum timestamp,
+    id_usuario citext
+);
+
+-- Dimensions (cm) and weight (kg) of an article, per company.
+CREATE TABLE alm.articulosdimensiones (
+    id_empresa citext NOT NULL,
+    articulo citext NOT NULL,
+    largo numeric(18,4) NOT NULL DEFAULT 0,
+    ancho numeric(18,4) NOT NULL DEFAULT 0,
+    alto numeric(18,4) NOT NULL DEFAULT 0,
+    peso numeric(18,4) NOT NULL DEFAULT 0,
+    fum timestamp,
+    id_usuario citext,
+    PRIMARY KEY (id_empresa, articulo)
+);
+
+-- Seed data.
+INSERT INTO alm.unidadesmedida (c_claveunidad, nombre) VALUES
+    ('H87', 'PIEZA'), ('XBJ', 'CUBETA'), ('XBA', 'TAMBOR'), ('XJY', 'GARRAFA'), ('LTR', 'LITRO'),
+    ('KGM', 'KILOGRAMO'), ('XBX', 'CAJA');
+
+INSERT INTO dbo.tipomaquinaria (id_tipomaquinaria, tipomaquinaria) VALUES (1, 'MONTACARGAS'), (2, 'COMPRESOR')
+    ON CONFLICT DO NOTHING;
+INSERT INTO dbo.modelomaquinaria (id_modelo, id_tipomaquinaria, modelo) VALUES (1, 1, 'MC-2500'), (2, 2, 'CP-100')
+    ON CONFLICT DO NOTHING;
+INSERT INTO dbo.maquinaria (id_maquinaria, id_cliente, id_marca, id_modelo, serie, es_propia) VALUES
+    (1, '', 2, 1, 'MC25-0001', 1), (2, '000001', 2, 2, 'CP10-0456', 0)
+    ON CONFLICT DO NOTHING;
+
+-- The first oil applies to the forklift.
+INSERT INTO dbo.aplicaciones_art_maq (id_empresa, articulo, id_maquinaria, estatus, fum, id_usuario)
+VALUES ('EAGLE', '100001', 1, 1, LOCALTIMESTAMP, 'ROOT');
+
+-- The catalogue lists the supplier and bar codes as text: an article has '' rather than NULL.
+ALTER TABLE alm.articulos ALTER COLUMN codigoproveedor SET DEFAULT '', ALTER COLUMN codigobarra SET DEFAULT '';
+UPDATE alm.articulos SET codigoproveedor = '' WHERE codigoproveedor IS NULL;
+UPDATE alm.articulos SET codigobarra = '' WHERE codigobarra IS NULL;
