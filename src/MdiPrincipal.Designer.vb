@@ -24,6 +24,10 @@ Partial Class MdiPrincipal
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuAlmacen = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuCatalogos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuArticulos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuArticulosSinInv = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuMarcas = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -31,7 +35,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuCatalogos, Me.MnuAlmacen, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -58,6 +62,27 @@ Partial Class MdiPrincipal
         '
         Me.MnuPartesContenidores.Name = "MnuPartesContenidores"
         Me.MnuPartesContenidores.Text = "Partes y Contenidores"
+        '
+        'MnuCatalogos
+        '
+        Me.MnuCatalogos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArticulos, Me.MnuArticulosSinInv, Me.MnuMarcas})
+        Me.MnuCatalogos.Name = "MnuCatalogos"
+        Me.MnuCatalogos.Text = "&Catálogos"
+        '
+        'MnuArticulos
+        '
+        Me.MnuArticulos.Name = "MnuArticulos"
+        Me.MnuArticulos.Text = "Articulos"
+        '
+        'MnuArticulosSinInv
+        '
+        Me.MnuArticulosSinInv.Name = "MnuArticulosSinInv"
+        Me.MnuArticulosSinInv.Text = "Articulos sin Inventario"
+        '
+        'MnuMarcas
+        '
+        Me.MnuMarcas.Name = "MnuMarcas"
+        Me.MnuMarcas.Text = "Marcas"
         '
         'LblEmpresa
         '
@@ -92,6 +117,10 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuAlmacen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuCatalogos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuArticulos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuArticulosSinInv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuMarcas As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class

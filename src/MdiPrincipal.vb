@@ -31,6 +31,18 @@ Public Class MdiPrincipal
         Abrir(PartesContenidores)
     End Sub
 
+    Private Sub MnuArticulos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuArticulos.Click
+        Abrir(frmArticulos)
+    End Sub
+
+    Private Sub MnuArticulosSinInv_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuArticulosSinInv.Click
+        Abrir(frmArticulosSinInv)
+    End Sub
+
+    Private Sub MnuMarcas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuMarcas.Click
+        Abrir(FrmMarcas)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub
