@@ -77,3 +77,13 @@ VALUES ('EAGLE', '100001', 1, 1, LOCALTIMESTAMP, 'ROOT');
 ALTER TABLE alm.articulos ALTER COLUMN codigoproveedor SET DEFAULT '', ALTER COLUMN codigobarra SET DEFAULT '';
 UPDATE alm.articulos SET codigoproveedor = '' WHERE codigoproveedor IS NULL;
 UPDATE alm.articulos SET codigobarra = '' WHERE codigobarra IS NULL;
+
+-- The brand flags are SQL Server bits (FrmMarcas shows them in check boxes and a check box column):
+-- boolean columns, which the stand-in reads back as bit.
+ALTER TABLE dbo.marcas
+    ALTER COLUMN ver_articulos DROP DEFAULT, ALTER COLUMN ver_articulos TYPE boolean USING ver_articulos <> 0, ALTER COLUMN ver_articulos SET DEFAULT false,
+    ALTER COLUMN ver_herramienta DROP DEFAULT, ALTER COLUMN ver_herramienta TYPE boolean USING ver_herramienta <> 0, ALTER COLUMN ver_herramienta SET DEFAULT false,
+    ALTER COLUMN ver_maquinaria DROP DEFAULT, ALTER COLUMN ver_maquinaria TYPE boolean USING ver_maquinaria <> 0, ALTER COLUMN ver_maquinaria SET DEFAULT false,
+    ALTER COLUMN ver_vehiculos DROP DEFAULT, ALTER COLUMN ver_vehiculos TYPE boolean USING ver_vehiculos <> 0, ALTER COLUMN ver_vehiculos SET DEFAULT false,
+    ALTER COLUMN ver_eqcomputo DROP DEFAULT, ALTER COLUMN ver_eqcomputo TYPE boolean USING ver_eqcomputo <> 0, ALTER COLUMN ver_eqcomputo SET DEFAULT false,
+    ALTER COLUMN ver_mobiliario DROP DEFAULT, ALTER COLUMN ver_mobiliario TYPE boolean USING ver_mobiliario <> 0, ALTER COLUMN ver_mobiliario SET DEFAULT false;

@@ -350,12 +350,13 @@ Public Class ArticulosTests
         Dim Renglon = F.Grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("ColIdMarca").Value) = 9050)
         Assert.Equal("MARCA DE PRUEBA", Renglon.Cells("ColMarca").Value)
         Assert.Equal("ROOT", Renglon.Cells("Col_Usuario").Value)
+        Assert.Equal({True, False}, {Renglon.Cells("col_Articulos").Value, Renglon.Cells("ColMaquinaria").Value})
         F.Grid.CurrentCell = Renglon.Cells(0)
         Clic(F, "CmdModificar")
         F.TxtTipoMaquinaria.Text = "MARCA DE PRUEBA DOS"
         F.chkMaquinaria.Checked = True
         P.Correr(Sub() Clic(F, "CmdAceptar"))
-        Assert.Equal({"MARCA DE PRUEBA DOS", "1", "1"}, Fila("Select Marca, Ver_Articulos, Ver_Maquinaria From Marcas Where Id_Marca = 9050").Select(Function(v) CStr(v)))
+        Assert.Equal({"MARCA DE PRUEBA DOS", True, True}, Fila("Select Marca, Ver_Articulos, Ver_Maquinaria From Marcas Where Id_Marca = 9050"))
     End Sub
 
     <Fact>
