@@ -182,7 +182,7 @@ Partial Class frmArticulos
         Me.FrameOpciones.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.FrameOpciones.Location = New System.Drawing.Point(4, 0)
         Me.FrameOpciones.Name = "FrameOpciones"
-        Me.FrameOpciones.Size = New System.Drawing.Size(992, 58)
+        Me.FrameOpciones.Size = New System.Drawing.Size(972, 58)
         Me.FrameOpciones.TabIndex = 0
         Me.FrameOpciones.TabStop = False
         Me.FrameOpciones.Text = ""
@@ -191,34 +191,34 @@ Partial Class frmArticulos
         '
         Me.cmdNuevo.Location = New System.Drawing.Point(6, 12)
         Me.cmdNuevo.Name = "cmdNuevo"
-        Me.cmdNuevo.Size = New System.Drawing.Size(85, 40)
+        Me.cmdNuevo.Size = New System.Drawing.Size(82, 40)
         Me.cmdNuevo.TabIndex = 0
         Me.cmdNuevo.Text = "&Nuevo"
         Me.cmdNuevo.UseVisualStyleBackColor = True
         '
         'cmdModificar
         '
-        Me.cmdModificar.Location = New System.Drawing.Point(95, 12)
+        Me.cmdModificar.Location = New System.Drawing.Point(92, 12)
         Me.cmdModificar.Name = "cmdModificar"
-        Me.cmdModificar.Size = New System.Drawing.Size(85, 40)
+        Me.cmdModificar.Size = New System.Drawing.Size(82, 40)
         Me.cmdModificar.TabIndex = 1
         Me.cmdModificar.Text = "&Modificar"
         Me.cmdModificar.UseVisualStyleBackColor = True
         '
         'cmdConsultar
         '
-        Me.cmdConsultar.Location = New System.Drawing.Point(184, 12)
+        Me.cmdConsultar.Location = New System.Drawing.Point(178, 12)
         Me.cmdConsultar.Name = "cmdConsultar"
-        Me.cmdConsultar.Size = New System.Drawing.Size(85, 40)
+        Me.cmdConsultar.Size = New System.Drawing.Size(82, 40)
         Me.cmdConsultar.TabIndex = 2
         Me.cmdConsultar.Text = "&Consultar"
         Me.cmdConsultar.UseVisualStyleBackColor = True
         '
         'cmdEliminar
         '
-        Me.cmdEliminar.Location = New System.Drawing.Point(273, 12)
+        Me.cmdEliminar.Location = New System.Drawing.Point(264, 12)
         Me.cmdEliminar.Name = "cmdEliminar"
-        Me.cmdEliminar.Size = New System.Drawing.Size(85, 40)
+        Me.cmdEliminar.Size = New System.Drawing.Size(82, 40)
         Me.cmdEliminar.TabIndex = 3
         Me.cmdEliminar.Text = "&Eliminar"
         Me.cmdEliminar.UseVisualStyleBackColor = True
@@ -226,9 +226,9 @@ Partial Class frmArticulos
         'CmdAceptar
         '
         Me.CmdAceptar.Enabled = False
-        Me.CmdAceptar.Location = New System.Drawing.Point(362, 12)
+        Me.CmdAceptar.Location = New System.Drawing.Point(350, 12)
         Me.CmdAceptar.Name = "CmdAceptar"
-        Me.CmdAceptar.Size = New System.Drawing.Size(85, 40)
+        Me.CmdAceptar.Size = New System.Drawing.Size(82, 40)
         Me.CmdAceptar.TabIndex = 4
         Me.CmdAceptar.Text = "&Aceptar"
         Me.CmdAceptar.UseVisualStyleBackColor = True
@@ -236,54 +236,54 @@ Partial Class frmArticulos
         'CmdCancela
         '
         Me.CmdCancela.Enabled = False
-        Me.CmdCancela.Location = New System.Drawing.Point(451, 12)
+        Me.CmdCancela.Location = New System.Drawing.Point(436, 12)
         Me.CmdCancela.Name = "CmdCancela"
-        Me.CmdCancela.Size = New System.Drawing.Size(85, 40)
+        Me.CmdCancela.Size = New System.Drawing.Size(82, 40)
         Me.CmdCancela.TabIndex = 5
         Me.CmdCancela.Text = "Cance&lar"
         Me.CmdCancela.UseVisualStyleBackColor = True
         '
         'CmdReporte
         '
-        Me.CmdReporte.Location = New System.Drawing.Point(540, 12)
+        Me.CmdReporte.Location = New System.Drawing.Point(522, 12)
         Me.CmdReporte.Name = "CmdReporte"
-        Me.CmdReporte.Size = New System.Drawing.Size(85, 40)
+        Me.CmdReporte.Size = New System.Drawing.Size(82, 40)
         Me.CmdReporte.TabIndex = 6
         Me.CmdReporte.Text = "&Reporte"
         Me.CmdReporte.UseVisualStyleBackColor = True
         '
         'BtnExportarAExcel
         '
-        Me.BtnExportarAExcel.Location = New System.Drawing.Point(629, 12)
+        Me.BtnExportarAExcel.Location = New System.Drawing.Point(608, 12)
         Me.BtnExportarAExcel.Name = "BtnExportarAExcel"
-        Me.BtnExportarAExcel.Size = New System.Drawing.Size(85, 40)
+        Me.BtnExportarAExcel.Size = New System.Drawing.Size(82, 40)
         Me.BtnExportarAExcel.TabIndex = 7
         Me.BtnExportarAExcel.Text = "E&xcel"
         Me.BtnExportarAExcel.UseVisualStyleBackColor = True
         '
         'BtnAplicaciones
         '
-        Me.BtnAplicaciones.Location = New System.Drawing.Point(718, 12)
+        Me.BtnAplicaciones.Location = New System.Drawing.Point(694, 12)
         Me.BtnAplicaciones.Name = "BtnAplicaciones"
-        Me.BtnAplicaciones.Size = New System.Drawing.Size(85, 40)
+        Me.BtnAplicaciones.Size = New System.Drawing.Size(82, 40)
         Me.BtnAplicaciones.TabIndex = 8
         Me.BtnAplicaciones.Text = "Aplicaciones"
         Me.BtnAplicaciones.UseVisualStyleBackColor = True
         '
         'btnDimensiones
         '
-        Me.btnDimensiones.Location = New System.Drawing.Point(807, 12)
+        Me.btnDimensiones.Location = New System.Drawing.Point(780, 12)
         Me.btnDimensiones.Name = "btnDimensiones"
-        Me.btnDimensiones.Size = New System.Drawing.Size(85, 40)
+        Me.btnDimensiones.Size = New System.Drawing.Size(82, 40)
         Me.btnDimensiones.TabIndex = 9
         Me.btnDimensiones.Text = "&Dimensiones"
         Me.btnDimensiones.UseVisualStyleBackColor = True
         '
         'CmdSalir
         '
-        Me.CmdSalir.Location = New System.Drawing.Point(896, 12)
+        Me.CmdSalir.Location = New System.Drawing.Point(866, 12)
         Me.CmdSalir.Name = "CmdSalir"
-        Me.CmdSalir.Size = New System.Drawing.Size(85, 40)
+        Me.CmdSalir.Size = New System.Drawing.Size(82, 40)
         Me.CmdSalir.TabIndex = 10
         Me.CmdSalir.Text = "&Salir"
         Me.CmdSalir.UseVisualStyleBackColor = True
@@ -296,7 +296,7 @@ Partial Class frmArticulos
         Me.SsTab.Location = New System.Drawing.Point(4, 60)
         Me.SsTab.Name = "SsTab"
         Me.SsTab.SelectedIndex = 0
-        Me.SsTab.Size = New System.Drawing.Size(992, 576)
+        Me.SsTab.Size = New System.Drawing.Size(972, 536)
         Me.SsTab.TabIndex = 1
         '
         'Catalogo
@@ -306,7 +306,7 @@ Partial Class frmArticulos
         Me.Catalogo.Location = New System.Drawing.Point(4, 22)
         Me.Catalogo.Name = "Catalogo"
         Me.Catalogo.Padding = New System.Windows.Forms.Padding(3)
-        Me.Catalogo.Size = New System.Drawing.Size(984, 550)
+        Me.Catalogo.Size = New System.Drawing.Size(964, 510)
         Me.Catalogo.TabIndex = 0
         Me.Catalogo.Text = "Catalogo"
         Me.Catalogo.UseVisualStyleBackColor = True
@@ -323,7 +323,7 @@ Partial Class frmArticulos
         Me.Generales.Location = New System.Drawing.Point(4, 22)
         Me.Generales.Name = "Generales"
         Me.Generales.Padding = New System.Windows.Forms.Padding(3)
-        Me.Generales.Size = New System.Drawing.Size(984, 550)
+        Me.Generales.Size = New System.Drawing.Size(964, 510)
         Me.Generales.TabIndex = 1
         Me.Generales.Text = "Generales"
         Me.Generales.UseVisualStyleBackColor = True
@@ -364,7 +364,7 @@ Partial Class frmArticulos
         Me.FrameConsultas.Controls.Add(Me.TextBox1)
         Me.FrameConsultas.Location = New System.Drawing.Point(3, 3)
         Me.FrameConsultas.Name = "FrameConsultas"
-        Me.FrameConsultas.Size = New System.Drawing.Size(976, 124)
+        Me.FrameConsultas.Size = New System.Drawing.Size(956, 124)
         Me.FrameConsultas.TabIndex = 0
         Me.FrameConsultas.TabStop = False
         Me.FrameConsultas.Text = "Consultas"
@@ -422,7 +422,7 @@ Partial Class frmArticulos
         'Label54
         '
         Me.Label54.AutoSize = True
-        Me.Label54.Location = New System.Drawing.Point(730, 19)
+        Me.Label54.Location = New System.Drawing.Point(720, 19)
         Me.Label54.Name = "Label54"
         Me.Label54.Size = New System.Drawing.Size(80, 13)
         Me.Label54.TabIndex = 6
@@ -430,7 +430,7 @@ Partial Class frmArticulos
         '
         'TxtCodigoBarConsulta
         '
-        Me.TxtCodigoBarConsulta.Location = New System.Drawing.Point(820, 16)
+        Me.TxtCodigoBarConsulta.Location = New System.Drawing.Point(805, 16)
         Me.TxtCodigoBarConsulta.Name = "TxtCodigoBarConsulta"
         Me.TxtCodigoBarConsulta.Size = New System.Drawing.Size(140, 20)
         Me.TxtCodigoBarConsulta.TabIndex = 7
@@ -489,7 +489,7 @@ Partial Class frmArticulos
         'Label3
         '
         Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(730, 45)
+        Me.Label3.Location = New System.Drawing.Point(720, 45)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(80, 13)
         Me.Label3.TabIndex = 14
@@ -498,7 +498,7 @@ Partial Class frmArticulos
         'CboFamiliaConsulta
         '
         Me.CboFamiliaConsulta.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.CboFamiliaConsulta.Location = New System.Drawing.Point(820, 42)
+        Me.CboFamiliaConsulta.Location = New System.Drawing.Point(805, 42)
         Me.CboFamiliaConsulta.Name = "CboFamiliaConsulta"
         Me.CboFamiliaConsulta.Size = New System.Drawing.Size(140, 21)
         Me.CboFamiliaConsulta.TabIndex = 15
@@ -559,7 +559,7 @@ Partial Class frmArticulos
         'Label39
         '
         Me.Label39.AutoSize = True
-        Me.Label39.Location = New System.Drawing.Point(730, 71)
+        Me.Label39.Location = New System.Drawing.Point(720, 71)
         Me.Label39.Name = "Label39"
         Me.Label39.Size = New System.Drawing.Size(80, 13)
         Me.Label39.TabIndex = 22
@@ -568,7 +568,7 @@ Partial Class frmArticulos
         'cboFiltroUnidadCompra
         '
         Me.cboFiltroUnidadCompra.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboFiltroUnidadCompra.Location = New System.Drawing.Point(820, 68)
+        Me.cboFiltroUnidadCompra.Location = New System.Drawing.Point(805, 68)
         Me.cboFiltroUnidadCompra.Name = "cboFiltroUnidadCompra"
         Me.cboFiltroUnidadCompra.Size = New System.Drawing.Size(140, 21)
         Me.cboFiltroUnidadCompra.TabIndex = 23
@@ -657,7 +657,7 @@ Partial Class frmArticulos
         Me.Grid.Name = "Grid"
         Me.Grid.ReadOnly = True
         Me.Grid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.Grid.Size = New System.Drawing.Size(976, 414)
+        Me.Grid.Size = New System.Drawing.Size(956, 374)
         Me.Grid.TabIndex = 1
         '
         'ColArticulo
@@ -1395,7 +1395,7 @@ Partial Class frmArticulos
         Me.GroupBox3.Controls.Add(Me.txtUnidadVenta2)
         Me.GroupBox3.Location = New System.Drawing.Point(660, 296)
         Me.GroupBox3.Name = "GroupBox3"
-        Me.GroupBox3.Size = New System.Drawing.Size(310, 52)
+        Me.GroupBox3.Size = New System.Drawing.Size(300, 52)
         Me.GroupBox3.TabIndex = 5
         Me.GroupBox3.TabStop = False
         Me.GroupBox3.Text = "Equivalencia de Compra"
@@ -1451,7 +1451,7 @@ Partial Class frmArticulos
         Me.GroupBox4.Controls.Add(Me.txtUnidadOperacion1)
         Me.GroupBox4.Location = New System.Drawing.Point(660, 352)
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(310, 52)
+        Me.GroupBox4.Size = New System.Drawing.Size(300, 52)
         Me.GroupBox4.TabIndex = 6
         Me.GroupBox4.TabStop = False
         Me.GroupBox4.Text = "Equivalencia de Venta"
@@ -1502,7 +1502,7 @@ Partial Class frmArticulos
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1000, 640)
+        Me.ClientSize = New System.Drawing.Size(980, 600)
         Me.Controls.Add(Me.SsTab)
         Me.Controls.Add(Me.FrameOpciones)
         Me.Name = "frmArticulos"

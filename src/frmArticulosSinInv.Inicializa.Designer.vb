@@ -133,7 +133,7 @@ Partial Class frmArticulosSinInv
         Me.FrameOpciones.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.FrameOpciones.Location = New System.Drawing.Point(4, 0)
         Me.FrameOpciones.Name = "FrameOpciones"
-        Me.FrameOpciones.Size = New System.Drawing.Size(992, 58)
+        Me.FrameOpciones.Size = New System.Drawing.Size(972, 58)
         Me.FrameOpciones.TabIndex = 0
         Me.FrameOpciones.TabStop = False
         Me.FrameOpciones.Text = ""
@@ -142,34 +142,34 @@ Partial Class frmArticulosSinInv
         '
         Me.cmdNuevo.Location = New System.Drawing.Point(6, 12)
         Me.cmdNuevo.Name = "cmdNuevo"
-        Me.cmdNuevo.Size = New System.Drawing.Size(85, 40)
+        Me.cmdNuevo.Size = New System.Drawing.Size(82, 40)
         Me.cmdNuevo.TabIndex = 0
         Me.cmdNuevo.Text = "&Nuevo"
         Me.cmdNuevo.UseVisualStyleBackColor = True
         '
         'cmdModificar
         '
-        Me.cmdModificar.Location = New System.Drawing.Point(95, 12)
+        Me.cmdModificar.Location = New System.Drawing.Point(92, 12)
         Me.cmdModificar.Name = "cmdModificar"
-        Me.cmdModificar.Size = New System.Drawing.Size(85, 40)
+        Me.cmdModificar.Size = New System.Drawing.Size(82, 40)
         Me.cmdModificar.TabIndex = 1
         Me.cmdModificar.Text = "&Modificar"
         Me.cmdModificar.UseVisualStyleBackColor = True
         '
         'cmdConsultar
         '
-        Me.cmdConsultar.Location = New System.Drawing.Point(184, 12)
+        Me.cmdConsultar.Location = New System.Drawing.Point(178, 12)
         Me.cmdConsultar.Name = "cmdConsultar"
-        Me.cmdConsultar.Size = New System.Drawing.Size(85, 40)
+        Me.cmdConsultar.Size = New System.Drawing.Size(82, 40)
         Me.cmdConsultar.TabIndex = 2
         Me.cmdConsultar.Text = "&Consultar"
         Me.cmdConsultar.UseVisualStyleBackColor = True
         '
         'cmdEliminar
         '
-        Me.cmdEliminar.Location = New System.Drawing.Point(273, 12)
+        Me.cmdEliminar.Location = New System.Drawing.Point(264, 12)
         Me.cmdEliminar.Name = "cmdEliminar"
-        Me.cmdEliminar.Size = New System.Drawing.Size(85, 40)
+        Me.cmdEliminar.Size = New System.Drawing.Size(82, 40)
         Me.cmdEliminar.TabIndex = 3
         Me.cmdEliminar.Text = "&Eliminar"
         Me.cmdEliminar.UseVisualStyleBackColor = True
@@ -177,9 +177,9 @@ Partial Class frmArticulosSinInv
         'CmdAceptar
         '
         Me.CmdAceptar.Enabled = False
-        Me.CmdAceptar.Location = New System.Drawing.Point(362, 12)
+        Me.CmdAceptar.Location = New System.Drawing.Point(350, 12)
         Me.CmdAceptar.Name = "CmdAceptar"
-        Me.CmdAceptar.Size = New System.Drawing.Size(85, 40)
+        Me.CmdAceptar.Size = New System.Drawing.Size(82, 40)
         Me.CmdAceptar.TabIndex = 4
         Me.CmdAceptar.Text = "&Aceptar"
         Me.CmdAceptar.UseVisualStyleBackColor = True
@@ -187,36 +187,36 @@ Partial Class frmArticulosSinInv
         'CmdCancela
         '
         Me.CmdCancela.Enabled = False
-        Me.CmdCancela.Location = New System.Drawing.Point(451, 12)
+        Me.CmdCancela.Location = New System.Drawing.Point(436, 12)
         Me.CmdCancela.Name = "CmdCancela"
-        Me.CmdCancela.Size = New System.Drawing.Size(85, 40)
+        Me.CmdCancela.Size = New System.Drawing.Size(82, 40)
         Me.CmdCancela.TabIndex = 5
         Me.CmdCancela.Text = "Cance&lar"
         Me.CmdCancela.UseVisualStyleBackColor = True
         '
         'CmdReporte
         '
-        Me.CmdReporte.Location = New System.Drawing.Point(540, 12)
+        Me.CmdReporte.Location = New System.Drawing.Point(522, 12)
         Me.CmdReporte.Name = "CmdReporte"
-        Me.CmdReporte.Size = New System.Drawing.Size(85, 40)
+        Me.CmdReporte.Size = New System.Drawing.Size(82, 40)
         Me.CmdReporte.TabIndex = 6
         Me.CmdReporte.Text = "&Reporte"
         Me.CmdReporte.UseVisualStyleBackColor = True
         '
         'BtnExportarAExcel
         '
-        Me.BtnExportarAExcel.Location = New System.Drawing.Point(629, 12)
+        Me.BtnExportarAExcel.Location = New System.Drawing.Point(608, 12)
         Me.BtnExportarAExcel.Name = "BtnExportarAExcel"
-        Me.BtnExportarAExcel.Size = New System.Drawing.Size(85, 40)
+        Me.BtnExportarAExcel.Size = New System.Drawing.Size(82, 40)
         Me.BtnExportarAExcel.TabIndex = 7
         Me.BtnExportarAExcel.Text = "E&xcel"
         Me.BtnExportarAExcel.UseVisualStyleBackColor = True
         '
         'CmdSalir
         '
-        Me.CmdSalir.Location = New System.Drawing.Point(718, 12)
+        Me.CmdSalir.Location = New System.Drawing.Point(694, 12)
         Me.CmdSalir.Name = "CmdSalir"
-        Me.CmdSalir.Size = New System.Drawing.Size(85, 40)
+        Me.CmdSalir.Size = New System.Drawing.Size(82, 40)
         Me.CmdSalir.TabIndex = 8
         Me.CmdSalir.Text = "&Salir"
         Me.CmdSalir.UseVisualStyleBackColor = True
@@ -229,7 +229,7 @@ Partial Class frmArticulosSinInv
         Me.SsTab.Location = New System.Drawing.Point(4, 60)
         Me.SsTab.Name = "SsTab"
         Me.SsTab.SelectedIndex = 0
-        Me.SsTab.Size = New System.Drawing.Size(992, 576)
+        Me.SsTab.Size = New System.Drawing.Size(972, 536)
         Me.SsTab.TabIndex = 1
         '
         'Catalogo
@@ -239,7 +239,7 @@ Partial Class frmArticulosSinInv
         Me.Catalogo.Location = New System.Drawing.Point(4, 22)
         Me.Catalogo.Name = "Catalogo"
         Me.Catalogo.Padding = New System.Windows.Forms.Padding(3)
-        Me.Catalogo.Size = New System.Drawing.Size(984, 550)
+        Me.Catalogo.Size = New System.Drawing.Size(964, 510)
         Me.Catalogo.TabIndex = 0
         Me.Catalogo.Text = "Catalogo"
         Me.Catalogo.UseVisualStyleBackColor = True
@@ -254,7 +254,7 @@ Partial Class frmArticulosSinInv
         Me.Generales.Location = New System.Drawing.Point(4, 22)
         Me.Generales.Name = "Generales"
         Me.Generales.Padding = New System.Windows.Forms.Padding(3)
-        Me.Generales.Size = New System.Drawing.Size(984, 550)
+        Me.Generales.Size = New System.Drawing.Size(964, 510)
         Me.Generales.TabIndex = 1
         Me.Generales.Text = "Generales"
         Me.Generales.UseVisualStyleBackColor = True
@@ -290,7 +290,7 @@ Partial Class frmArticulosSinInv
         Me.FrameConsultas.Controls.Add(Me.Barra)
         Me.FrameConsultas.Location = New System.Drawing.Point(3, 3)
         Me.FrameConsultas.Name = "FrameConsultas"
-        Me.FrameConsultas.Size = New System.Drawing.Size(976, 124)
+        Me.FrameConsultas.Size = New System.Drawing.Size(956, 124)
         Me.FrameConsultas.TabIndex = 0
         Me.FrameConsultas.TabStop = False
         Me.FrameConsultas.Text = "Consultas"
@@ -349,7 +349,7 @@ Partial Class frmArticulosSinInv
         'Label4
         '
         Me.Label4.AutoSize = True
-        Me.Label4.Location = New System.Drawing.Point(730, 19)
+        Me.Label4.Location = New System.Drawing.Point(720, 19)
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(80, 13)
         Me.Label4.TabIndex = 6
@@ -358,7 +358,7 @@ Partial Class frmArticulosSinInv
         'CboDeptoConsulta
         '
         Me.CboDeptoConsulta.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.CboDeptoConsulta.Location = New System.Drawing.Point(820, 16)
+        Me.CboDeptoConsulta.Location = New System.Drawing.Point(805, 16)
         Me.CboDeptoConsulta.Name = "CboDeptoConsulta"
         Me.CboDeptoConsulta.Size = New System.Drawing.Size(140, 21)
         Me.CboDeptoConsulta.TabIndex = 7
@@ -418,7 +418,7 @@ Partial Class frmArticulosSinInv
         'Label20
         '
         Me.Label20.AutoSize = True
-        Me.Label20.Location = New System.Drawing.Point(730, 45)
+        Me.Label20.Location = New System.Drawing.Point(720, 45)
         Me.Label20.Name = "Label20"
         Me.Label20.Size = New System.Drawing.Size(80, 13)
         Me.Label20.TabIndex = 14
@@ -428,7 +428,7 @@ Partial Class frmArticulosSinInv
         '
         Me.CboOrden.Items.AddRange(New Object() {"Codigo", "Articulo", "Nombre", "Division", "Depto", "Familia", "Marca"})
         Me.CboOrden.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.CboOrden.Location = New System.Drawing.Point(820, 42)
+        Me.CboOrden.Location = New System.Drawing.Point(805, 42)
         Me.CboOrden.Name = "CboOrden"
         Me.CboOrden.Size = New System.Drawing.Size(140, 21)
         Me.CboOrden.TabIndex = 15
@@ -537,7 +537,7 @@ Partial Class frmArticulosSinInv
         Me.Grid.Name = "Grid"
         Me.Grid.ReadOnly = True
         Me.Grid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.Grid.Size = New System.Drawing.Size(976, 414)
+        Me.Grid.Size = New System.Drawing.Size(956, 374)
         Me.Grid.TabIndex = 1
         '
         'ColArticulo
@@ -1067,7 +1067,7 @@ Partial Class frmArticulosSinInv
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1000, 640)
+        Me.ClientSize = New System.Drawing.Size(980, 600)
         Me.Controls.Add(Me.SsTab)
         Me.Controls.Add(Me.FrameOpciones)
         Me.Name = "frmArticulosSinInv"

@@ -11,9 +11,6 @@ Partial Class frmNuevaDivision
         '
         'frmNuevaDivision
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(314, 105)
         Me.Name = "frmNuevaDivision"
         Me.Text = "Nueva Division"
         Me.ResumeLayout(False)

@@ -16,7 +16,7 @@ Partial Class frmNuevaFamila
         'Label3
         '
         Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(12, 67)
+        Me.Label3.Location = New System.Drawing.Point(12, 83)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(50, 13)
         Me.Label3.TabIndex = 6
@@ -25,7 +25,7 @@ Partial Class frmNuevaFamila
         'cboDivision
         '
         Me.cboDivision.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboDivision.Location = New System.Drawing.Point(80, 64)
+        Me.cboDivision.Location = New System.Drawing.Point(80, 80)
         Me.cboDivision.Name = "cboDivision"
         Me.cboDivision.Size = New System.Drawing.Size(220, 21)
         Me.cboDivision.TabIndex = 7
@@ -33,7 +33,7 @@ Partial Class frmNuevaFamila
         'Label4
         '
         Me.Label4.AutoSize = True
-        Me.Label4.Location = New System.Drawing.Point(12, 94)
+        Me.Label4.Location = New System.Drawing.Point(12, 110)
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(60, 13)
         Me.Label4.TabIndex = 8
@@ -42,24 +42,22 @@ Partial Class frmNuevaFamila
         'cboDepto
         '
         Me.cboDepto.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboDepto.Location = New System.Drawing.Point(80, 91)
+        Me.cboDepto.Location = New System.Drawing.Point(80, 107)
         Me.cboDepto.Name = "cboDepto"
         Me.cboDepto.Size = New System.Drawing.Size(220, 21)
         Me.cboDepto.TabIndex = 9
         '
         'CmdAceptar
         '
-        Me.CmdAceptar.Location = New System.Drawing.Point(144, 124)
+        Me.CmdAceptar.Location = New System.Drawing.Point(210, 142)
         '
         'CmdCancelar
         '
-        Me.CmdCancelar.Location = New System.Drawing.Point(225, 124)
+        Me.CmdCancelar.Location = New System.Drawing.Point(291, 142)
         '
         'frmNuevaFamila
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(314, 159)
+        Me.ClientSize = New System.Drawing.Size(380, 177)
         Me.Controls.Add(Me.cboDepto)
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.cboDivision)

@@ -11,9 +11,6 @@ Partial Class frmNuevoDepartamento
         '
         'frmNuevoDepartamento
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(314, 105)
         Me.Name = "frmNuevoDepartamento"
         Me.Text = "Nuevo Departamento"
         Me.ResumeLayout(False)
