@@ -13,9 +13,6 @@ Partial Public Module NetVariables
     Public aFamilia As String = ""
     Public aMarca As String = ""
 
-    ''' <summary>True while the pointer is on frmNuevaMarca's Cancelar button.</summary>
-    Public BtnCancelar As Boolean
-
     ' The machine that frmSelMaquinaria returned (iId_MaquinariaSel 0 when none).
     Public iId_MaquinariaSel As Integer
     Public sTipoMaquinaria As String = ""

@@ -78,6 +78,7 @@ Partial Class frmSelMaquinaria
         Me.TxtEstatusTaller.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
         Me.TxtEstatusTaller.Location = New System.Drawing.Point(505, 12)
         Me.TxtEstatusTaller.Name = "TxtEstatusTaller"
+        Me.TxtEstatusTaller.ReadOnly = True
         Me.TxtEstatusTaller.Size = New System.Drawing.Size(110, 20)
         Me.TxtEstatusTaller.TabIndex = 4
         '

@@ -1,9 +1,9 @@
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' Picks a machine of Maquinaria by its type, brand, model or serial number; TxtEstatusTaller
-''' (set by the caller) limits the list to the machines with that workshop status, "TODOS" to
-''' none. Aceptar or a double click leaves the machine in iId_MaquinariaSel, sTipoMaquinaria,
+''' Picks a machine of Maquinaria by its type, brand, model or serial number. TxtEstatusTaller
+''' shows the workshop status that the caller asks for; the callers ask for "TODOS", every
+''' machine. Aceptar or a double click leaves the machine in iId_MaquinariaSel, sTipoMaquinaria,
 ''' sMarca, sModelo and sSerieMaquinaria; Cancelar leaves iId_MaquinariaSel at 0 and the texts
 ''' empty.
 ''' </summary>
@@ -26,10 +26,6 @@ Public Class frmSelMaquinaria
                                   " Left Join Marcas Ma On Ma.Id_Marca = M.Id_Marca" &
                                   " Where (T.TipoMaquinaria Like @Buscar Or Ma.Marca Like @Buscar Or Mo.Modelo Like @Buscar Or M.Serie Like @Buscar)", Glb_cnnServer)
         Cmd.Parameters.AddWithValue("@Buscar", "%" & txtBuscar.Text.Trim & "%")
-        If TxtEstatusTaller.Text.Trim <> "" And TxtEstatusTaller.Text.Trim <> "TODOS" Then
-            Cmd.CommandText &= " And M.EstatusTaller = @Estatus"
-            Cmd.Parameters.AddWithValue("@Estatus", TxtEstatusTaller.Text.Trim)
-        End If
         Cmd.CommandText &= " Order By M.Id_Maquinaria"
         Dim Dt As New DataTable
         Using Da As New SqlDataAdapter(Cmd)

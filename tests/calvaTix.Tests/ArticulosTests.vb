@@ -230,7 +230,7 @@ Public Class ArticulosTests
                          End Sub)
         Dim Evento = GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance)
         P.Correr(Sub() Evento.Invoke(F.Grid, {New DataGridViewCellEventArgs(F.Grid.Columns("ColAplicaciones").Index, F.Grid.CurrentCell.RowIndex)}))
-        Assert.Equal(1, Valor("Select Count(*) From Aplicaciones_Art_Maq Where Articulo = @p0 And Id_Maquinaria = 1 And Estatus = 1", A))
+        Assert.Equal(1, Valor("Select Count(*) From Aplicaciones_Art_Maq Where Articulo = @p0 And Id_Maquinaria = 1801 And Estatus = 1", A))
         P.Correr(Sub() Clic(F, "btnDimensiones"))
         Dimensiones.Dispose()
         Assert.Equal({30D, 20D, 15.5D, 2D}, Fila("Select Largo, Ancho, Alto, Peso From alm.ArticulosDimensiones Where Id_Empresa = 'EAGLE' And Articulo = @p0", A).Select(Function(v) CDec(v)))
@@ -238,7 +238,7 @@ Public Class ArticulosTests
         Assert.Equal("1 ...", F.Grid.Rows(0).Cells("ColAplicaciones").Value)
         F.Grid.ClearSelection()
         P.Correr(Sub() Clic(F, "btnDimensiones"))
-        Assert.Equal("Selecciona un renglon de la lista e intenta de nuevo", P.Mensajes.Last())
+        Assert.Equal("Seleccione un renglón.", P.Mensajes.Last())
     End Sub
 
     <Fact>
@@ -295,7 +295,7 @@ Public Class ArticulosTests
                                  Clic(s, "CmdAceptar")
                              End Sub)
             P.Correr(Sub() Clic(F, "BtnBuscaMaquinaria"))
-            Assert.Equal("CP10-0456", F.TxtSerie_R.Text)
+            Assert.Equal("SER-MC25-07", F.TxtSerie_R.Text)
             Codigos.Add(F.TxtArticulo.Text)
             P.Correr(Sub() Clic(F, "CmdAceptar"))
             If Nombre = "" Then Assert.StartsWith("El Nombre del Articulo Es Obligatorio", P.Mensajes.Single()) : P.Correr(Sub() Clic(F, "CmdCancela"))
@@ -303,7 +303,7 @@ Public Class ArticulosTests
         Buscar(F, F.Grid, "HERRAMIENTA PRUEBA", Codigos(1))
         Assert.Equal({Codigos(1), Codigos(2), ""}, Columna(F.Grid, "ColArticulo"))
         Assert.StartsWith("TAC", Codigos(2))
-        Assert.Equal("2", Valor("Select Id_Maquinaria From ArticulosSinInv Where Articulo = @p0", Codigos(2)))
+        Assert.Equal("1802", Valor("Select Id_Maquinaria From ArticulosSinInv Where Articulo = @p0", Codigos(2)))
 
         Clic(F, "cmdModificar")
         F.TxtNombreArticulo.Text = "HERRAMIENTA PRUEBA CAMBIADA"
