@@ -103,6 +103,25 @@ Partial Public Module Conexiones
         Return Image.FromStream(New MemoryStream(Bytes))
     End Function
 
+    ''' <summary>
+    ''' The columns that the machinery grids show of a machine M (Id_Maquinaria, TipoMaquinaria,
+    ''' Marca, Modelo, Serie), and the joins to its model, type and brand that they read.
+    ''' </summary>
+    Public Const ColumnasMaquinaria As String = "M.Id_Maquinaria, Coalesce(T.TipoMaquinaria, '') As TipoMaquinaria, Coalesce(Ma.Marca, '') As Marca, Coalesce(Mo.Modelo, '') As Modelo, Coalesce(M.Serie, '') As Serie"
+    Public Const JoinsMaquinaria As String = " Left Join ModeloMaquinaria Mo On Mo.Id_Modelo = M.Id_Modelo" &
+                                             " Left Join TipoMaquinaria T On T.Id_TipoMaquinaria = Mo.Id_TipoMaquinaria" &
+                                             " Left Join Marcas Ma On Ma.Id_Marca = M.Id_Marca"
+
+    ''' <summary>Shows the rows of Cmd in a grid whose columns are designed (DataPropertyName).</summary>
+    Public Sub LlenaGridMaquinaria(ByVal Grid As DataGridView, ByVal Cmd As SqlCommand)
+        Dim Dt As New DataTable
+        Using Da As New SqlDataAdapter(Cmd)
+            Da.Fill(Dt)
+        End Using
+        Grid.AutoGenerateColumns = False
+        Grid.DataSource = Dt
+    End Sub
+
     ''' <summary>Runs a Count query whose one parameter is @Valor.</summary>
     Private Function Cuenta(ByVal Sql As String, ByVal sValor As String) As Integer
         Dim Cmd As New SqlCommand(Sql, Glb_cnnServer)

@@ -13,22 +13,12 @@ Public Class frmAplicacionArtMaq
     End Sub
 
     Private Sub RellenaGrid()
-        Dim Cmd As New SqlCommand("Select A.Id_Aplicacion, A.Id_Maquinaria, Coalesce(T.TipoMaquinaria, '') As TipoMaquinaria, Coalesce(Ma.Marca, '') As Marca," &
-                                  " Coalesce(Mo.Modelo, '') As Modelo, Coalesce(M.Serie, '') As Serie" &
-                                  " From Aplicaciones_Art_Maq A" &
-                                  " Left Join Maquinaria M On M.Id_Maquinaria = A.Id_Maquinaria" &
-                                  " Left Join ModeloMaquinaria Mo On Mo.Id_Modelo = M.Id_Modelo" &
-                                  " Left Join TipoMaquinaria T On T.Id_TipoMaquinaria = Mo.Id_TipoMaquinaria" &
-                                  " Left Join Marcas Ma On Ma.Id_Marca = M.Id_Marca" &
+        Dim Cmd As New SqlCommand("Select A.Id_Aplicacion, " & ColumnasMaquinaria &
+                                  " From Aplicaciones_Art_Maq A Left Join Maquinaria M On M.Id_Maquinaria = A.Id_Maquinaria" & JoinsMaquinaria &
                                   " Where A.Id_Empresa = @Id_Empresa And A.Articulo = @Articulo And A.Estatus = 1 Order By A.Id_Aplicacion", Glb_cnnServer)
         Cmd.Parameters.AddWithValue("@Id_Empresa", Trim(Glb_Id_Empresa))
         Cmd.Parameters.AddWithValue("@Articulo", Trim(lblArticulo.Text))
-        Dim Dt As New DataTable
-        Using Da As New SqlDataAdapter(Cmd)
-            Da.Fill(Dt)
-        End Using
-        Grid.AutoGenerateColumns = False
-        Grid.DataSource = Dt
+        LlenaGridMaquinaria(Grid, Cmd)
     End Sub
 
     Private Sub CmdAgregar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdAgregar.Click

@@ -18,21 +18,11 @@ Public Class frmSelMaquinaria
     End Sub
 
     Private Sub Buscar()
-        Dim Cmd As New SqlCommand("Select M.Id_Maquinaria, Coalesce(T.TipoMaquinaria, '') As TipoMaquinaria, Coalesce(Ma.Marca, '') As Marca," &
-                                  " Coalesce(Mo.Modelo, '') As Modelo, Coalesce(M.Serie, '') As Serie" &
-                                  " From Maquinaria M" &
-                                  " Left Join ModeloMaquinaria Mo On Mo.Id_Modelo = M.Id_Modelo" &
-                                  " Left Join TipoMaquinaria T On T.Id_TipoMaquinaria = Mo.Id_TipoMaquinaria" &
-                                  " Left Join Marcas Ma On Ma.Id_Marca = M.Id_Marca" &
-                                  " Where (T.TipoMaquinaria Like @Buscar Or Ma.Marca Like @Buscar Or Mo.Modelo Like @Buscar Or M.Serie Like @Buscar)", Glb_cnnServer)
+        Dim Cmd As New SqlCommand("Select " & ColumnasMaquinaria & " From Maquinaria M" & JoinsMaquinaria &
+                                  " Where (T.TipoMaquinaria Like @Buscar Or Ma.Marca Like @Buscar Or Mo.Modelo Like @Buscar Or M.Serie Like @Buscar)" &
+                                  " Order By M.Id_Maquinaria", Glb_cnnServer)
         Cmd.Parameters.AddWithValue("@Buscar", "%" & txtBuscar.Text.Trim & "%")
-        Cmd.CommandText &= " Order By M.Id_Maquinaria"
-        Dim Dt As New DataTable
-        Using Da As New SqlDataAdapter(Cmd)
-            Da.Fill(Dt)
-        End Using
-        Grid.AutoGenerateColumns = False
-        Grid.DataSource = Dt
+        LlenaGridMaquinaria(Grid, Cmd)
     End Sub
 
     Private Sub CmdBuscar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdBuscar.Click
