@@ -24,6 +24,11 @@ Partial Class MdiPrincipal
         Me.MnuSalir = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuAlmacen = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPartesContenidores = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuTraspasos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuTraspasosTodoTipoSuc = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuTraspasosSucursal = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuTraspasosEnviados = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuTraspasosRecibidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPedidosServicioTaller = New System.Windows.Forms.ToolStripMenuItem()
@@ -63,7 +68,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuCatalogos, Me.MnuAlmacen, Me.MnuInventarios, Me.MnuReparto, Me.MnuActivos, Me.MnuCRM, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuCatalogos, Me.MnuAlmacen, Me.MnuTraspasos, Me.MnuInventarios, Me.MnuReparto, Me.MnuActivos, Me.MnuCRM, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -91,6 +96,30 @@ Partial Class MdiPrincipal
         Me.MnuPartesContenidores.Name = "MnuPartesContenidores"
         Me.MnuPartesContenidores.Text = "Partes y Contenidores"
         '
+        'MnuTraspasos
+        '
+        Me.MnuTraspasos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuTraspasosTodoTipoSuc, Me.MnuTraspasosSucursal, Me.MnuTraspasosEnviados, Me.MnuTraspasosRecibidos})
+        Me.MnuTraspasos.Name = "MnuTraspasos"
+        Me.MnuTraspasos.Text = "&Traspasos"
+        '
+        'MnuTraspasosTodoTipoSuc
+        '
+        Me.MnuTraspasosTodoTipoSuc.Name = "MnuTraspasosTodoTipoSuc"
+        Me.MnuTraspasosTodoTipoSuc.Text = "Traspasos entre Sucursales (todos los tipos)"
+        '
+        'MnuTraspasosSucursal
+        '
+        Me.MnuTraspasosSucursal.Name = "MnuTraspasosSucursal"
+        Me.MnuTraspasosSucursal.Text = "Solicitudes, Envíos y Recepciones (CFDI Traslado)"
+        'MnuTraspasosEnviados
+        '
+        Me.MnuTraspasosEnviados.Name = "MnuTraspasosEnviados"
+        Me.MnuTraspasosEnviados.Text = "Traspasos Enviados"
+        '
+        'MnuTraspasosRecibidos
+        '
+        Me.MnuTraspasosRecibidos.Name = "MnuTraspasosRecibidos"
+        Me.MnuTraspasosRecibidos.Text = "Traspasos Recibidos"
         'MnuSeguimientoPedidos
         '
         Me.MnuSeguimientoPedidos.Name = "MnuSeguimientoPedidos"
@@ -289,6 +318,11 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuSalir As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuAlmacen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPartesContenidores As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuTraspasos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuTraspasosTodoTipoSuc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuTraspasosSucursal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuTraspasosEnviados As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuTraspasosRecibidos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSeguimientoPedidos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem

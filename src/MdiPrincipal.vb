@@ -31,6 +31,22 @@ Public Class MdiPrincipal
         Abrir(PartesContenidores)
     End Sub
 
+    Private Sub MnuTraspasosTodoTipoSuc_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosTodoTipoSuc.Click
+        Abrir(FrmTraspasosTodoTipoSuc)
+    End Sub
+
+    Private Sub MnuTraspasosSucursal_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosSucursal.Click
+        Abrir(FrmTraspasos)
+    End Sub
+
+    Private Sub MnuTraspasosEnviados_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosEnviados.Click
+        Abrir(FrmTraspasosEnviados)
+    End Sub
+
+    Private Sub MnuTraspasosRecibidos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuTraspasosRecibidos.Click
+        Abrir(FrmTraspasosRecibidos)
+    End Sub
+
     Private Sub MnuMovtosDiariosAlmacen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuMovtosDiariosAlmacen.Click
         Abrir(frmMovtosDiariosAlmacen)
     End Sub
