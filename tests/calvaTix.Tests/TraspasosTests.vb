@@ -32,7 +32,7 @@ Public Class TraspasosTests
     End Sub
 
     ''' <summary>Shows a tab of the hub, refreshes it and makes the row of a movement current.</summary>
-    Private Shared Function Fila(ByVal F As FrmTraspasosTodoTipoSuc, ByVal Tab As String, ByVal Grid As DataGridView, ByVal Columna As String, ByVal Movimiento As String) As DataGridViewRow
+    Private Shared Function Fila(ByVal F As Form, ByVal Tab As String, ByVal Grid As DataGridView, ByVal Columna As String, ByVal Movimiento As String) As DataGridViewRow
         Clic(F, Tab)
         Clic(F, "cmdRefrescar")
         For Each R As DataGridViewRow In Grid.Rows
@@ -75,6 +75,14 @@ Public Class TraspasosTests
         If Paso >= 3 Then Assert.True(ALM_SP_Actualizar_MovtosInvent("EAGLE", "MTY", Mov))
         Return Mov
     End Function
+
+    ''' <summary>Puts back the stock that a sent (and received) request moved, for the tests that count it.</summary>
+    Private Shared Sub Deshacer(ByVal Solicitud As String)
+        Dim Envio As String = Valor("Select Movimiento1 From MovtosInvent Where Movimiento = @M", Solicitud).ToString
+        Dim Recibo As String = Valor("Select Coalesce(Movimiento1, '') From MovtosInvent Where Movimiento = @M", Envio).ToString
+        If Recibo <> "" Then Assert.True(SP_DesactualizarMovtoInvent("EAGLE", "GDL", Recibo))
+        Assert.True(SP_DesactualizarMovtoInvent("EAGLE", "MTY", Envio))
+    End Sub
 
     ''' <summary>A step on a modal window, once Mono has enabled it (it shows it first).</summary>
     Private Shared Function Listo(ByVal Paso As Action(Of Form)) As Action(Of Form)
@@ -151,6 +159,25 @@ Public Class TraspasosTests
         Assert.Equal("ACTUALIZAD", Estatus(R.Cells("colEMovimiento1").Value.ToString))
         Assert.Equal(Antes - 4, Existencia("01", "100001"))
         Assert.Equal(Antes2 - 3, Existencia("01", "200001"))
+        Deshacer(Movimiento)
+    End Sub
+
+    <Fact>
+    Public Sub ElHubDeLasSucursalesDelUsuarioAceptaYEnviaUnaSolicitud()
+        Dim Movimiento As String = Solicitud(1, "200001", 2)
+        Dim Antes As Decimal = Existencia("01", "200001")
+        Global.calvaTix.My.MyProject.Forms.MdiPrincipal.MnuTraspasosSucursal.PerformClick()
+        Dim F As FrmTraspasos = Global.calvaTix.My.MyProject.Forms.FrmTraspasos
+        Clic(F, "btnTabTraEnv")
+        F.CboSucursalOriConsultaE.Text = "MTY"
+        Fila(F, "btnTabTraEnv", F.GridEnviados, "ColEMovimiento", Movimiento)
+        Dim P As New Pantalla(Listo(Sub(d) Clic(d, "CmdAceptar")))
+        P.Correr(Sub() Clic(F, "btnAceptarSol"))
+        P.Correr(Sub() Clic(F, "btnEnviar"))
+        Assert.Equal("ENVIADO", Estatus(Movimiento))
+        Assert.Equal(Antes - 2, Existencia("01", "200001"))
+        Deshacer(Movimiento)
+        F.Close()
     End Sub
 
     <Fact>
@@ -185,6 +212,8 @@ Public Class TraspasosTests
         Assert.False(Otra)
         Assert.Equal({"El traspaso " & Envio & " no esta por recibir (estatus ACTUALIZAD)"}, P.Mensajes)
         Assert.Equal(Gdl + 2, Existencia("02", "100001"))
+        Deshacer(Movimiento)
+        Assert.Equal(Mty + 2, Existencia("01", "100001"))
     End Sub
 
     <Fact>
