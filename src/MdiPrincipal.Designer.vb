@@ -60,6 +60,10 @@ Partial Class MdiPrincipal
         Me.MnuOperPorEstructura = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuActivos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuGasolinas = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuCatalogos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuArticulos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuArticulosSinInv = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuMarcas = New System.Windows.Forms.ToolStripMenuItem()
         Me.LblEmpresa = New System.Windows.Forms.ToolStripLabel()
         Me.CboEmpresas = New System.Windows.Forms.ToolStripComboBox()
         Me.MenuPrincipal.SuspendLayout()
@@ -67,7 +71,7 @@ Partial Class MdiPrincipal
         '
         'MenuPrincipal
         '
-        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuAlmacen, Me.MnuTraspasos, Me.MnuInventarios, Me.MnuReparto, Me.MnuActivos, Me.MnuCRM, Me.LblEmpresa, Me.CboEmpresas})
+        Me.MenuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArchivo, Me.MnuCatalogos, Me.MnuAlmacen, Me.MnuTraspasos, Me.MnuInventarios, Me.MnuReparto, Me.MnuActivos, Me.MnuCRM, Me.LblEmpresa, Me.CboEmpresas})
         Me.MenuPrincipal.Location = New System.Drawing.Point(0, 0)
         Me.MenuPrincipal.Name = "MenuPrincipal"
         Me.MenuPrincipal.Size = New System.Drawing.Size(1024, 27)
@@ -279,6 +283,26 @@ Partial Class MdiPrincipal
         '
         Me.MnuGasolinas.Name = "MnuGasolinas"
         Me.MnuGasolinas.Text = "Solicitudes de Gasolina"
+        'MnuCatalogos
+        '
+        Me.MnuCatalogos.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuArticulos, Me.MnuArticulosSinInv, Me.MnuMarcas})
+        Me.MnuCatalogos.Name = "MnuCatalogos"
+        Me.MnuCatalogos.Text = "Ca&tálogos"
+        '
+        'MnuArticulos
+        '
+        Me.MnuArticulos.Name = "MnuArticulos"
+        Me.MnuArticulos.Text = "Articulos"
+        '
+        'MnuArticulosSinInv
+        '
+        Me.MnuArticulosSinInv.Name = "MnuArticulosSinInv"
+        Me.MnuArticulosSinInv.Text = "Articulos sin Inventario"
+        '
+        'MnuMarcas
+        '
+        Me.MnuMarcas.Name = "MnuMarcas"
+        Me.MnuMarcas.Text = "Marcas"
         '
         'LblEmpresa
         '
@@ -349,6 +373,10 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuOperPorEstructura As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuActivos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuGasolinas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuCatalogos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuArticulos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuArticulosSinInv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuMarcas As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LblEmpresa As System.Windows.Forms.ToolStripLabel
     Friend WithEvents CboEmpresas As System.Windows.Forms.ToolStripComboBox
 End Class
