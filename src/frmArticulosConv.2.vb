@@ -26,7 +26,7 @@ Partial Public Class frmArticulosConv
         Grid.Columns("ColImporte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Grid.Columns("ColImpIva").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Grid.Columns("ColSubtotal").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        Grid.Columns("Colestatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        Grid.Columns("ColEstatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Grid.Columns("ColFum").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Grid.DefaultCellStyle.Font = New Font("Arial", 8.25, FontStyle.Regular)
     End Sub
@@ -241,7 +241,7 @@ Partial Public Class frmArticulosConv
 #End Region
 
 
-    Private Sub CmdRefrescar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CmdRefrescar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRefrescar.Click
         RellenaGrid()
     End Sub
 
@@ -441,7 +441,7 @@ L0:
     ''' <summary>
     ''' Reset clears the detail tables before the form closes.
     ''' </summary>
-    Private Sub CmdSalir_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CmdSalir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdSalir.Click
 
         Reset()
         Me.Close()
@@ -451,7 +451,7 @@ L0:
     ''' iTipoOpc and AccionMovtosInv are set first because ActivaControles reads them. Reset then
     ''' clears any leftover detail rows.
     ''' </summary>
-    Private Sub cmdNuevo_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdNuevo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdNuevo.Click
 
         iTipoOpc = 1
         AccionMovtosInv = 1 '2005/06/18
@@ -468,7 +468,7 @@ L0:
     ''' <summary>
     ''' Only documents still in CAPTURA can be edited.
     ''' </summary>
-    Private Sub cmdModificar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdModificar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdModificar.Click
 
         If Grid.Rows.Count < 1 Then
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", MsgBoxStyle.Information, "Celda Invalida")
@@ -483,7 +483,7 @@ L0:
         resetArticulo()
 
         MovimientoInv = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColMovimiento").Value.ToString()
-        Dim Sucursal As String = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColSucursalori").Value.ToString()
+        Dim Sucursal As String = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColSucursalOri").Value.ToString()
 
         ' The status is read again from the database rather than from the grid. This catches a
         ' document whose status changed after the last refresh.

@@ -1,0 +1,226 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+
+''' <summary>
+''' Product conversion (CONVER), packaging (ENVASE) and custody exits, opened from MdiPrincipal's
+''' menu after logging in as ROOT.
+''' </summary>
+<Collection("Pantallas")>
+Public Class ConversionTests
+    Implements IDisposable
+
+    Private ReadOnly Principal As MdiPrincipal
+    ' The stock as the seed left it: the jobs here post, and the other screens' tests count it.
+    Private ReadOnly Existencias As New DataTable
+
+    Public Sub New()
+        Dim P As New Pantalla(Sub(f)
+                                  Pantalla.Control(Of TextBox)(f, "txtUsuario").Text = "ROOT"
+                                  Pantalla.Control(Of TextBox)(f, "txtPassword").Text = "A"
+                                  Pantalla.Control(Of Button)(f, "btnVerificar").PerformClick()
+                              End Sub)
+        Dim Acceso As Boolean
+        P.Correr(Sub() Acceso = Global.calvaTix.My.MyApplication.Acceder())
+        Assert.True(Acceso)
+        Principal = Global.calvaTix.My.MyProject.Forms.MdiPrincipal
+        Principal.Show()
+        Using Da As New SqlDataAdapter("Select Tienda, Articulo, Existencia, CostoProm From Existencias Where Id_Empresa = 'EAGLE'", Glb_cnnServer)
+            Da.Fill(Existencias)
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Principal.Close()
+        Dim Ahora As New DataTable
+        Using Da As New SqlDataAdapter("Select Tienda, Articulo From Existencias Where Id_Empresa = 'EAGLE'", Glb_cnnServer)
+            Da.Fill(Ahora)
+        End Using
+        For Each R As DataRow In Ahora.Rows
+            If Existencias.Select("Tienda = '" & CStr(R(0)) & "' And Articulo = '" & CStr(R(1)) & "'").Length = 0 Then
+                Valor("Delete From Existencias Where Id_Empresa = 'EAGLE' And Tienda = @p0 And Articulo = @p1", R(0), R(1))
+            End If
+        Next
+        For Each R As DataRow In Existencias.Rows
+            Valor("Update Existencias Set Existencia = @p2, CostoProm = @p3 Where Id_Empresa = 'EAGLE' And Tienda = @p0 And Articulo = @p1", R(0), R(1), R(2), R(3))
+        Next
+    End Sub
+
+    Private Function Abrir(Of T As Form)(ByVal Menu As ToolStripMenuItem) As T
+        Menu.PerformClick()
+        Return Principal.MdiChildren.OfType(Of T).Single()
+    End Function
+
+    ''' <summary>Clicks a button of the form while Pantalla answers what it asks; the messages it showed.</summary>
+    Private Shared Function Clic(ByVal Forma As Form, ByVal Boton As String, ByVal ParamArray Pasos() As Action(Of Form)) As List(Of String)
+        Dim P As New Pantalla(Pasos)
+        P.Correr(Sub() Pantalla.Control(Of Button)(Forma, Boton).PerformClick())
+        Return P.Mensajes
+    End Function
+
+    ''' <summary>Types into a box and leaves it, as its LostFocus handler expects.</summary>
+    Private Shared Function Teclea(ByVal Forma As Form, ByVal Caja As String, ByVal Texto As String) As List(Of String)
+        Dim C As Control = Pantalla.Control(Of Control)(Forma, Caja)
+        C.Text = Texto
+        Dim P As New Pantalla()
+        P.Correr(Sub() GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {EventArgs.Empty}))
+        Return P.Mensajes
+    End Function
+
+    Private Shared Function Valor(ByVal Sql As String, ByVal ParamArray Parametros() As Object) As Object
+        Dim Cmd As New SqlCommand(Sql, Glb_cnnServer)
+        For i As Integer = 0 To Parametros.Length - 1
+            Cmd.Parameters.AddWithValue("@p" & i, Parametros(i))
+        Next
+        Return Cmd.ExecuteScalar()
+    End Function
+
+    Private Shared Function Existencia(ByVal Tienda As String, ByVal Articulo As String) As Decimal
+        Return CDec(Valor("Select Coalesce(Sum(Existencia), 0) From Existencias Where Id_Empresa = 'EAGLE' And Tienda = @p0 And Articulo = @p1", Tienda, Articulo))
+    End Function
+
+    ' ---- conversion (job 9) ----
+
+    ''' <summary>A new conversion of MTY with its header saved; the lines still to add.</summary>
+    Private Function NuevaConversion() As FrmConversionProductos
+        Dim F As FrmConversionProductos = Abrir(Of FrmConversionProductos)(Principal.MnuConversionProductos)
+        Clic(F, "cmdNuevo")
+        F.cboOrigen.Text = "MTY"
+        F.TxtConcepto.Text = "CONVERSION DE PRUEBA"
+        Dim M As List(Of String) = Clic(F, "CmdAceptar")
+        Assert.StartsWith("El Movimiento CONVER-", M.Single())
+        Return F
+    End Function
+
+    <Fact>
+    Public Sub UnTamborSeConvierteEnDosCubetasYSeActualiza()
+        Dim Tambor As Decimal = Existencia("01", "100002"), Cubeta As Decimal = Existencia("01", "100001")
+        Dim F As FrmConversionProductos = NuevaConversion()
+        Dim Movimiento As String = F.txtMovimiento.Text
+        Assert.Empty(Teclea(F, "TxtArticuloS", "100002"))
+        Assert.Empty(Teclea(F, "TxtArticuloE", "100001"))
+        F.CmbCantidadS.Text = "1"
+        F.CmbCantidadE.Text = "2"
+        Assert.Empty(Clic(F, "cmdAgregaaArt"))
+        Assert.Equal(1, F.GridArti.Rows.Count)
+        Dim M As List(Of String) = Clic(F, "CmdAceptar")
+        Assert.True(M.Contains("El Movimiento se Actualizo satisfactoriamente "), String.Join(" | ", M))
+        Assert.Equal("ACTUALIZAD", DameValorMovtoAlmacen("EAGLE", "MTY", Movimiento, "Estatus"))
+        Assert.Equal(Tambor - 1, Existencia("01", "100002"))
+        Assert.Equal(Cubeta + 2, Existencia("01", "100001"))
+        F.Close()
+    End Sub
+
+    ' ---- packaging (job 10) ----
+
+    <Fact>
+    Public Sub UnEnvasadoDeMtyAGdlPasaAProduccionYSeActualiza()
+        Dim Origen As Decimal = Existencia("01", "100001"), Destino As Decimal = Existencia("02", "100001")
+        Dim F As frmArticulosConv = Abrir(Of frmArticulosConv)(Principal.MnuArticulosConv)
+        Clic(F, "cmdNuevo")
+        F.cboOrigen.Text = "MTY"
+        F.cboDestino.Text = "GDL"
+        F.TxtConcepto.Text = "ENVASADO DE PRUEBA"
+        Assert.StartsWith("El Movimiento ENVASE- ", Clic(F, "CmdAceptar").Single())
+        Dim Movimiento As String = F.txtMovimiento.Text
+        For Each Linea In {Tuple.Create("100001", "3"), Tuple.Create("200001", "2")}
+            Assert.Empty(Teclea(F, "TxtCodigoArticulo", Linea.Item1))
+            F.CmbCantidad.Text = Linea.Item2
+            Assert.Empty(Clic(F, "cmdAgregaaArt"))
+        Next
+        Assert.Equal(2, F.GridArti.Rows.Count)
+        Dim M As List(Of String) = Clic(F, "CmdAceptar")
+        Assert.True(M.Any(Function(t) t.EndsWith("se ha modificado satisfactoriamente")), String.Join(" | ", M))
+        F.txtMovimientoConsulta.Text = Movimiento
+        Clic(F, "cmdRefrescar")
+        Assert.Equal(1, F.Grid.Rows.Count)
+        Clic(F, "CmdProdducion")
+        Assert.Equal("ENPROCESO", DameValorMovtoAlmacen("EAGLE", "MTY", Movimiento, "Estatus"))
+        M = Clic(F, "BtnActualizar")
+        Assert.Equal("El Movimiento se Actualizo satisfactoriamente ", M.Last())
+        Assert.Equal(Origen - 3, Existencia("01", "100001"))
+        Assert.Equal(Destino + 3, Existencia("02", "100001"))
+        F.Close()
+    End Sub
+
+    ' ---- custody exit (job 11) ----
+
+    ''' <summary>A new custody exit of MTY from employee 9101 to the one the dialog finds by Recibe ("" = none).</summary>
+    Private Function NuevaSalida(ByVal Recibe As String) As Tuple(Of FrmSalidaCustodia, List(Of String))
+        Dim F As FrmSalidaCustodia = Abrir(Of FrmSalidaCustodia)(Principal.MnuSalidaCustodia)
+        Clic(F, "cmdNuevo")
+        F.cboOrigen.Text = "MTY"
+        F.TxtConcepto.Text = "RESGUARDO DE PRUEBA"
+        F.TxtId_Entrega.Text = "9101"
+        If Recibe <> "" Then
+            Clic(F, "btnBuscaRecibe", Sub(d)
+                                          Pantalla.Control(Of TextBox)(d, "txtBuscar").Text = Recibe
+                                          Pantalla.Control(Of Button)(d, "CmdBuscar").PerformClick()
+                                          Pantalla.Control(Of Button)(d, "CmdAceptar").PerformClick()
+                                      End Sub)
+        End If
+        Return Tuple.Create(F, Clic(F, "CmdAceptar"))
+    End Function
+
+    Private Shared Function Disponible(ByVal Articulo As String) As Decimal
+        Return CDec(ValidaDisponibilidad_ArticuloSinInv("EAGLE", "MTY", Articulo))
+    End Function
+
+    <Fact>
+    Public Sub UnaSalidaDeCustodiaDeDosArticulosSeRegistraYSeActualiza()
+        Dim Casco As Decimal = Disponible("C0001"), Radio As Decimal = Disponible("C0003")
+        Dim R = NuevaSalida("ANA RUIZ")
+        Dim F As FrmSalidaCustodia = R.Item1
+        Assert.StartsWith("El Movimiento SALIDA de Custodia ", R.Item2.Single())
+        Assert.Equal("ANA RUIZ SOTO", F.txtNomRecibe.Text)
+        Dim Movimiento As String = F.txtMovimiento.Text
+        For Each Linea In {Tuple.Create("C0001", "2"), Tuple.Create("C0003", "1")}
+            Assert.Empty(Teclea(F, "TxtCodigoArticulo", Linea.Item1))
+            F.CmbCantidad.Text = Linea.Item2
+            Assert.Empty(Clic(F, "cmdAgregaaArt"))
+        Next
+        Assert.Equal(2, F.GridArti.Rows.Count)
+        Dim M As List(Of String) = Clic(F, "CmdAceptar")
+        Assert.EndsWith("se ha modificado satisfactoriamente", M.Last())
+        F.txtMovimientoConsulta.Text = Movimiento
+        Clic(F, "cmdRefrescar")
+        Assert.Equal(1, F.Grid.Rows.Count)
+        Assert.Equal("ANA RUIZ SOTO", F.Grid.Rows(0).Cells("ColRecibe").Value)
+        M = Clic(F, "BtnActualizar")
+        Assert.Equal("El Movimiento se Actualizo satisfactoriamente ", M.Last())
+        Assert.Equal(Casco - 2, Disponible("C0001"))
+        Assert.Equal(Radio - 1, Disponible("C0003"))
+        F.Close()
+    End Sub
+
+    ' ---- rules ----
+
+    <Fact>
+    Public Sub UnaSalidaMayorALaExistenciaNoSeAgrega()
+        Dim F As FrmConversionProductos = NuevaConversion()
+        Teclea(F, "TxtArticuloS", "100002")
+        Teclea(F, "TxtArticuloE", "100001")
+        F.CmbCantidadS.Text = CStr(Existencia("01", "100002") + 1)
+        F.CmbCantidadE.Text = "1"
+        Assert.Equal({"La cantidad solicitada es Mayor a la disponible 100002 "}, Clic(F, "cmdAgregaaArt"))
+        Assert.Equal(0, F.GridArti.Rows.Count)
+        F.Close()
+
+        Dim C As FrmSalidaCustodia = NuevaSalida("ANA RUIZ").Item1
+        Teclea(C, "TxtCodigoArticulo", "C0002")
+        C.CmbCantidad.Text = CStr(Disponible("C0002") + 1)
+        Assert.Equal({"La cantidad solicitada es Mayor a la disponible C0002 "}, Clic(C, "cmdAgregaaArt"))
+        Assert.Equal(0, C.GridArti.Rows.Count)
+        C.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UnaSalidaDeCustodiaSinQuienRecibeSeRechaza()
+        Dim Antes As Integer = CInt(Valor("Select Count(*) From movtosSinInv"))
+        Dim R = NuevaSalida("")
+        Assert.Equal({"El Movimiento no pudo registrarse Correctamente, verifique informacion e intente nuevamente "}, R.Item2)
+        Assert.Equal("", R.Item1.txtMovimiento.Text)
+        Assert.Equal(Antes, CInt(Valor("Select Count(*) From movtosSinInv")))
+        R.Item1.Close()
+    End Sub
+
+End Class
