@@ -35,6 +35,22 @@ Public Class MdiPrincipal
         Abrir(FrmTraspasosTodoTipoSuc)
     End Sub
 
+    Private Sub MnuSeguimientoPedidos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSeguimientoPedidos.Click
+        Abrir(FrmSeguimiento_Pedidos)
+    End Sub
+
+    Private Sub MnuPedidosVtaBackOrder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuPedidosVtaBackOrder.Click
+        Abrir(frmPedidosVtaEnBackOrder)
+    End Sub
+
+    Private Sub MnuExistenciasvsObjetivo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuExistenciasvsObjetivo.Click
+        Abrir(FrmExistenciasvsObjetivo)
+    End Sub
+
+    Private Sub MnuInvFisicos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuInvFisicos.Click
+        Abrir(frmInvFisicos)
+    End Sub
+
     Private Sub MnuSalir_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuSalir.Click
         Close()
     End Sub
