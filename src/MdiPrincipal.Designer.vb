@@ -28,6 +28,9 @@ Partial Class MdiPrincipal
         Me.MnuTraspasosTodoTipoSuc = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuRecepcionPedidos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuEntradaPorAjuste = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuDevolucionProveedor = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInvFisicos = New System.Windows.Forms.ToolStripMenuItem()
@@ -57,7 +60,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder, Me.MnuRecepcionPedidos, Me.MnuEntradaPorAjuste, Me.MnuDevolucionProveedor})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -85,6 +88,21 @@ Partial Class MdiPrincipal
         '
         Me.MnuPedidosVtaBackOrder.Name = "MnuPedidosVtaBackOrder"
         Me.MnuPedidosVtaBackOrder.Text = "Pedidos de Venta en Back Order"
+        '
+        'MnuRecepcionPedidos
+        '
+        Me.MnuRecepcionPedidos.Name = "MnuRecepcionPedidos"
+        Me.MnuRecepcionPedidos.Text = "Recepción de Pedidos de Compra"
+        '
+        'MnuEntradaPorAjuste
+        '
+        Me.MnuEntradaPorAjuste.Name = "MnuEntradaPorAjuste"
+        Me.MnuEntradaPorAjuste.Text = "Entradas por Ajuste"
+        '
+        'MnuDevolucionProveedor
+        '
+        Me.MnuDevolucionProveedor.Name = "MnuDevolucionProveedor"
+        Me.MnuDevolucionProveedor.Text = "Devoluciones a Proveedor"
         '
         'MnuInventarios
         '
@@ -139,6 +157,9 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuTraspasosTodoTipoSuc As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSeguimientoPedidos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuRecepcionPedidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuEntradaPorAjuste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuDevolucionProveedor As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInvFisicos As System.Windows.Forms.ToolStripMenuItem

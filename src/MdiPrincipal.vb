@@ -43,6 +43,18 @@ Public Class MdiPrincipal
         Abrir(frmPedidosVtaEnBackOrder)
     End Sub
 
+    Private Sub MnuRecepcionPedidos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuRecepcionPedidos.Click
+        Abrir(frmRececpionPedidos)
+    End Sub
+
+    Private Sub MnuEntradaPorAjuste_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuEntradaPorAjuste.Click
+        Abrir(frmEntradaPorAjuste)
+    End Sub
+
+    Private Sub MnuDevolucionProveedor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuDevolucionProveedor.Click
+        Abrir(frmDevolucion_Proveedor)
+    End Sub
+
     Private Sub MnuExistenciasvsObjetivo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuExistenciasvsObjetivo.Click
         Abrir(FrmExistenciasvsObjetivo)
     End Sub
