@@ -35,7 +35,7 @@ Partial Public Module Conexiones
         Cmd.Parameters.Add("@pFolio", SqlDbType.NVarChar, 50).Direction = ParameterDirection.Output
         Dim Res() As String = Ejecuta(Cmd)
         If Val(Res(0)) <> 0 Then MsgBox(Res(1), MsgBoxStyle.Exclamation, "Movimiento de Almacen")
-        Return {Cmd.Parameters("@pMovto").Value.ToString, Cmd.Parameters("@pFolio").Value.ToString, Res(0), Res(1), ""}
+        Return {Convert.ToString(Cmd.Parameters("@pMovto").Value), Convert.ToString(Cmd.Parameters("@pFolio").Value), Res(0), Res(1), ""}
     End Function
 
     ''' <summary>
@@ -79,7 +79,7 @@ Partial Public Module Conexiones
         Cmd.Parameters.Add("@pMovto", SqlDbType.NVarChar, 50).Direction = ParameterDirection.Output
         Dim Res() As String = Ejecuta(Cmd)
         If Val(Res(0)) <> 0 Then MsgBox(Res(1), MsgBoxStyle.Exclamation, "Generacion de Devoluciones")
-        Return {Res(0), Res(1), Cmd.Parameters("@pMovto").Value.ToString, ""}
+        Return {Res(0), Res(1), Convert.ToString(Cmd.Parameters("@pMovto").Value), ""}
     End Function
 
     ''' <summary>

@@ -14,7 +14,7 @@ Partial Public Class frmDevolucion_Proveedor
         Grid.Columns("ColDescuento").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Grid.Columns("ColImporte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Grid.Columns("ColImpIva").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        Grid.Columns("Colestatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        Grid.Columns("ColEstatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Grid.Columns("ColFum").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
         'tipo de letra
@@ -99,7 +99,7 @@ Partial Public Class frmDevolucion_Proveedor
         FormateaGrid()
         pubRellenarCboSucursales(CboSucursalConsulta, True, New String() {})
         CargaUsuarios(CboUsuarios, True, "usuario")
-        If CboUsuarios.Items.Count > 0 Then CboUsuarios.SelectedValue = 0
+        If CboUsuarios.Items.Count > 0 Then CboUsuarios.SelectedValue = "0"
         CboEstatusConsulta.SelectedIndex = 0
         CboSucursalConsulta.SelectedValue = "0"
 

@@ -247,6 +247,7 @@ Partial Public Class frmDevolucion_Proveedor
         Me.DpFechaFin.Location = New System.Drawing.Point(633, 18)
         Me.DpFechaFin.Size = New System.Drawing.Size(117, 22)
         Me.DpFechaFin.Name = "DpFechaFin"
+        Me.DpFechaFin.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DpFechaFin.TabIndex = 5
         '
         'DpFechaIni
@@ -254,6 +255,7 @@ Partial Public Class frmDevolucion_Proveedor
         Me.DpFechaIni.Location = New System.Drawing.Point(383, 18)
         Me.DpFechaIni.Size = New System.Drawing.Size(117, 22)
         Me.DpFechaIni.Name = "DpFechaIni"
+        Me.DpFechaIni.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DpFechaIni.TabIndex = 3
         '
         'CboEstatusConsulta
@@ -539,6 +541,7 @@ Partial Public Class frmDevolucion_Proveedor
         Me.DpFecha.Location = New System.Drawing.Point(883, 18)
         Me.DpFecha.Size = New System.Drawing.Size(117, 22)
         Me.DpFecha.Name = "DpFecha"
+        Me.DpFecha.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DpFecha.TabIndex = 7
         '
         'Label46
@@ -845,6 +848,7 @@ Partial Public Class frmDevolucion_Proveedor
         Me.dpFechaFactura.Location = New System.Drawing.Point(508, 74)
         Me.dpFechaFactura.Size = New System.Drawing.Size(117, 22)
         Me.dpFechaFactura.Name = "dpFechaFactura"
+        Me.dpFechaFactura.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.dpFechaFactura.TabIndex = 20
         '
         'Label30

@@ -20,7 +20,7 @@ Partial Public Class frmEntradaPorAjuste
         Grid.Columns("ColCantidadArt").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Grid.Columns("ColImporte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Grid.Columns("ColImpIva").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        Grid.Columns("Colestatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        Grid.Columns("ColEstatus").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Grid.Columns("ColFum").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
         Grid.DefaultCellStyle.Font = New Font("Arial", 8.25F, FontStyle.Regular)
@@ -112,7 +112,7 @@ Partial Public Class frmEntradaPorAjuste
 
         ' SelectedValue is set only when the user list has items.
         If CboUsuarios.Items.Count > 0 Then
-            CboUsuarios.SelectedValue = 0
+            CboUsuarios.SelectedValue = "0"
         End If
 
         ' SelectedIndex = 0 throws when a list has no items, so each of these lists needs at least

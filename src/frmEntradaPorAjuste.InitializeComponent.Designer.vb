@@ -371,6 +371,7 @@ Partial Public Class frmEntradaPorAjuste
         Me.DpFechaFin.Location = New System.Drawing.Point(633, 18)
         Me.DpFechaFin.Size = New System.Drawing.Size(117, 22)
         Me.DpFechaFin.Name = "DpFechaFin"
+        Me.DpFechaFin.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DpFechaFin.TabIndex = 5
         '
         'DpFechaIni
@@ -378,6 +379,7 @@ Partial Public Class frmEntradaPorAjuste
         Me.DpFechaIni.Location = New System.Drawing.Point(383, 18)
         Me.DpFechaIni.Size = New System.Drawing.Size(117, 22)
         Me.DpFechaIni.Name = "DpFechaIni"
+        Me.DpFechaIni.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DpFechaIni.TabIndex = 3
         '
         'Barra
@@ -724,6 +726,7 @@ Partial Public Class frmEntradaPorAjuste
         Me.DpFecha.Location = New System.Drawing.Point(883, 18)
         Me.DpFecha.Size = New System.Drawing.Size(117, 22)
         Me.DpFecha.Name = "DpFecha"
+        Me.DpFecha.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DpFecha.TabIndex = 7
         '
         'TxtTotRenglones
@@ -807,7 +810,7 @@ Partial Public Class frmEntradaPorAjuste
         '
         Me.recibida.DataPropertyName = "recibida"
         Me.recibida.HeaderText = "Recibida"
-        Me.recibida.Name = "recibida"
+        Me.recibida.Name = "Recibida"
         '
         'Pendiente
         '

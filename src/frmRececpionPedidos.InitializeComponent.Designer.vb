@@ -398,6 +398,7 @@ Partial Public Class frmRececpionPedidos
         Me.DpFechaFin.Location = New System.Drawing.Point(633, 18)
         Me.DpFechaFin.Size = New System.Drawing.Size(117, 22)
         Me.DpFechaFin.Name = "DpFechaFin"
+        Me.DpFechaFin.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DpFechaFin.TabIndex = 5
         '
         'DpFechaIni
@@ -405,6 +406,7 @@ Partial Public Class frmRececpionPedidos
         Me.DpFechaIni.Location = New System.Drawing.Point(383, 18)
         Me.DpFechaIni.Size = New System.Drawing.Size(117, 22)
         Me.DpFechaIni.Name = "DpFechaIni"
+        Me.DpFechaIni.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DpFechaIni.TabIndex = 3
         '
         'Barra
@@ -745,6 +747,7 @@ Partial Public Class frmRececpionPedidos
         Me.DpFecha.Location = New System.Drawing.Point(883, 18)
         Me.DpFecha.Size = New System.Drawing.Size(117, 22)
         Me.DpFecha.Name = "DpFecha"
+        Me.DpFecha.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DpFecha.TabIndex = 7
         '
         'TxtTotRenglones
@@ -801,6 +804,7 @@ Partial Public Class frmRececpionPedidos
         Me.dpFechaDoctoOrigen.Location = New System.Drawing.Point(758, 74)
         Me.dpFechaDoctoOrigen.Size = New System.Drawing.Size(117, 22)
         Me.dpFechaDoctoOrigen.Name = "dpFechaDoctoOrigen"
+        Me.dpFechaDoctoOrigen.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.dpFechaDoctoOrigen.TabIndex = 22
         '
         'GroupBox1
@@ -866,7 +870,7 @@ Partial Public Class frmRececpionPedidos
         '
         Me.recibida.DataPropertyName = "recibida"
         Me.recibida.HeaderText = "Recibida"
-        Me.recibida.Name = "recibida"
+        Me.recibida.Name = "Recibida"
         '
         'Pendiente
         '

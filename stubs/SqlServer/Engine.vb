@@ -625,7 +625,7 @@ Friend Class Engine
                 scale = Math.Max(scale, (Decimal.GetBits(d)(3) >> 16) And &HFF)
                 intDigits = Math.Max(intDigits, Decimal.Truncate(Math.Abs(d)).ToString(Globalization.CultureInfo.InvariantCulture).Length)
             Next
-            Return New TypeInfo(DecimalN, 17, 38, CByte(Math.Min(scale, 38 - intDigits)))
+            Return New TypeInfo(DecimalN, 17, 38, CByte(Math.Max(0, Math.Min(scale, 28 - intDigits))))
         End If
         If t Is GetType(Byte()) Then
             Return New TypeInfo(BigVarBinary, If(values.Any(Function(v) DirectCast(v, Byte()).Length > 8000), &HFFFF, 8000))
