@@ -82,7 +82,6 @@ Public Class RecepcionesTests
     ''' <summary>Makes the row of the movement the current one of the list.</summary>
     Private Shared Sub Fila(ByVal F As Form, ByVal Movimiento As String)
         Clic(F, "cmdRefrescar")
-        If Pantalla.Control(Of DataGridView)(F, "Grid").Rows.Count = 0 Then Throw New Exception("vacia " & F.Text & " " & Pantalla.Control(Of ComboBox)(F, "CboUsuarios").Text & "/" & Pantalla.Control(Of ComboBox)(F, "CboSucursalConsulta").Text & "/" & Pantalla.Control(Of ComboBox)(F, "cboTipoMovimientoConsulta").Text & "/" & Pantalla.Control(Of Button)(F, "cmdRefrescar").CanSelect)
         Dim G = Pantalla.Control(Of DataGridView)(F, "Grid")
         G.CurrentCell = G.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("ColMovimiento").Value) = Movimiento).Cells("ColMovimiento")
     End Sub
