@@ -31,6 +31,9 @@ Partial Class MdiPrincipal
         Me.MnuTraspasosRecibidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuSeguimientoPedidos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPedidosVtaBackOrder = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuRecepcionPedidos = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuEntradaPorAjuste = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuDevolucionProveedor = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuPedidosServicioTaller = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuEntregaArtRegalo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInventarios = New System.Windows.Forms.ToolStripMenuItem()
@@ -90,7 +93,7 @@ Partial Class MdiPrincipal
         '
         'MnuAlmacen
         '
-        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder, Me.MnuMovtosDiariosAlmacen, Me.MnuKardexPorArticulo, Me.MnuKardexPedimentoArticulo, Me.MnuOperPorEstructura, Me.MnuPedidosServicioTaller, Me.MnuEntregaArtRegalo, Me.MnuConversionProductos, Me.MnuArticulosConv, Me.MnuSalidaCustodia})
+        Me.MnuAlmacen.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuPartesContenidores, Me.MnuSeguimientoPedidos, Me.MnuPedidosVtaBackOrder, Me.MnuMovtosDiariosAlmacen, Me.MnuKardexPorArticulo, Me.MnuKardexPedimentoArticulo, Me.MnuOperPorEstructura, Me.MnuPedidosServicioTaller, Me.MnuEntregaArtRegalo, Me.MnuConversionProductos, Me.MnuArticulosConv, Me.MnuSalidaCustodia, Me.MnuRecepcionPedidos, Me.MnuEntradaPorAjuste, Me.MnuDevolucionProveedor})
         Me.MnuAlmacen.Name = "MnuAlmacen"
         Me.MnuAlmacen.Text = "A&lmacén"
         '
@@ -132,6 +135,21 @@ Partial Class MdiPrincipal
         '
         Me.MnuPedidosVtaBackOrder.Name = "MnuPedidosVtaBackOrder"
         Me.MnuPedidosVtaBackOrder.Text = "Pedidos de Venta en Back Order"
+        '
+        'MnuRecepcionPedidos
+        '
+        Me.MnuRecepcionPedidos.Name = "MnuRecepcionPedidos"
+        Me.MnuRecepcionPedidos.Text = "Recepción de Pedidos de Compra"
+        '
+        'MnuEntradaPorAjuste
+        '
+        Me.MnuEntradaPorAjuste.Name = "MnuEntradaPorAjuste"
+        Me.MnuEntradaPorAjuste.Text = "Entradas por Ajuste"
+        '
+        'MnuDevolucionProveedor
+        '
+        Me.MnuDevolucionProveedor.Name = "MnuDevolucionProveedor"
+        Me.MnuDevolucionProveedor.Text = "Devoluciones a Proveedor"
         '
         'MnuPedidosServicioTaller
         '
@@ -344,6 +362,9 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuTraspasosRecibidos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuSeguimientoPedidos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPedidosVtaBackOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuRecepcionPedidos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuEntradaPorAjuste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuDevolucionProveedor As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInventarios As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuExistenciasvsObjetivo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuPedidosServicioTaller As System.Windows.Forms.ToolStripMenuItem
