@@ -244,7 +244,7 @@ Public Class RepartoTests
 
     Private Shared ReadOnly MesAnterior As Date = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(-1)
 
-    <Fact(Skip:="Open: the screen shows only the OCCIDENTE zone where the seed gives two; not yet found why")>
+    <Fact>
     Public Sub ElReporteDePeriodosDeDosZonasBajaASucursalYFacturas()
         Dim f As Form = Abrir(Function(m) m.MnuPeriodosEntrega, "frmReportePeriodosEntrega")
         Dim P As New Pantalla()
@@ -253,6 +253,8 @@ Public Class RepartoTests
                      Ctl(Of DateTimePicker)(f, "dtFechaFin").Value = MesAnterior.AddMonths(1).AddDays(-1)
                      Ctl(Of CheckBox)(f, "ChkRegiones").Checked = True
                      Ctl(Of CheckBox)(f, "ChkZonas").Checked = True
+                     ' The bound branch list starts with its first branch selected: every branch is asked for.
+                     Ctl(Of CheckBox)(f, "ChkSucursales").Checked = True
                      Ctl(Of Button)(f, "btnBuscar").PerformClick()
                  End Sub)
         Assert.Empty(P.Mensajes)
