@@ -40,6 +40,10 @@ Public Module Conexiones
             Glb_TipoPerfil = Dr("TipoPerfil").ToString.Trim
             Glb_Id_Sucursal = Dr("Id_Sucursal").ToString.Trim
         End Using
+        GlbRutaAccesoReportes = ConfigurationManager.AppSettings("RutaAccesoReportes")
+        GlbXmlRutaAccesoReportes = ConfigurationManager.AppSettings("RutaXmlAccesoReportes")
+        Glb_Modulo = ConfigurationManager.AppSettings("Modulo")
+        Glb_Prefijo_Reporte = ConfigurationManager.AppSettings("PrefijoReporte")
     End Sub
 
     ' ---------------------------------------------------------------------------------------
