@@ -361,14 +361,4 @@ L0:
         End If
     End Sub
 
-    ''' <summary>
-    ''' Clears what the form keeps between actions before it closes: the detail tables and the counters.
-    ''' </summary>
-    Private Sub Reset()
-        iPlazo = 0
-        iOpcEx1 = 0
-        dtDetalleMovtosInv.Rows.Clear()
-        dtDetalleMovtosInvTempo.Rows.Clear()
-    End Sub
-
 End Class

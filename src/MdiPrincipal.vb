@@ -7,6 +7,8 @@ Public Class MdiPrincipal
 
     Private Sub MdiPrincipal_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Text = My.Application.Info.ProductName & " - " & Glb_Usuario
+        ' Maximized (the designer's WindowState) needs a window manager under Mono: the window takes the screen's working area itself.
+        Bounds = Screen.PrimaryScreen.WorkingArea
         Dim Cmd As New SqlCommand("Select Id_Empresa From Gob_Empresas Order By Id", Glb_cnnServer)
         Using Dr As SqlDataReader = Cmd.ExecuteReader()
             While Dr.Read()
@@ -18,6 +20,7 @@ Public Class MdiPrincipal
 
     Private Sub CboEmpresas_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboEmpresas.SelectedIndexChanged
         Glb_Id_Empresa = CboEmpresas.Text.Trim
+        DatosEmpresa(Glb_Id_Empresa)
     End Sub
 
     ''' <summary>Opens a screen inside the main window.</summary>

@@ -79,13 +79,6 @@ Public Class frmMovtosDiariosAlmacen
         BtnExportarAExcel.Enabled = True
     End Sub
 
-    Private Sub Reset()
-        iPlazo = 0
-        iOpcEx1 = 0
-        dtDetalleMovtosInv.Rows.Clear()
-        dtDetalleMovtosInvTempo.Rows.Clear()
-    End Sub
-
     Private Sub ActivaOpciones()
         CmdAceptar.Enabled = True
         CmdCancela.Enabled = True
@@ -336,7 +329,7 @@ L0:
     End Sub
 
     Private Sub CmdSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSalir.Click
-        ' Reset clears the movement data that the form holds before it closes.
+        ' Reset closes any files opened with the VB FileOpen functions before the form closes.
         Reset()
         Me.Close()
     End Sub

@@ -548,20 +548,6 @@ Public Class frmPedidosVtaEnBackOrder
         Close()
     End Sub
 
-    ''' <summary>
-    ''' Puts the capture back as the screen opens: the dates of the current month, no customer
-    ''' and an empty grid.
-    ''' </summary>
-    Private Sub Reset()
-        DpFechaIni.Value = New Date(Now.Year, Now.Month, 1)
-        DpFechaFin.Value = Date.Today
-        txtCliente.Text = ""
-        txtNombreCliente.Text = ""
-        Cliente = ""
-        NombreCliente = ""
-        Grid.Rows.Clear()
-    End Sub
-
 
 #End Region
 
