@@ -312,9 +312,9 @@ Err_Renamed:
     End Sub
 
     Private Sub btnNvaMarca_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnNvaMarca.Click
-        frmNuevaDivision.ShowDialog()
-        Call CargaDivisiones(CmbDivision, False)
-        CmbDivision.Text = Trim(aDivision)
+        frmNuevaMarca.txtTipo.Text = "ARTICULOS"
+        frmNuevaMarca.ShowDialog()
+        CargaMarcas(CmbMarca, "ARTICULOS", False)
     End Sub
 
     Private Sub chkCodigoAut_Click(sender As Object, e As EventArgs) Handles chkCodigoAut.Click
