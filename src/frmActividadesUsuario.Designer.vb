@@ -155,8 +155,8 @@ Partial Class frmActividadesUsuario
         Me.GridEncargos.RowHeadersDefaultCellStyle = DataGridViewCellStyle2
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.GridEncargos.RowsDefaultCellStyle = DataGridViewCellStyle3
-        Me.GridEncargos.RowTemplate.DefaultCellStyle.SelectionBackColor = System.Drawing.Color.RoyalBlue
-        Me.GridEncargos.RowTemplate.DefaultCellStyle.SelectionForeColor = System.Drawing.Color.White
+        Me.GridEncargos.RowsDefaultCellStyle.SelectionBackColor = System.Drawing.Color.RoyalBlue
+        Me.GridEncargos.RowsDefaultCellStyle.SelectionForeColor = System.Drawing.Color.White
         Me.GridEncargos.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.GridEncargos.Size = New System.Drawing.Size(860, 103)
         Me.GridEncargos.TabIndex = 250
@@ -320,8 +320,8 @@ Partial Class frmActividadesUsuario
         Me.GridActividades.RowHeadersDefaultCellStyle = DataGridViewCellStyle6
         DataGridViewCellStyle7.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.GridActividades.RowsDefaultCellStyle = DataGridViewCellStyle7
-        Me.GridActividades.RowTemplate.DefaultCellStyle.SelectionBackColor = System.Drawing.Color.RoyalBlue
-        Me.GridActividades.RowTemplate.DefaultCellStyle.SelectionForeColor = System.Drawing.Color.White
+        Me.GridActividades.RowsDefaultCellStyle.SelectionBackColor = System.Drawing.Color.RoyalBlue
+        Me.GridActividades.RowsDefaultCellStyle.SelectionForeColor = System.Drawing.Color.White
         Me.GridActividades.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.GridActividades.Size = New System.Drawing.Size(860, 104)
         Me.GridActividades.TabIndex = 247

@@ -828,8 +828,8 @@ Partial Class frmInvFisicos
         Me.GridArti.Margin = New System.Windows.Forms.Padding(4)
         Me.GridArti.Name = "GridArti"
         Me.GridArti.RowHeadersWidth = 51
-        Me.GridArti.RowTemplate.DefaultCellStyle.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
-        Me.GridArti.RowTemplate.DefaultCellStyle.SelectionForeColor = System.Drawing.Color.Black
+        Me.GridArti.RowsDefaultCellStyle.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.GridArti.RowsDefaultCellStyle.SelectionForeColor = System.Drawing.Color.Black
         Me.GridArti.Size = New System.Drawing.Size(1341, 287)
         Me.GridArti.StandardTab = True
         Me.GridArti.TabIndex = 469
