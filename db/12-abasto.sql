@@ -221,8 +221,9 @@ CREATE TABLE alm.coments_backorders (
 CREATE TYPE prov.t_valor AS (valor text);
 
 -- The back-order lines of the orders of the branches asked, dated from fechaini to fechafin;
--- empresas, segmentos (of the customer) and canales limit them when they hold values, cliente,
--- estatus and moneda when not ''. Litros: the quantity in litres of the articles sold by the litre.
+-- empresas, segmentos (of the customer) and canales limit them when they hold values, cliente
+-- when not '' nor '000000' (the screen's no customer), estatus and moneda when not ''. Litros:
+-- the quantity in litres of the articles sold by the litre.
 CREATE FUNCTION prov.spr_listar_pedidosvta_backordervtas(empresas prov.t_valor[] DEFAULT NULL, segmentos prov.t_valor[] DEFAULT NULL,
     canales prov.t_valor[] DEFAULT NULL, sucursales prov.t_valor[] DEFAULT NULL, cliente text DEFAULT '', estatus text DEFAULT '',
     moneda text DEFAULT '', fechaini timestamp DEFAULT NULL, fechafin timestamp DEFAULT NULL)
@@ -249,7 +250,7 @@ LANGUAGE sql STABLE AS $$
       AND (coalesce(cardinality(empresas), 0) = 0 OR p.id_empresa IN (SELECT x.valor FROM unnest(empresas) x))
       AND (coalesce(cardinality(segmentos), 0) = 0 OR c.segmento IN (SELECT x.valor FROM unnest(segmentos) x))
       AND (coalesce(cardinality(canales), 0) = 0 OR c.canal IN (SELECT x.valor FROM unnest(canales) x))
-      AND (spr_listar_pedidosvta_backordervtas.cliente = '' OR p.id_cliente = spr_listar_pedidosvta_backordervtas.cliente)
+      AND (spr_listar_pedidosvta_backordervtas.cliente IN ('', '000000') OR p.id_cliente = spr_listar_pedidosvta_backordervtas.cliente)
       AND (spr_listar_pedidosvta_backordervtas.estatus = '' OR d.estatus = spr_listar_pedidosvta_backordervtas.estatus)
       AND (spr_listar_pedidosvta_backordervtas.moneda = '' OR p.moneda = spr_listar_pedidosvta_backordervtas.moneda)
       AND p.fecha BETWEEN fechaini AND fechafin

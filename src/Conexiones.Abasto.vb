@@ -66,7 +66,8 @@ Partial Module Conexiones
     ''' The sales-order lines in back order (prov.SPR_Listar_PedidosVta_BackOrderVtas) of the
     ''' branches of dtSucursales, dated from sFechaIni to sFechaFin (as Pub_FechayHora_Str gives
     ''' them); dtEmpresas, dtSegmentos and dtCanales (column "valor") limit them when they hold
-    ''' rows. sCliente and sEstatus ("BACKORDER", "FACTURADO", "OMITIDO") limit them when not "";
+    ''' rows. sCliente limits them when not "" nor "000000" (no customer), sEstatus ("BACKORDER",
+    ''' "FACTURADO", "OMITIDO") when not "";
     ''' sMoneda is the currency of the orders (SAT code). The caller reads the rows.
     ''' </summary>
     Public Function Prov_SPR_Listar_PedidosVta_BackOrderVtas(ByVal dtEmpresas As DataTable, ByVal dtSegmentos As DataTable, ByVal dtCanales As DataTable,

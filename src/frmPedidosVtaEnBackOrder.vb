@@ -243,8 +243,7 @@ Public Class frmPedidosVtaEnBackOrder
 
     'Rellena los datos del cliente al perder el foco
     Private Sub TxtCliente_LostFocus(sender As Object, e As EventArgs) Handles txtCliente.LostFocus
-        ' A blank box also becomes "000000" here, and RellenaGrid then sends that as a customer
-        ' code rather than as empty.
+        ' A blank box also becomes "000000" here, which the back-order list takes as every customer.
         If Not IsNumeric(txtCliente.Text) Then
             txtCliente.Text = "000000"
         End If

@@ -189,6 +189,20 @@ Public Class AbastoTests
     End Sub
 
     <Fact>
+    Public Sub SinClienteTrasEscribirUnoYBorrarloSeListanTodos()
+        Dim F As frmPedidosVtaEnBackOrder = Abrir(Of frmPedidosVtaEnBackOrder)(Principal.MnuPedidosVtaBackOrder)
+        Dim PierdeFoco = GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance)
+        F.txtCliente.Text = "2"
+        PierdeFoco.Invoke(F.txtCliente, {EventArgs.Empty})
+        Clic(F, "cmdRefrescar")
+        Assert.Equal({"PV-MTY-0002", ""}, Columna(F.Grid, "ColMovimiento"))
+        F.txtCliente.Text = ""
+        PierdeFoco.Invoke(F.txtCliente, {EventArgs.Empty})
+        Clic(F, "cmdRefrescar")
+        Assert.Equal({"PV-MTY-0001", "PV-MTY-0002", ""}, Columna(F.Grid, "ColMovimiento"))
+    End Sub
+
+    <Fact>
     Public Sub UnComentarioVacioSeQuitaYSinSucursalOSinRenglonesNoHayBackOrder()
         Using Cmd As New SqlCommand("Delete From alm.Coments_BackOrders Where Pedido = 'PV-GDL-0001';" &
                                     " Insert Into alm.Coments_BackOrders (Pedido, Articulo, Comentario) Values ('PV-GDL-0001', '100001', 'Entrega parcial')", Glb_cnnServer)
