@@ -40,6 +40,7 @@ Partial Class MdiPrincipal
         Me.MnuExistenciasvsObjetivo = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuCRM = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuActividadesUsuario = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MnuResponderActividad = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuInvFisicos = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuReparto = New System.Windows.Forms.ToolStripMenuItem()
         Me.MnuOrdenesReparto = New System.Windows.Forms.ToolStripMenuItem()
@@ -174,7 +175,7 @@ Partial Class MdiPrincipal
         '
         'MnuCRM
         '
-        Me.MnuCRM.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuActividadesUsuario})
+        Me.MnuCRM.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MnuActividadesUsuario, Me.MnuResponderActividad})
         Me.MnuCRM.Name = "MnuCRM"
         Me.MnuCRM.Text = "&CRM"
         '
@@ -182,6 +183,11 @@ Partial Class MdiPrincipal
         '
         Me.MnuActividadesUsuario.Name = "MnuActividadesUsuario"
         Me.MnuActividadesUsuario.Text = "Actividades y Encargos"
+        '
+        'MnuResponderActividad
+        '
+        Me.MnuResponderActividad.Name = "MnuResponderActividad"
+        Me.MnuResponderActividad.Text = "Responder una actividad..."
         '
         'MnuInvFisicos
         '
@@ -371,6 +377,7 @@ Partial Class MdiPrincipal
     Friend WithEvents MnuEntregaArtRegalo As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuCRM As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuActividadesUsuario As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuResponderActividad As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuInvFisicos As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuReparto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MnuOrdenesReparto As System.Windows.Forms.ToolStripMenuItem

@@ -115,6 +115,16 @@ Public Class MdiPrincipal
         Abrir(frmActividadesUsuario)
     End Sub
 
+    ' The answer to one CRM activity opens for the folio asked here. It closes and disposes itself
+    ' in its Load when that activity cannot be answered, so it is shown modeless and outside the MDI.
+    Private Sub MnuResponderActividad_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuResponderActividad.Click
+        Dim Folio As String = InputBox("Folio de la actividad:", "Responder una actividad").Trim
+        If Not IsNumeric(Folio) Then Exit Sub
+        Dim Respuesta As New frmResponderActividadCRM
+        Respuesta.txtIdActividad.Text = Folio
+        Respuesta.Show(Me)
+    End Sub
+
     Private Sub MnuInvFisicos_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MnuInvFisicos.Click
         Abrir(frmInvFisicos)
     End Sub

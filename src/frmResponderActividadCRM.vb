@@ -64,6 +64,18 @@ Public Class frmResponderActividadCRM
         End If
         Conexiones.Glb_cnnServer().Dispose()
         Transa = Conexiones.Glb_cnnServer().BeginTransaction()
+        If Conexiones.CambiaEstatusActividadCRM(txtIdActividad.Text, opcion, Transa) = False Then
+            Transa.Rollback()
+            Exit Sub
+        End If
+        Dim Cmd As New SqlCommand("Insert Into CrmActividadesDet (Id_Actividad, Comentario, Estatus, Id_Usuario, Fum) Values (@Id_Actividad, @Comentario, 'PENDIENTE', @Id_Usuario, GetDate())", Conexiones.Glb_cnnServer(), Transa)
+        Cmd.Parameters.AddWithValue("@Id_Actividad", CLng(Val(txtIdActividad.Text)))
+        Cmd.Parameters.AddWithValue("@Comentario", Trim(TxtRespuesta.Text))
+        Cmd.Parameters.AddWithValue("@Id_Usuario", Trim(Glb_Usuario))
+        Cmd.ExecuteNonQuery()
+        Transa.Commit()
+        MsgBox("La Actividad : " + Trim(txtIdActividad.Text) + " Fue Marcada Como " + opcion, MsgBoxStyle.Information, "Actividad Respondida")
+        Me.Close()
     End Sub
 
     Private Sub OptCancelado_CheckedChanged(sender As Object, e As EventArgs) Handles OptActivo.CheckedChanged

@@ -145,37 +145,38 @@ Public Class ServicioTests
         F.Close()
     End Sub
 
-    ''' <summary>Nothing opens the window: it is shown here as a caller would, with the activity's id.</summary>
-    Private Shared Function Responder(ByVal Id As String) As frmResponderActividadCRM
-        Dim R As New frmResponderActividadCRM
-        R.txtIdActividad.Text = Id
-        R.Show()
-        Return R
+    ''' <summary>Opens CRM's "Responder una actividad..." and answers its InputBox with the folio Id.</summary>
+    Private Function Responder(ByVal Id As String) As Pantalla
+        Dim P As New Pantalla(Sub(f)
+                                  Dialogos.Add(f)
+                                  f.Controls.OfType(Of TextBox).First().Text = Id
+                                  f.Controls.OfType(Of Button).First(Function(b) b.DialogResult = DialogResult.OK).PerformClick()
+                              End Sub)
+        P.Correr(Sub() Principal.MnuResponderActividad.PerformClick())
+        Return P
     End Function
 
     <Fact>
-    Public Sub UnaActividadSeRespondeSoloConRespuestaYNadaSeGuarda()
-        Dim R As frmResponderActividadCRM = Nothing
-        Dim P As New Pantalla
-        P.Correr(Sub() R = Responder("2"))
+    Public Sub UnaActividadSeRespondeSoloConRespuestaYSeGuardaConSuEstatus()
+        Dim P As Pantalla = Responder("2")
+        Dim R As frmResponderActividadCRM = Application.OpenForms.OfType(Of frmResponderActividadCRM).Single()
         Assert.Equal({"COTIZACION", "ACTIVO"}, {R.TxtTitulo.Text, R.TxtEstatus.Text})
         Assert.True(R.OptRealizado.Checked)
         P.Correr(Sub() Clic(R, "cmdAceptar"))
         R.TxtRespuesta.Text = "COTIZACION ENVIADA POR CORREO"
-        P.Correr(Sub() Clic(R, "cmdAceptar"))
-        ' Accept leaves a transaction open on the shared connection and saves nothing.
-        Glb_cnnServer.Dispose()
-        P.Correr(Sub() Clic(R, "cmdCancela"))
-        Assert.True(R.IsDisposed)
-        Assert.Equal({"Debes Escribir la Respuesta de Finalizacion Para Esta Actividad", "Accion Cancelada"}, P.Mensajes)
-        Assert.Equal("ACTIVO", Valor("Select Estatus From CrmActividades Where Id_Actividad = 2"))
+        Try
+            P.Correr(Sub() Clic(R, "cmdAceptar"))
+            Assert.True(R.IsDisposed)
+            Assert.Equal({"Debes Escribir la Respuesta de Finalizacion Para Esta Actividad", "La Actividad : 2 Fue Marcada Como REALIZADO"}, P.Mensajes)
+            Assert.Equal("REALIZADO", Valor("Select Estatus From CrmActividades Where Id_Actividad = 2"))
+            Assert.Equal("COTIZACION ENVIADA POR CORREO", Valor("Select Comentario From CrmActividadesDet Where Id_Actividad = 2 And Id_Usuario = 'ROOT'"))
+        Finally
+            Ejecuta("Update CrmActividades Set Estatus = 'ACTIVO' Where Id_Actividad = 2")
+        End Try
 
-        P = New Pantalla
-        P.Correr(Sub() R = Responder("999"))
-        P.Correr(Sub() R = Responder("5"))
-        Assert.StartsWith("La Actvidad Con El Folio : 999, No Fue Localizada", P.Mensajes(0))
-        Assert.StartsWith("La Actividad No Es Presenta Un Estatus 'ACTIVO'", P.Mensajes(1))
-        Assert.True(R.IsDisposed)
+        Assert.StartsWith("La Actvidad Con El Folio : 999, No Fue Localizada", Responder("999").Mensajes.Single())
+        Assert.StartsWith("La Actividad No Es Presenta Un Estatus 'ACTIVO'", Responder("5").Mensajes.Single())
+        Assert.DoesNotContain(Application.OpenForms.OfType(Of frmResponderActividadCRM), Function(f) f.Visible)
     End Sub
 
     ' ---- gift-article deliveries (job 24) ----
