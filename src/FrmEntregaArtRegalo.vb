@@ -38,6 +38,7 @@ Public Class FrmEntregaArtRegalo
     Private Sub BtnBuscaClienteConsulta_Click(sender As Object, e As EventArgs) Handles BtnBuscaClienteConsulta.Click
         Dim _frm As New frmSelCliente()
         _frm.ShowDialog()
+        If NetVariables.Glb_IdCliente = "" Then Exit Sub ' Cancelar leaves the customer as it was.
         ' The id is read from NetVariables.Glb_IdCliente once the selection dialog has closed.
         txtCiiId.Text = CInt(NetVariables.Glb_IdCliente)
         ' Setting Text in code does not raise LostFocus, so the name lookup is called directly to

@@ -236,6 +236,20 @@ Public Class ServicioTests
         F.Close()
     End Sub
 
+    <Fact>
+    Public Sub CancelarLaBusquedaDelClienteDejaAbiertaLaEntrega()
+        Dim F As FrmEntregaArtRegalo = Abrir(Of FrmEntregaArtRegalo)(Principal.MnuEntregaArtRegalo)
+        F.txtCiiId.Text = "1"
+        Dim P As New Pantalla(Sub(d)
+                                  Dialogos.Add(d)
+                                  Clic(d, "CmdCancelar")
+                              End Sub)
+        P.Correr(Sub() Clic(F, "BtnBuscaClienteConsulta"))
+        Assert.True(F.Visible)
+        Assert.Equal("1", F.txtCiiId.Text)
+        F.Close()
+    End Sub
+
     ' ---- workshop service orders (job 25) ----
 
     Private Function Taller() As FrmPedidosServicioTaller
