@@ -122,6 +122,7 @@ Partial Class frmArticulosConv
         Me.TabCaptura = New System.Windows.Forms.TabPage()
         Me.GridArti = New System.Windows.Forms.DataGridView()
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
+        Me.Reporte = New CrystalDecisions.CrystalReports.Engine.ReportDocument()
         Me.CmdReporteResumido = New System.Windows.Forms.Button()
         Me.BtnActualizar = New System.Windows.Forms.Button()
         Me.BtnExportarAExcel = New System.Windows.Forms.Button()
