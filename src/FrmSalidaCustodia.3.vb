@@ -223,7 +223,7 @@ L0:
         Dim sucursalDevolucion As    String = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColSucursal").Value.ToString
 
         Dim Tipo As String = Grid.Rows(CurrentFila).Cells("ColTipoMovimiento").Value
-        EstatusMovimientoSinInv = DameValorMovtoAlmacen(MdiPrincipal.CboEmpresas.Text.Trim, sucursalDevolucion, MovimientoDevolucion, "Estatus")
+        EstatusMovimientoSinInv = DameValorMovtoSinInvAlmacen(MdiPrincipal.CboEmpresas.Text.Trim, sucursalDevolucion, MovimientoDevolucion, "Estatus")
 
 
         ' The confirmation comes before the status test, so a non-CAPTURA document is refused only

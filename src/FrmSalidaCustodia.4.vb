@@ -249,15 +249,8 @@ L0:
         Dim sVariable As String
         Dim sTipoMovto As String
 
-        ' ColES chooses the column pair. TS reads ColMovimiento and ColTipoMovimiento; TE reads
-        ' ColMovimiento1 and ColTipoMovimiento1.
-        If Grid.Rows.Item(Grid.CurrentCell.RowIndex).Cells("ColES").Value.ToString.Trim.ToUpper = "TS" Then
-            sVariable = Grid.Rows.Item(Grid.CurrentCell.RowIndex).Cells("ColMovimiento").Value.ToString
-            sTipoMovto = Grid.Rows(iReg).Cells("ColTipoMovimiento").Value
-        ElseIf Grid.Rows.Item(Grid.CurrentCell.RowIndex).Cells("ColES").Value.ToString.Trim.ToUpper = "TE" Then
-            sVariable = Grid.Rows.Item(Grid.CurrentCell.RowIndex).Cells("ColMovimiento1").Value.ToString
-            sTipoMovto = Grid.Rows(iReg).Cells("ColTipoMovimiento1").Value
-        End If
+        sVariable = Grid.Rows.Item(Grid.CurrentCell.RowIndex).Cells("ColMovimiento").Value.ToString
+        sTipoMovto = Grid.Rows(iReg).Cells("ColTipoMovimiento").Value
 
         NombreReporteCrystal = "rptTraspasos.rpt"
         If MsgBox("Deseas Imprimir El Reporte del " & UCase(sTipoMovto), MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Generar Reporte de MOVIMIENTO : " & Trim(sVariable)) = MsgBoxResult.Yes Then
