@@ -5,7 +5,9 @@
 --           and puts another in (Entrada, Renglon1 = its out line). Posting moves both.
 --   ENVASE: from the origin branch (id_sucursal) to the destination (id_sucursal1): CAPTURA ->
 --           ENPROCESO (set by the screen) -> production (ALM_SP_Actualizar_MovtosInvent): the
---           quantities leave the origin and enter the destination at the origin's average cost.
+--           quantities leave the origin and enter the destination at the origin's average cost,
+--           in a TRAREC posted there that becomes the packaging's Movimiento1. Until then its
+--           lines keep their quantity in Entrada, where the screen reads them.
 
 INSERT INTO dbo.operacionesinv (id_empresa, id_sucursal, tipo, entrada_salida)
 SELECT r.id_empresa, r.id_sucursal, t.tipo, t.es
@@ -52,8 +54,20 @@ BEGIN
     msg := '';
 END $$;
 
+-- The lines of a packaging movement, saved as 06-traspasos.sql saves every movement's, with their
+-- quantity in Entrada too.
+ALTER FUNCTION dbo.alm_guarda_detalle(text, text, jsonb) RENAME TO alm_guarda_detalle_movto;
+
+CREATE FUNCTION dbo.alm_guarda_detalle(pempresa text, pmovimiento text, pdetalle jsonb) RETURNS void
+LANGUAGE sql AS $$
+    SELECT dbo.alm_guarda_detalle_movto(pempresa, pmovimiento, pdetalle);
+    UPDATE dbo.movtosinventdet d SET entrada = d.cantidad FROM dbo.movtosinvent m
+     WHERE m.id_empresa = pempresa AND m.movimiento = pmovimiento AND m.tipo = 'ENVASE' AND d.id_empresa = m.id_empresa AND d.movimiento = m.movimiento;
+$$;
+
 -- Posting of a conversion and of a packaging movement; every other type goes on to the posting
--- of 06-traspasos.sql.
+-- of 06-traspasos.sql, and so does a packaging one out of its origin (a TS), whose destination
+-- then gets its TRAREC as a sent transfer's receiver does.
 ALTER FUNCTION dbo.alm_postea(text, text, int) RENAME TO alm_postea_movto;
 
 CREATE FUNCTION dbo.alm_mueve(pempresa text, ptienda text, particulo text, pcantidad numeric, pcosto numeric) RETURNS text
@@ -83,21 +97,19 @@ DECLARE
     vcosto numeric;
 BEGIN
     SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND movimiento = pmovimiento;
-    IF m.tipo NOT IN ('CONVER', 'ENVASE') THEN
-        RETURN dbo.alm_postea_movto(pempresa, pmovimiento, psigno);
+    IF m.tipo <> 'CONVER' THEN
+        PERFORM dbo.alm_postea_movto(pempresa, pmovimiento, psigno);
+        IF m.tipo = 'ENVASE' AND psigno = 1 THEN
+            r := dbo.alm_genera_posteado(pempresa, pmovimiento, 'TRAREC', m.id_sucursal1, m.id_sucursal, pmovimiento, '', true);
+            UPDATE dbo.movtosinvent SET movimiento1 = r WHERE id_empresa = pempresa AND movimiento = pmovimiento;
+        ELSIF m.tipo = 'ENVASE' THEN
+            UPDATE dbo.movtosinventdet SET entrada = cantidad WHERE id_empresa = pempresa AND movimiento = pmovimiento;
+        END IF;
+        RETURN '';
     END IF;
     FOR d IN SELECT * FROM dbo.movtosinventdet WHERE id_empresa = pempresa AND movimiento = pmovimiento ORDER BY renglon LOOP
-        IF m.tipo = 'CONVER' THEN
-            vcosto := CASE WHEN d.entrada > 0 THEN d.costoneto ELSE 0 END;
-            r := dbo.alm_mueve(pempresa, dbo.alm_tienda(pempresa, m.id_sucursal), d.articulo, psigno * (d.entrada - d.salida), vcosto);
-        ELSE
-            SELECT coalesce(max(costoprom), 0) INTO vcosto FROM dbo.existencias
-             WHERE id_empresa = pempresa AND tienda = dbo.alm_tienda(pempresa, m.id_sucursal) AND articulo = d.articulo;
-            r := dbo.alm_mueve(pempresa, dbo.alm_tienda(pempresa, m.id_sucursal), d.articulo, -psigno * d.cantidad, vcosto);
-            IF r = '' THEN
-                r := dbo.alm_mueve(pempresa, dbo.alm_tienda(pempresa, m.id_sucursal1), d.articulo, psigno * d.cantidad, vcosto);
-            END IF;
-        END IF;
+        vcosto := CASE WHEN d.entrada > 0 THEN d.costoneto ELSE 0 END;
+        r := dbo.alm_mueve(pempresa, dbo.alm_tienda(pempresa, m.id_sucursal), d.articulo, psigno * (d.entrada - d.salida), vcosto);
         IF r <> '' THEN
             RETURN r || ' en la sucursal ' || m.id_sucursal;
         END IF;
@@ -160,7 +172,7 @@ BEGIN
     INSERT INTO dbo.movtossininv (id_empresa, movimiento, id_sucursal, tipo, folio, estatus, id_entrega, entrega, id_recibe, recibe,
                                   fecha, concepto, fum, id_usuario)
     VALUES (pempresa, pmovto, psucursal, upper(ptipo), pfolio, 'CAPTURA',
-            nullif(trim(pentrega), ''), (SELECT nombre FROM dbo.nom_empleados WHERE id_empleado::text = trim(pentrega)),
+            trim(pentrega), coalesce((SELECT nombre FROM dbo.nom_empleados WHERE id_empleado::text = trim(pentrega)), ''),
             trim(precibe), (SELECT nombre FROM dbo.nom_empleados WHERE id_empleado::text = trim(precibe)),
             coalesce(pfecha, LOCALTIMESTAMP), pconcepto, LOCALTIMESTAMP, pusuario);
     IF pdetalle IS NOT NULL THEN
@@ -186,7 +198,7 @@ BEGIN
         ierror := 3; msg := 'Falta el empleado que recibe'; RETURN;
     END IF;
     UPDATE dbo.movtossininv SET fecha = coalesce(pfecha, fecha), concepto = pconcepto,
-           id_entrega = nullif(trim(pentrega), ''), entrega = (SELECT nombre FROM dbo.nom_empleados WHERE id_empleado::text = trim(pentrega)),
+           id_entrega = trim(pentrega), entrega = coalesce((SELECT nombre FROM dbo.nom_empleados WHERE id_empleado::text = trim(pentrega)), ''),
            id_recibe = trim(precibe), recibe = (SELECT nombre FROM dbo.nom_empleados WHERE id_empleado::text = trim(precibe)),
            id_usuario = coalesce(nullif(pusuario, ''), id_usuario), fum = LOCALTIMESTAMP
      WHERE id_empresa = pempresa AND movimiento = pmovimiento;
