@@ -15,7 +15,7 @@ Public Class frmOperPorEstructura
         Sql += " A.division,       "
         Sql += " A.depto,          "
         Sql += " A.familia,        "
-        Sql += " D.Nombre As NomDivision,  "
+        Sql += " Div.Nombre As NomDivision,  "
         Sql += " D.Nombre As NomDepto,     "
         Sql += " F.Nombre As NomFamilia,   "
         Sql += " MI.TCambio        "
