@@ -78,6 +78,25 @@ Public Class ConversionTests
         Return CDec(Valor("Select Coalesce(Sum(Existencia), 0) From Existencias Where Id_Empresa = 'EAGLE' And Tienda = @p0 And Articulo = @p1", Tienda, Articulo))
     End Function
 
+    ''' <summary>Lists the movement alone in the form's grid, selected.</summary>
+    Private Shared Sub Lista(ByVal Forma As Form, ByVal Movimiento As String)
+        Pantalla.Control(Of TextBox)(Forma, "txtMovimientoConsulta").Text = Movimiento
+        Assert.Empty(Clic(Forma, "cmdRefrescar"))
+        Dim Grid As DataGridView = Pantalla.Control(Of DataGridView)(Forma, "Grid")
+        Grid.CurrentCell = Grid.Rows(0).Cells("ColMovimiento")
+    End Sub
+
+    ''' <summary>Lists the movement and prints it (Imprimir, then Sí); the report's rows.</summary>
+    Private Shared Function Imprime(ByVal Forma As Form, ByVal Movimiento As String) As DataGridView
+        Lista(Forma, Movimiento)
+        Assert.StartsWith("Deseas Imprimir El Reporte del ", Clic(Forma, "CmdReporteResumido").Single())
+        Return Pantalla.Control(Of DataGridView)(Application.OpenForms.OfType(Of FrmReporte)().Last(), "GridDatos")
+    End Function
+
+    Private Shared Function Columna(ByVal Grid As DataGridView, ByVal Nombre As String) As String()
+        Return Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(Nombre).Value)).ToArray()
+    End Function
+
     ' ---- conversion (job 9) ----
 
     ''' <summary>A new conversion of MTY with its header saved; the lines still to add.</summary>
@@ -110,18 +129,34 @@ Public Class ConversionTests
         F.Close()
     End Sub
 
+    <Fact>
+    Public Sub UnaConversionSeImprimeConSusRenglones()
+        Dim F As FrmConversionProductos = NuevaConversion()
+        Dim Movimiento As String = F.txtMovimiento.Text
+        Teclea(F, "TxtArticuloS", "100002")
+        Teclea(F, "TxtArticuloE", "100001")
+        F.CmbCantidadS.Text = "1"
+        F.CmbCantidadE.Text = "2"
+        Clic(F, "cmdAgregaaArt")
+        Clic(F, "CmdAceptar")
+        Dim Datos As DataGridView = Imprime(F, Movimiento)
+        Assert.Equal({"100002"}, Columna(Datos, "ArticuloS"))
+        Assert.Equal({"100001"}, Columna(Datos, "ArticuloE"))
+        Datos.FindForm().Close()
+        F.Close()
+    End Sub
+
     ' ---- packaging (job 10) ----
 
-    <Fact>
-    Public Sub UnEnvasadoDeMtyAGdlPasaAProduccionYSeActualiza()
-        Dim Origen As Decimal = Existencia("01", "100001"), Destino As Decimal = Existencia("02", "100001")
+    ''' <summary>A new packaging (its number in Movimiento) from MTY to GDL saved with 3 of 100001 and 2 of 200001.</summary>
+    Private Function NuevoEnvasado(ByRef Movimiento As String) As frmArticulosConv
         Dim F As frmArticulosConv = Abrir(Of frmArticulosConv)(Principal.MnuArticulosConv)
         Clic(F, "cmdNuevo")
         F.cboOrigen.Text = "MTY"
         F.cboDestino.Text = "GDL"
         F.TxtConcepto.Text = "ENVASADO DE PRUEBA"
         Assert.StartsWith("El Movimiento ENVASE- ", Clic(F, "CmdAceptar").Single())
-        Dim Movimiento As String = F.txtMovimiento.Text
+        Movimiento = F.txtMovimiento.Text
         For Each Linea In {Tuple.Create("100001", "3"), Tuple.Create("200001", "2")}
             Assert.Empty(Teclea(F, "TxtCodigoArticulo", Linea.Item1))
             F.CmbCantidad.Text = Linea.Item2
@@ -130,27 +165,60 @@ Public Class ConversionTests
         Assert.Equal(2, F.GridArti.Rows.Count)
         Dim M As List(Of String) = Clic(F, "CmdAceptar")
         Assert.True(M.Any(Function(t) t.EndsWith("se ha modificado satisfactoriamente")), String.Join(" | ", M))
+        Return F
+    End Function
+
+    <Fact>
+    Public Sub UnEnvasadoDeMtyAGdlPasaAProduccionYSeActualiza()
+        Dim Origen As Decimal = Existencia("01", "100001"), Destino As Decimal = Existencia("02", "100001")
+        Dim Movimiento As String = ""
+        Dim F As frmArticulosConv = NuevoEnvasado(Movimiento)
         F.txtMovimientoConsulta.Text = Movimiento
         Clic(F, "cmdRefrescar")
         Assert.Equal(1, F.Grid.Rows.Count)
         Clic(F, "CmdProdducion")
         Assert.Equal("ENPROCESO", DameValorMovtoAlmacen("EAGLE", "MTY", Movimiento, "Estatus"))
-        M = Clic(F, "BtnActualizar")
+        Dim M As List(Of String) = Clic(F, "BtnActualizar")
         Assert.Equal("El Movimiento se Actualizo satisfactoriamente ", M.Last())
         Assert.Equal(Origen - 3, Existencia("01", "100001"))
         Assert.Equal(Destino + 3, Existencia("02", "100001"))
+        ' The kardex: 3 out of MTY in the packaging, 3 into GDL in its Movimiento1.
+        Assert.Equal(3D, CDec(Valor("Select Salida From MovtosInventDet Where Movimiento = @p0 And Articulo = '100001'", Movimiento)))
+        Assert.Equal(3D, CDec(Valor("Select D.Entrada From MovtosInvent M Inner Join MovtosInventDet D On D.Movimiento = M.Movimiento1" &
+                                    " Where M.Movimiento = @p0 And D.Id_Sucursal = 'GDL' And D.Articulo = '100001'", Movimiento)))
+        F.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UnEnvasadoGuardadoSeConsultaConSusRenglones()
+        Dim Movimiento As String = ""
+        Dim F As frmArticulosConv = NuevoEnvasado(Movimiento)
+        Lista(F, Movimiento)
+        Assert.Empty(Clic(F, "cmdConsultar"))
+        Assert.Equal({"100001", "200001"}, Columna(F.GridArti, "Articulo"))
+        Assert.Equal({3D, 2D}, Columna(F.GridArti, "Enviada").Select(Function(c) CDec(c)))
+        F.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UnEnvasadoSeImprimeConSusRenglones()
+        Dim Movimiento As String = ""
+        Dim F As frmArticulosConv = NuevoEnvasado(Movimiento)
+        Dim Datos As DataGridView = Imprime(F, Movimiento)
+        Assert.Equal({"100001", "200001"}, Columna(Datos, "Articulo"))
+        Datos.FindForm().Close()
         F.Close()
     End Sub
 
     ' ---- custody exit (job 11) ----
 
-    ''' <summary>A new custody exit of MTY from employee 9101 to the one the dialog finds by Recibe ("" = none).</summary>
-    Private Function NuevaSalida(ByVal Recibe As String) As Tuple(Of FrmSalidaCustodia, List(Of String))
+    ''' <summary>A new custody exit of MTY from employee Entrega to the one the dialog finds by Recibe ("" = none).</summary>
+    Private Function NuevaSalida(ByVal Recibe As String, Optional ByVal Entrega As String = "9101") As Tuple(Of FrmSalidaCustodia, List(Of String))
         Dim F As FrmSalidaCustodia = Abrir(Of FrmSalidaCustodia)(Principal.MnuSalidaCustodia)
         Clic(F, "cmdNuevo")
         F.cboOrigen.Text = "MTY"
         F.TxtConcepto.Text = "RESGUARDO DE PRUEBA"
-        F.TxtId_Entrega.Text = "9101"
+        F.TxtId_Entrega.Text = Entrega
         If Recibe <> "" Then
             Clic(F, "btnBuscaRecibe", Sub(d)
                                           Pantalla.Control(Of TextBox)(d, "txtBuscar").Text = Recibe
@@ -189,6 +257,41 @@ Public Class ConversionTests
         Assert.Equal("El Movimiento se Actualizo satisfactoriamente ", M.Last())
         Assert.Equal(Casco - 2, Disponible("C0001"))
         Assert.Equal(Radio - 1, Disponible("C0003"))
+        F.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UnaSalidaDeCustodiaSeImprimeConSusRenglones()
+        Dim F As FrmSalidaCustodia = NuevaSalida("ANA RUIZ").Item1
+        Dim Movimiento As String = F.txtMovimiento.Text
+        Teclea(F, "TxtCodigoArticulo", "C0002")
+        F.CmbCantidad.Text = "1"
+        Clic(F, "cmdAgregaaArt")
+        Clic(F, "CmdAceptar")
+        Dim Datos As DataGridView = Imprime(F, Movimiento)
+        Assert.Equal({"C0002"}, Columna(Datos, "Articulo"))
+        Datos.FindForm().Close()
+        F.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UnaSalidaDeCustodiaEnCapturaSeElimina()
+        Dim F As FrmSalidaCustodia = NuevaSalida("ANA RUIZ").Item1
+        Dim Movimiento As String = F.txtMovimiento.Text
+        Clic(F, "CmdCancela")
+        Lista(F, Movimiento)
+        Assert.Equal("El Movimiento se Elimino satisfactoriamente ", Clic(F, "cmdEliminar").Last())
+        Assert.Equal("CANCELADO", DameValorMovtoSinInvAlmacen("EAGLE", "MTY", Movimiento, "Estatus"))
+        F.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UnaSalidaDeCustodiaSinQuienEntregaSeLista()
+        Dim F As FrmSalidaCustodia = NuevaSalida("ANA RUIZ", "").Item1
+        Dim Movimiento As String = F.txtMovimiento.Text
+        Clic(F, "CmdCancela")
+        Lista(F, Movimiento)
+        Assert.Equal("", F.Grid.Rows(0).Cells("ColEntrega").Value)
         F.Close()
     End Sub
 

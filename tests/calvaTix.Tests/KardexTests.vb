@@ -179,12 +179,12 @@ Public Class KardexTests
         End Try
     End Sub
 
-    ''' <summary>Double-clicks the average cost of the kardex row of a movement.</summary>
+    ''' <summary>Double-clicks the average cost of the kardex row of a movement (Mono raises CellDoubleClick).</summary>
     Private Shared Sub Recalcular(ByVal F As frmKardexPorArticulo, ByVal P As Pantalla, ByVal Movimiento As String)
         Dim G = F.GridKardex
         Dim Fila As Integer = Array.IndexOf(Columna(G, "ColMovimiento"), Movimiento)
         G.CurrentCell = G.Rows(Fila).Cells("ColCostoProm")
-        P.Correr(Sub() G.GetType().GetMethod("OnCellContentDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(G, {New DataGridViewCellEventArgs(G.Columns("ColCostoProm").Index, Fila)}))
+        P.Correr(Sub() G.GetType().GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(G, {New DataGridViewCellEventArgs(G.Columns("ColCostoProm").Index, Fila)}))
     End Sub
 
     <Fact>
@@ -265,6 +265,7 @@ Public Class KardexTests
             Dim Datos = Pantalla.Control(Of DataGridView)(Visor, "GridDatos")
             Assert.Equal({"K11-0001", "K11-0002", "K11-0003", "K11-0004"}, Columna(Datos, "Movimiento"))
             Assert.Equal("ACEITE HIDRAULICO", Datos.Rows(0).Cells("NomFamilia").Value)
+            Assert.Equal("LUBRICANTES", Datos.Rows(0).Cells("NomDivision").Value)
             Assert.Equal(N(15, 2), Datos.Rows(2).Cells("Salida").Value)
             Visor.Close()
 
