@@ -4,8 +4,9 @@
 --   SOLTRA (request; id_sucursal = the branch asked to send, id_sucursal1 = the requesting one)
 --     CAPTURA -> Solicitar -> PENDIENTE -> Aceptar (quantities to send) -> ACEPTADO
 --     -> Enviar (a posted TRAENV out of id_sucursal) -> ENVIADO;  PENDIENTE/ACEPTADO -> RECHAZADO
---   TRAENV (sent; id_sucursal = sender, id_sucursal1 = receiver, Movimiento1 = its TRAREC)
+--   TRAENV (sent; id_sucursal = sender, id_sucursal1 = receiver, Movimiento1 = its TRAREC when a hub received it)
 --   TRAREC (received; id_sucursal = receiver, id_sucursal1 = sender, Movimiento1 = its TRAENV)
+--   A TRAENV is received once a TRAREC not CANCELADO names it in Movimiento1, whichever screen made it.
 -- Posting moves Existencias of the movement's branch (store key Gob_Rel_DirEmpSuc.Clave) by the
 -- sign of its type in OperacionesInv (E/TE in, S/TS out) and keeps the average cost
 -- (Existencias.CostoProm, and MovtosInventDet.CostoProm of each line). Loaded after 01-comun.sql.
@@ -187,6 +188,12 @@ CREATE FUNCTION dbo.alm_sp_insertar_movtosinvent(pempresa text, psucursal text, 
     OUT pmovto text, OUT pfolio text, OUT ierror int, OUT msg text)
 LANGUAGE plpgsql AS $$
 BEGIN
+    -- A TRAREC given with the sending branch first (as the received-transfers screen sends it) is
+    -- stored, and numbered, at the receiving one.
+    IF ptipo = 'TRAREC' AND coalesce(psucursal1, '') <> '' AND EXISTS (SELECT 1 FROM dbo.movtosinvent e
+           WHERE e.id_empresa = pempresa AND e.movimiento = pmovimiento1 AND e.tipo = 'TRAENV' AND e.id_sucursal = psucursal) THEN
+        SELECT psucursal1, psucursal INTO psucursal, psucursal1;
+    END IF;
     pmovto := upper(trim(psucursal)) || '-' || lpad(nextval('dbo.movtosinvent_seq')::text, 8, '0');
     pfolio := dbo.alm_folio(pempresa, psucursal, ptipo);
     INSERT INTO dbo.movtosinvent (id_empresa, movimiento, id_sucursal, id_sucursal1, cve_sucursal1, tipo, folio, estatus, fecha,
@@ -332,7 +339,7 @@ BEGIN
     SELECT * INTO ierror, msg FROM dbo.alm_no_procede(pempresa, psucursal, pmovimiento, 'TRAENV', '{ACTUALIZAD}', 'se recibe');
     IF ierror <> 0 THEN RETURN; END IF;
     SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND movimiento = pmovimiento FOR UPDATE;
-    IF coalesce(m.movimiento1, '') <> '' THEN
+    IF EXISTS (SELECT 1 FROM dbo.movtosinvent r WHERE r.id_empresa = pempresa AND r.movimiento1 = pmovimiento AND r.tipo = 'TRAREC' AND r.estatus <> 'CANCELADO') THEN
         ierror := 2; msg := 'El traspaso ' || pmovimiento || ' no esta por recibir (estatus ' || m.estatus || ')'; RETURN;
     END IF;
     ptrarec := dbo.alm_genera_posteado(pempresa, pmovimiento, 'TRAREC', m.id_sucursal1, m.id_sucursal, m.movimiento, pusuario, true);
@@ -354,7 +361,7 @@ LANGUAGE sql STABLE AS $$
            s.renglones, s.cantart, s.costo, s.ivacosto, s.costo + s.ivacosto, coalesce(s.fum, s.fecha), coalesce(s.id_usuario, '')
     FROM dbo.movtosinvent s
     LEFT JOIN dbo.movtosinvent e ON e.id_empresa = s.id_empresa AND e.movimiento = s.movimiento1 AND e.tipo = 'TRAENV'
-    LEFT JOIN dbo.movtosinvent r ON r.id_empresa = e.id_empresa AND r.movimiento = e.movimiento1 AND r.tipo = 'TRAREC'
+    LEFT JOIN dbo.movtosinvent r ON r.id_empresa = e.id_empresa AND r.movimiento1 = e.movimiento AND r.tipo = 'TRAREC' AND r.estatus <> 'CANCELADO'
     WHERE s.id_empresa = pempresa AND s.tipo = 'SOLTRA'
       AND (coalesce(p1, '') = '' OR s.id_sucursal1 = p1) AND (coalesce(p2, '') = '' OR s.id_sucursal = p2)
       AND (coalesce(pmovimiento, '') = '' OR s.movimiento = pmovimiento)
@@ -388,7 +395,7 @@ LANGUAGE sql STABLE AS $$
     ORDER BY s.fecha, s.movimiento;
 $$;
 
--- Received: the posted TRAENV bound for the receiving branch, each with its TRAREC (Movimiento1);
+-- Received: the posted TRAENV bound for the receiving branch, each with the TRAREC that receives it;
 -- ES is the step it is at: TRAENV while it waits to be received, TRAREC once it is.
 CREATE FUNCTION dbo.alm_sp_rpt_trarec(pempresa text, p1 text DEFAULT '', p2 text DEFAULT '', pmovimiento text DEFAULT '',
     pfechaini timestamp DEFAULT NULL, pfechafin timestamp DEFAULT NULL, pestatus text DEFAULT '')
@@ -404,7 +411,7 @@ LANGUAGE sql STABLE AS $$
            coalesce(e.fum, e.fecha), coalesce(e.id_usuario, ''), coalesce(o.entrada_salida, ''),
            CASE WHEN r.movimiento IS NULL THEN 'TRAENV' ELSE 'TRAREC' END, coalesce(r.movimiento, '')
     FROM dbo.movtosinvent e
-    LEFT JOIN dbo.movtosinvent r ON r.id_empresa = e.id_empresa AND r.movimiento = e.movimiento1 AND r.tipo = 'TRAREC'
+    LEFT JOIN dbo.movtosinvent r ON r.id_empresa = e.id_empresa AND r.movimiento1 = e.movimiento AND r.tipo = 'TRAREC' AND r.estatus <> 'CANCELADO'
     LEFT JOIN dbo.operacionesinv o ON o.id_empresa = e.id_empresa AND o.id_sucursal = e.id_sucursal AND o.tipo = e.tipo
     WHERE e.id_empresa = pempresa AND e.tipo = 'TRAENV' AND e.estatus = 'ACTUALIZAD'
       AND (coalesce(p1, '') = '' OR e.id_sucursal1 = p1) AND (coalesce(p2, '') = '' OR e.id_sucursal = p2)

@@ -3,27 +3,9 @@
 --   TRAENV captured on its own screen: id_sucursal = sender, id_sucursal1 = receiver; its lines
 --     keep in Pendiente what is still to be received.
 --   TRAREC of the received-transfers screen: it is sent to ALM_SP_Insertar_MovtosInvent as the
---     screens send every transfer (origin, destination) with Movimiento1 = the TRAENV it receives,
---     and lives at the receiving branch (id_sucursal = receiver), as the TRAREC of 06-traspasos.sql.
-
--- A TRAREC given with the sending branch first is placed at the receiving one.
-CREATE FUNCTION dbo.alm_trarec_en_destino() RETURNS trigger
-LANGUAGE plpgsql AS $$
-DECLARE
-    vorigen text;
-BEGIN
-    SELECT e.id_sucursal INTO vorigen FROM dbo.movtosinvent e
-     WHERE e.id_empresa = NEW.id_empresa AND e.movimiento = NEW.movimiento1 AND e.tipo = 'TRAENV';
-    IF vorigen IS NOT NULL AND NEW.id_sucursal = vorigen AND coalesce(NEW.id_sucursal1, '') <> '' THEN
-        NEW.id_sucursal := NEW.id_sucursal1;
-        NEW.id_sucursal1 := vorigen;
-        NEW.cve_sucursal1 := dbo.alm_tienda(NEW.id_empresa, vorigen);
-    END IF;
-    RETURN NEW;
-END $$;
-
-CREATE TRIGGER trarec_en_destino BEFORE INSERT ON dbo.movtosinvent
-FOR EACH ROW WHEN (NEW.tipo = 'TRAREC') EXECUTE FUNCTION dbo.alm_trarec_en_destino();
+--     screens send every transfer (origin, destination) with Movimiento1 = the TRAENV it receives;
+--     that procedure stores and numbers it at the receiving branch (id_sucursal = receiver), as the
+--     TRAREC of 06-traspasos.sql.
 
 -- The lines of a TRAENV are pending to be received as they are saved.
 CREATE FUNCTION dbo.alm_traenv_pendiente() RETURNS trigger
@@ -41,10 +23,12 @@ FOR EACH ROW EXECUTE FUNCTION dbo.alm_traenv_pendiente();
 -- The sent list of 06-traspasos.sql (the requests that reached the sending branch, in the same
 -- order) keeps its body under another name; the list that the screens call gives it and, after
 -- it, the TRAENV captured on their own (not sent from a request), every status, each with the
--- TRAREC that receives it (Movimiento1; X is empty while there is none). p1 filters the receiving
--- branch and p2 the sending one, as for the requests.
+-- TRAREC that receives it (Movimiento1; X is empty while there is none) and its CFDI of transfer
+-- (the records of 08-cfdi.sql, loaded later: the body is checked when it runs). p1 filters the
+-- receiving branch and p2 the sending one, as for the requests.
 ALTER FUNCTION dbo.alm_sp_rpt_traenv(text, text, text, text, timestamp, timestamp, text) RENAME TO alm_sp_rpt_traenv_soltra;
 
+SET check_function_bodies = off;
 CREATE FUNCTION dbo.alm_sp_rpt_traenv(pempresa text, p1 text DEFAULT '', p2 text DEFAULT '', pmovimiento text DEFAULT '',
     pfechaini timestamp DEFAULT NULL, pfechafin timestamp DEFAULT NULL, pestatus text DEFAULT '')
 RETURNS TABLE (sucorigen text, movimiento text, tipomovimiento text, folioalmacen text, sucdestino text, movimiento1 text,
@@ -59,12 +43,14 @@ LANGUAGE sql STABLE AS $$
            coalesce(r.tipo, ''), coalesce(r.folio, ''), t.estatus,
            coalesce((SELECT min(d.poliza) FROM dbo.movtosinventdet d WHERE d.id_empresa = t.id_empresa AND d.movimiento = t.movimiento), ''),
            t.fecha, coalesce(t.coment1, ''), t.renglones, t.cantart, t.costo, t.ivacosto, t.costo + t.ivacosto,
-           coalesce(t.fum, t.fecha), coalesce(t.id_usuario, ''), coalesce(o.entrada_salida, ''), ''::text, ''::text, coalesce(r.movimiento, '')
+           coalesce(t.fum, t.fecha), coalesce(t.id_usuario, ''), coalesce(o.entrada_salida, ''),
+           coalesce(c.movimiento_cfdi, ''), coalesce(c.xml, ''), coalesce(r.movimiento, '')
     FROM dbo.movtosinvent t
     LEFT JOIN LATERAL (SELECT x.movimiento, x.tipo, x.folio FROM dbo.movtosinvent x
                         WHERE x.id_empresa = t.id_empresa AND x.movimiento1 = t.movimiento AND x.tipo = 'TRAREC' AND x.estatus <> 'CANCELADO'
                         ORDER BY x.fecha DESC, x.movimiento DESC LIMIT 1) r ON true
     LEFT JOIN dbo.operacionesinv o ON o.id_empresa = t.id_empresa AND o.id_sucursal = t.id_sucursal AND o.tipo = t.tipo
+    LEFT JOIN dbo.cfdi_traslados c ON c.id_empresa = t.id_empresa AND c.movimiento = t.movimiento
     WHERE t.id_empresa = pempresa AND t.tipo = 'TRAENV' AND coalesce(t.tipofactura, '') <> 'SOLTRA'
       AND (coalesce(p1, '') = '' OR t.id_sucursal1 = p1) AND (coalesce(p2, '') = '' OR t.id_sucursal = p2)
       AND (coalesce(pmovimiento, '') = '' OR t.movimiento = pmovimiento OR r.movimiento = pmovimiento)
@@ -73,3 +59,4 @@ LANGUAGE sql STABLE AS $$
     ) u (c1, movimiento, tipo, c4, c5, c6, c7, c8, c9, c10, fecha, c12, c13, c14, c15, c16, c17, c18, c19, c20, c21, c22, c23)
     ORDER BY u.tipo <> 'SOLTRA', u.fecha, u.movimiento;
 $$;
+SET check_function_bodies = on;

@@ -19,7 +19,7 @@ Public Class frmSelTraEnv
     Private Sub Buscar()
         Dim Cmd As New SqlCommand("Select Movimiento, Folio, Id_Sucursal As Origen, Id_Sucursal1 As Destino, Fecha, Coalesce(Coment1, '') As Concepto" &
                                   " From MovtosInvent Where Id_Empresa = @Id_Empresa And Tipo = 'TRAENV' And Estatus = 'ACTUALIZAD'" &
-                                  " And Coalesce(Movimiento1, '') = '' And Not Exists (Select 1 From MovtosInvent R Where R.Id_Empresa = MovtosInvent.Id_Empresa" &
+                                  " And Not Exists (Select 1 From MovtosInvent R Where R.Id_Empresa = MovtosInvent.Id_Empresa" &
                                   " And R.Movimiento1 = MovtosInvent.Movimiento And R.Tipo = 'TRAREC' And R.Estatus <> 'CANCELADO')" &
                                   " And Id_Sucursal1 = @Destino And (@Origen = '' Or Id_Sucursal = @Origen)" &
                                   " Order By Fecha, Movimiento", Glb_cnnServer)
