@@ -116,11 +116,14 @@ Public Module Conexiones
     ''' <summary>
     ''' Fills a combo with the active users. sCampo is the Gob_Usuarios column that becomes the
     ''' value (the screens pass "usuario", the name that the movements keep in id_usuario); the
-    ''' text is the user name. bTodos puts a first "TODOS" entry of value 0.
+    ''' text is the user name. bTodos puts a first "TODOS" entry of value 0, kept as the number
+    ''' that the screens select (SelectedValue = 0) beside the users' text values.
     ''' </summary>
     Public Sub CargaUsuarios(ByVal Cbo As ComboBox, ByVal bTodos As Boolean, ByVal sCampo As String)
         Dim Cmd As New SqlCommand("Select " & Identificador(sCampo) & " As Valor, Usuario As Texto From Gob_Usuarios Where Estatus = 'ACTIVO' Order By Usuario", Glb_cnnServer)
-        LlenaCombo(Cbo, Cmd, If(bTodos, "TODOS", ""))
+        Dim Dt As New DataTable
+        Dt.Columns.Add("Valor", GetType(Object))
+        LlenaCombo(Cbo, Cmd, If(bTodos, "TODOS", ""), Dt)
     End Sub
 
     ' ---------------------------------------------------------------------------------------
@@ -506,10 +509,11 @@ Public Module Conexiones
 
     ''' <summary>
     ''' Binds a combo to the two columns (value, text) of Cmd's rows; sTodos, when given, is a
-    ''' first entry of value 0 with that text.
+    ''' first entry of value 0 with that text. Dt, when given, is the table to fill, with the
+    ''' value column its caller typed.
     ''' </summary>
-    Friend Sub LlenaCombo(ByVal Cbo As ComboBox, ByVal Cmd As SqlCommand, ByVal sTodos As String)
-        Dim Dt As New DataTable
+    Friend Sub LlenaCombo(ByVal Cbo As ComboBox, ByVal Cmd As SqlCommand, ByVal sTodos As String, Optional ByVal Dt As DataTable = Nothing)
+        If Dt Is Nothing Then Dt = New DataTable
         Using Da As New SqlDataAdapter(Cmd)
             Da.Fill(Dt)
         End Using

@@ -99,7 +99,7 @@ Partial Public Class frmDevolucion_Proveedor
         FormateaGrid()
         pubRellenarCboSucursales(CboSucursalConsulta, True, New String() {})
         CargaUsuarios(CboUsuarios, True, "usuario")
-        If CboUsuarios.Items.Count > 0 Then CboUsuarios.SelectedValue = "0"
+        If CboUsuarios.Items.Count > 0 Then CboUsuarios.SelectedValue = 0
         CboEstatusConsulta.SelectedIndex = 0
         CboSucursalConsulta.SelectedValue = "0"
 

@@ -112,7 +112,7 @@ Partial Public Class frmEntradaPorAjuste
 
         ' SelectedValue is set only when the user list has items.
         If CboUsuarios.Items.Count > 0 Then
-            CboUsuarios.SelectedValue = "0"
+            CboUsuarios.SelectedValue = 0
         End If
 
         ' SelectedIndex = 0 throws when a list has no items, so each of these lists needs at least

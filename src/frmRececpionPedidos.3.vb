@@ -53,7 +53,7 @@ Partial Public Class frmRececpionPedidos
 
         ' Selecting a value is skipped when the user list is empty.
         If CboUsuarios.Items.Count > 0 Then
-            CboUsuarios.SelectedValue = "0"
+            CboUsuarios.SelectedValue = 0
         End If
         CboEstatusConsulta.SelectedIndex = 0
         CboSucursalConsulta.SelectedIndex = 0
