@@ -4,8 +4,8 @@ Imports System.Reflection
 ''' <summary>
 ''' The CFDI of transfer of the transfers hub (FrmTraspasos, sent tab) and its Carta Porte
 ''' (FrmTrasladoCartaPorte), on the requests of GDL that db/08-cfdi.sql seeds: C08-S1 to C08-S4
-''' sent by MTY with their posted TRAENV (articles 100001 x 2 and 200001 x 5), C08-S4 already with
-''' its CFDI and XML, C08-S5 accepted and not sent.
+''' sent by MTY with their posted TRAENV C08-E1 to C08-E4 (articles 100001 x 2 and 200001 x 5),
+''' C08-S4 already with its CFDI and XML, C08-S5 accepted and not sent.
 ''' </summary>
 <Collection("Pantallas")>
 Public Class CfdiTrasladoTests
@@ -24,7 +24,7 @@ Public Class CfdiTrasladoTests
         Principal.MnuTraspasosSucursal.PerformClick()
         Dim F = Principal.MdiChildren.OfType(Of FrmTraspasos)().Single()
         F.btnTabTraEnv.PerformClick()
-        F.CboSucursalOriConsultaE.Text = "GDL"
+        F.CboSucursalOriConsultaE.Text = "MTY"
         Pantalla.Control(Of Button)(F, "cmdRefrescar").PerformClick()
         Return F
     End Function
@@ -44,17 +44,20 @@ Public Class CfdiTrasladoTests
         P.Correr(Sub() Pantalla.Control(Of Button)(F, "btnGenerarCfdiTraslado").PerformClick())
     End Sub
 
-    <Fact>
-    Public Sub SinCartaPorteSeRegistraElTrasladoYSuXmlLlevaLosArticulos()
+    ''' <summary>A request, and a TRAENV captured on its own (as the sent tab lists it after the requests).</summary>
+    <Theory>
+    <InlineData("C08-S1")>
+    <InlineData("C08-E1")>
+    Public Sub SinCartaPorteSeRegistraElTrasladoYSuXmlLlevaLosArticulos(ByVal Movimiento As String)
         Dim F = Hub()
         Try
-            Fila(F, "C08-S1")
+            Fila(F, Movimiento)
             Assert.Equal("ACTUALIZAD", F.GridEnviados.CurrentRow.Cells("ColEEstatus").Value)
             Pantalla.Control(Of RadioButton)(F, "rbSinCartaPorte").Checked = True
             Dim P As New Pantalla
             Generar(F, P)
             Assert.Empty(P.Mensajes)
-            Dim R = Fila(F, "C08-S1")
+            Dim R = Fila(F, Movimiento)
             Assert.StartsWith("CFDT", CStr(R.Cells("ColMovimiento_CFDI_Traslado").Value))
             Assert.Equal("Ver", R.Cells("ColCFDI_XML").Value)
             Dim Xml = CStr(R.Cells("ColXMLTraslado").Value)
@@ -62,7 +65,7 @@ Public Class CfdiTrasladoTests
             Assert.Contains("NoIdentificacion=""100001"" Cantidad=""2""", Xml)
             Assert.Contains("NoIdentificacion=""200001"" Cantidad=""5""", Xml)
             Assert.DoesNotContain("CartaPorte", Xml)
-            Assert.Equal(Xml, CStr(Escalar("Select Xml From Cfdi_Traslados Where Movimiento = 'C08-S1'")))
+            Assert.Equal(Xml, CStr(Escalar("Select Xml From Cfdi_Traslados Where Movimiento = '" & Movimiento & "'")))
         Finally
             F.Close()
         End Try

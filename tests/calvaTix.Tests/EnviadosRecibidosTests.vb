@@ -70,6 +70,35 @@ Public Class EnviadosRecibidosTests
         Return Movimiento
     End Function
 
+    ''' <summary>A sent transfer MTY to GDL of 100001 x 3 and 200001 x 2, posted through the wrappers.</summary>
+    Private Shared Function Enviado(ByVal Concepto As String) As String
+        Dim Envio As String() = ALM_SP_Insertar_MovtosInvent({"EAGLE", "MTY", "GDL", Pub_FechayHora_Str(Now, 0), "0", "TRAENV", Concepto, "", "0", "", "", ""}, Nothing)
+        Dim Lineas As New DataTable
+        Lineas.Columns.Add("Articulo")
+        Lineas.Columns.Add("enviada", GetType(Decimal))
+        Lineas.Columns.Add("costo", GetType(Decimal))
+        Lineas.Columns.Add("iva", GetType(Decimal))
+        Lineas.Rows.Add("100001", 3, 850, 16)
+        Lineas.Rows.Add("200001", 2, 320, 16)
+        Assert.Equal("0", ALM_SP_Modifica_MovtosInvent({Envio(0), Pub_FechayHora_Str(Now, 0), "", Concepto, "", "", "", "", "", "ROOT"}, Lineas)(0))
+        Assert.True(ALM_SP_Actualizar_MovtosInvent("EAGLE", "MTY", Envio(0)))
+        Return Envio(0)
+    End Function
+
+    ''' <summary>
+    ''' The Recibidos tab of a transfers hub opened from the main window's menu, listed for GDL, with
+    ''' the row of the TRAENV current.
+    ''' </summary>
+    Private Shared Function Recibidos(Of T As Form)(ByVal Menu As ToolStripMenuItem, ByVal Envio As String) As T
+        Menu.PerformClick()
+        Dim Hub As T = Global.calvaTix.My.MyProject.Forms.MdiPrincipal.MdiChildren.OfType(Of T)().Single()
+        Boton(Hub, "btnTabTraRec").PerformClick()
+        Pantalla.Control(Of ComboBox)(Hub, "CboSucursalOriConsultaE").Text = "GDL"
+        Boton(Hub, "cmdRefrescar").PerformClick()
+        Fila(Pantalla.Control(Of DataGridView)(Hub, "GridRecibidos"), "ColRMovimiento", Envio)
+        Return Hub
+    End Function
+
     Private Shared Function Enviados(ByVal F As FrmTraspasosEnviados, ByVal P As Pantalla) As DataGridView
         F.CboSucursalOriConsultaE.Text = "MTY"
         P.Correr(Sub() Boton(F, "cmdRefrescar").PerformClick())
@@ -182,48 +211,53 @@ Public Class EnviadosRecibidosTests
     <Fact>
     Public Sub UnEnvioSeRecibeEnElDestinoYSeActualiza()
         Dim F = Abrir(Of FrmTraspasosRecibidos)(Function(m) m.MnuTraspasosRecibidos)
-        ' The sent transfer MTY to GDL, posted.
-        Dim Envio As String() = ALM_SP_Insertar_MovtosInvent({"EAGLE", "MTY", "GDL", Pub_FechayHora_Str(Now, 0), "0", "TRAENV", "Envio a recibir", "", "0", "", "", ""}, Nothing)
-        Dim Lineas As New DataTable
-        Lineas.Columns.Add("Articulo")
-        Lineas.Columns.Add("enviada", GetType(Decimal))
-        Lineas.Columns.Add("costo", GetType(Decimal))
-        Lineas.Columns.Add("iva", GetType(Decimal))
-        Lineas.Rows.Add("100001", 3, 850, 16)
-        Lineas.Rows.Add("200001", 2, 320, 16)
-        Assert.Equal("0", ALM_SP_Modifica_MovtosInvent({Envio(0), Pub_FechayHora_Str(Now, 0), "", "Envio a recibir", "", "", "", "", "", "ROOT"}, Lineas)(0))
-        Assert.True(ALM_SP_Actualizar_MovtosInvent("EAGLE", "MTY", Envio(0)))
+        Dim Envio As String = Enviado("Envio a recibir")
         Dim Antes As Decimal() = {Existencia("02", "100001"), Existencia("02", "200001")}
+        Dim Mty As Decimal = Existencia("01", "100001")
+        ' The hub's Recibidos tab, listed while the TRAENV waits to be received.
+        Dim Hub = Recibidos(Of FrmTraspasos)(Global.calvaTix.My.MyProject.Forms.MdiPrincipal.MnuTraspasosSucursal, Envio)
+        Assert.Equal("TRAENV", Hub.GridRecibidos.CurrentRow.Cells("ColES").Value)
         Dim Nuevo As Boolean = CInt(Valor("Select Count(*) From Existencias Where Tienda = '02' And Articulo = @M", "200001")) = 0
 
         Try
             Dim P As New Pantalla(Sub(d)
                                       Dim Lista = Pantalla.Control(Of DataGridView)(d, "Grid")
-                                      Fila(Lista, "Movimiento", Envio(0))
+                                      Fila(Lista, "Movimiento", Envio)
                                       Pantalla.Control(Of Button)(d, "CmdAceptar").PerformClick()
                                   End Sub)
             P.Correr(Sub() Boton(F, "btnRecepcionar").PerformClick())
             F.cboOrigen.Text = "MTY"
             F.cboDestino.Text = "GDL"
             P.Correr(Sub() Boton(F, "btnBuscaOC").PerformClick())
-            Assert.Equal(Envio(0), F.txtMovTraEnv.Text)
+            Assert.Equal(Envio, F.txtMovTraEnv.Text)
             Assert.Equal("Envio a recibir", F.TxtConcepto.Text)
             ' The whole sent quantity is proposed as received.
             Assert.Equal({3D, 2D}, F.GridArti.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDec(r.Cells("Recibida").Value)).ToArray())
             P.Correr(Sub() Boton(F, "CmdAceptar").PerformClick())
-            Dim Recibo As String = CStr(Valor("Select Movimiento From MovtosInvent Where Tipo = 'TRAREC' And Movimiento1 = @M", Envio(0)))
+            Dim Recibo As String = CStr(Valor("Select Movimiento From MovtosInvent Where Tipo = 'TRAREC' And Movimiento1 = @M", Envio))
             Assert.Equal("GDL", CStr(Valor("Select Id_Sucursal From MovtosInvent Where Movimiento = @M", Recibo)))
+            ' Numbered in the series of GDL, where it lives.
+            Assert.StartsWith("GDL-", Recibo)
+            Assert.Equal(CInt(Valor("Select Ultimo From FoliosMovtosInvent Where Id_Sucursal = 'GDL' And Tipo = @M", "TRAREC")), CInt(Valor("Select Folio From MovtosInvent Where Movimiento = @M", Recibo)))
             Assert.Equal("CAPTURA", Estatus(Recibo))
 
-            ' Under Mono the screen's CboUsuarios.SelectedValue = 0 finds no "TODOS" (its value is text),
-            ' so the user picks it, as on screen.
-            F.CboUsuarios.SelectedIndex = 0
+            ' The list comes with Usuario as the screen opened it (TODOS).
+            P.Mensajes.Clear()
             P.Correr(Sub() Boton(F, "cmdRefrescar").PerformClick())
+            Assert.Empty(P.Mensajes)
             Fila(F.GridRecibidos, "colRMovimiento1", Recibo)
-            Assert.Equal(Envio(0), F.GridRecibidos.CurrentRow.Cells("ColRMovimiento").Value)
+            Assert.Equal(Envio, F.GridRecibidos.CurrentRow.Cells("ColRMovimiento").Value)
             P.Correr(Sub() Boton(F, "BtnActualizar").PerformClick())
             Assert.Equal("ACTUALIZAD", Estatus(Recibo))
             Assert.Equal({Antes(0) + 3, Antes(1) + 2}, {Existencia("02", "100001"), Existencia("02", "200001")})
+
+            ' Received here, the hub receives it no more: its Recibir on the row listed before is refused,
+            ' the stock of both branches stays, and listed again the row is received.
+            P = New Pantalla(Sub(d) Pantalla.Control(Of Button)(d, "cmdRegresar").PerformClick())
+            P.Correr(Sub() Boton(Hub, "btnRecibir").PerformClick())
+            Assert.Contains("El traspaso " & Envio & " no esta por recibir (estatus ACTUALIZAD)", P.Mensajes)
+            Assert.Equal({Mty, Antes(0) + 3, Antes(1) + 2}, {Existencia("01", "100001"), Existencia("02", "100001"), Existencia("02", "200001")})
+            Assert.Equal("TRAREC", Recibidos(Of FrmTraspasos)(Global.calvaTix.My.MyProject.Forms.MdiPrincipal.MnuTraspasosSucursal, Envio).GridRecibidos.CurrentRow.Cells("ColES").Value)
 
             ' Unposting the receipt takes the stock out of GDL again; then it is cancelled.
             Fila(F.GridRecibidos, "colRMovimiento1", Recibo)
@@ -234,9 +268,46 @@ Public Class EnviadosRecibidosTests
             Assert.Equal("CANCELADO", Estatus(Recibo))
         Finally
             F.Close()
-            SP_DesactualizarMovtoInvent("EAGLE", "MTY", Envio(0))
-            SP_EliminarMovtoInvent("EAGLE", "MTY", Envio(0))
+            Hub.Close()
+            SP_DesactualizarMovtoInvent("EAGLE", "MTY", Envio)
+            SP_EliminarMovtoInvent("EAGLE", "MTY", Envio)
             ' The stock row that the receipt opened at GDL goes again, as the physical counts list them.
+            If Nuevo Then Valor("Delete From Existencias Where Tienda = '02' And Articulo = @M And Existencia = 0", "200001")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnEnvioRecibidoEnElHubNoSeRecibeOtraVezEnTraspasosRecibidos()
+        Dim F = Abrir(Of FrmTraspasosRecibidos)(Function(m) m.MnuTraspasosRecibidos)
+        Dim Envio As String = Enviado("Envio recibido en el hub")
+        Dim Nuevo As Boolean = CInt(Valor("Select Count(*) From Existencias Where Tienda = '02' And Articulo = @M", "200001")) = 0
+        Dim Antes As Decimal() = {Existencia("01", "100001"), Existencia("02", "100001")}
+        Dim Hub = Recibidos(Of FrmTraspasosTodoTipoSuc)(Global.calvaTix.My.MyProject.Forms.MdiPrincipal.MnuTraspasosTodoTipoSuc, Envio)
+        Try
+            ' Received in the all-types hub.
+            Dim P As New Pantalla(Sub(d) Pantalla.Control(Of Button)(d, "cmdRegresar").PerformClick())
+            P.Correr(Sub() Boton(Hub, "btnRecibir").PerformClick())
+
+            ' Traspasos Recibidos offers it no more: the picker lists the other TRAENV bound for GDL, not it.
+            Dim Lista As New List(Of String)
+            P = New Pantalla(Sub(d)
+                                 Lista.AddRange(Pantalla.Control(Of DataGridView)(d, "Grid").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Movimiento").Value)))
+                                 Pantalla.Control(Of Button)(d, "CmdCancelar").PerformClick()
+                             End Sub)
+            P.Correr(Sub() Boton(F, "btnRecepcionar").PerformClick())
+            F.cboOrigen.Text = "MTY"
+            F.cboDestino.Text = "GDL"
+            P.Correr(Sub() Boton(F, "btnBuscaOC").PerformClick())
+            Assert.NotEmpty(Lista)
+            Assert.DoesNotContain(Envio, Lista)
+            Assert.Equal("", F.txtMovTraEnv.Text)
+            Assert.Equal({Antes(0), Antes(1) + 3}, {Existencia("01", "100001"), Existencia("02", "100001")})
+        Finally
+            F.Close()
+            Hub.Close()
+            SP_DesactualizarMovtoInvent("EAGLE", "GDL", glb_sMovimientoTraRec)
+            SP_DesactualizarMovtoInvent("EAGLE", "MTY", Envio)
+            SP_EliminarMovtoInvent("EAGLE", "MTY", Envio)
             If Nuevo Then Valor("Delete From Existencias Where Tienda = '02' And Articulo = @M And Existencia = 0", "200001")
         End Try
     End Sub
