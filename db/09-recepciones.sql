@@ -33,7 +33,7 @@ BEGIN
         END IF;
         INSERT INTO dbo.movtosinventdet (id_empresa, movimiento, renglon, renglon1, id_sucursal, id_sucursal1, cve_sucursal, cve_sucursal1,
                                          articulo, cantidad, pedida, pendiente, costoneto, iva, pedido, fum, id_usuario)
-        VALUES (pempresa, pmovimiento, r.ord, r.renglon, m.id_sucursal, m.id_sucursal1, dbo.alm_tienda(pempresa, m.id_sucursal), '',
+        VALUES (pempresa, pmovimiento, r.ord, r.renglon, m.id_sucursal, coalesce(m.id_sucursal1, ''), dbo.alm_tienda(pempresa, m.id_sucursal), '',
                 r.articulo, r.recibida, r.enviada, greatest(r.enviada - r.recibida, 0), r.costo, r.iva, ppedido, LOCALTIMESTAMP, m.id_usuario);
     END LOOP;
     PERFORM dbo.alm_totales(pempresa, pmovimiento);

@@ -115,6 +115,27 @@ Public Class RecepcionesTests
     End Sub
 
     <Fact>
+    Public Sub Recepcion_GuardadaSinActualizar_SeConsultaYSeModificaConSusLineas()
+        Dim F = Abrir(Of frmRececpionPedidos)(Function(M) M.MnuRecepcionPedidos)
+        NuevaRecepcion(F, "000101", "OC-0901")
+        Dim Alta As New Pantalla With {.Respuesta = DialogResult.No}
+        Alta.Correr(Sub() Clic(F, "CmdAceptar"))
+        Dim Movimiento = F.txtMovimiento.Text
+        Assert.True(2 = F.GridArti.Rows.Count, String.Join(" | ", Alta.Mensajes))
+        Clic(F, "CmdCancela")
+
+        Fila(F, Movimiento)
+        Clic(F, "cmdConsultar")
+        Assert.Equal(2, F.GridArti.Rows.Count)
+        Clic(F, "CmdCancela")
+        Fila(F, Movimiento)
+        Clic(F, "cmdModificar")
+        Assert.Equal(2, F.GridArti.Rows.Count)
+        Call New Pantalla().Correr(Sub() Clic(F, "CmdAceptar"))
+        Assert.Equal(10D * 100 + 4 * 500, CDec(Sql("Select Sum(Cantidad * CostoNeto) From MovtosInventDet Where Movimiento = @P0", Movimiento)))
+    End Sub
+
+    <Fact>
     Public Sub Recepcion_MasDeLoPendienteOSinProveedor_SeRechaza()
         Dim F = Abrir(Of frmRececpionPedidos)(Function(M) M.MnuRecepcionPedidos)
         NuevaRecepcion(F, "000102", "OC-0903")
