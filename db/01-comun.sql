@@ -224,6 +224,8 @@ CREATE TABLE dbo.operacionesinv (
     PRIMARY KEY (id_empresa, id_sucursal, tipo)
 );
 
+-- A movement without a supplier (a transfer) keeps '' as Proveedor: the daily movements read it
+-- as text.
 CREATE TABLE dbo.movtosinvent (
     id_empresa citext NOT NULL,
     empresa citext GENERATED ALWAYS AS (id_empresa) STORED,
@@ -246,7 +248,7 @@ CREATE TABLE dbo.movtosinvent (
     numerofactura citext,
     fechafactura timestamp,
     pedido1 citext,
-    proveedor citext,
+    proveedor citext DEFAULT '',
     tcambio numeric(18,4) NOT NULL DEFAULT 1,
     fum timestamp,
     id_usuario citext,

@@ -10,10 +10,6 @@ ALTER TABLE dbo.gob_usuarios ADD COLUMN IF NOT EXISTS alm_ver_costos citext NOT 
 ALTER TABLE dbo.movtosinvent ADD COLUMN IF NOT EXISTS autonumsuc citext;
 ALTER TABLE dbo.movtosinvent ADD COLUMN IF NOT EXISTS folio_recosteo citext;
 
--- The daily movements read a movement's supplier as text: a movement without one (a transfer)
--- keeps ''.
-ALTER TABLE dbo.movtosinvent ALTER COLUMN proveedor SET DEFAULT '';
-
 -- The quantities of each movement line by customs entry (pedimento) of the imported goods.
 CREATE TABLE dbo.movtosinventdetpedimento (
     id_empresa citext NOT NULL,

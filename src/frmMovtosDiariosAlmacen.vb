@@ -313,6 +313,7 @@ Public Class frmMovtosDiariosAlmacen
         End If
         Me.Cursor = Cursors.Default
         Me.Text = "" & My.Application.Info.ProductName & " (" & CStr(iRenglon) & ") Documentos Encontrados "
+        CmdReporteResumido.Enabled = True
         dr.Close()
         dr = Nothing
 

@@ -85,8 +85,6 @@ Public Class KardexTests
             Assert.Equal(N(1392, 2), F.Grid.Rows(0).Cells("ColSubtotal").Value)
             Assert.Equal("14/02/2023 16:05:00", F.Grid.Rows(3).Cells("ColFum").Value)
 
-            ' The designer leaves the print button disabled and nothing in the screen enables it.
-            Boton(F, "CmdReporteResumido").Enabled = True
             F.Grid.CurrentCell = F.Grid.Rows(0).Cells("ColMovimiento")
             P.Correr(Sub() Boton(F, "CmdReporteResumido").PerformClick())
             Dim Visor = Reporte()
@@ -123,9 +121,22 @@ Public Class KardexTests
             F.txtMovimientoConsulta.Text = ""
             P.Correr(Sub() Boton(F, "cmdRefrescar").PerformClick())
             Assert.Empty(Columna(F.Grid, "ColMovimiento"))
-            Boton(F, "CmdReporteResumido").Enabled = True
             P.Correr(Sub() Boton(F, "CmdReporteResumido").PerformClick())
             Assert.Equal({"Selecciona Una Celda Valida e Intenta de Nuevo La Funcion"}, P.Mensajes)
+        Finally
+            F.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TodosLosTiposDeHoyEnMtyListanLosTraspasosSembrados()
+        Dim F = Abrir(Of frmMovtosDiariosAlmacen)("ROOT", "A", Function(m) m.MnuMovtosDiariosAlmacen)
+        Try
+            F.CboSucursal.Text = "MTY"
+            Dim P As New Pantalla
+            P.Correr(Sub() Boton(F, "cmdRefrescar").PerformClick())
+            Assert.Empty(P.Mensajes)
+            Assert.Equal({"C08-E1", "C08-E2", "C08-E3", "C08-E4"}, Columna(F.Grid, "ColMovimiento").Where(Function(m) m.StartsWith("C08-")).Distinct().OrderBy(Function(m) m))
         Finally
             F.Close()
         End Try
