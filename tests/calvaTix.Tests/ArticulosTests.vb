@@ -318,6 +318,13 @@ Public Class ArticulosTests
     End Sub
 
     <Fact>
+    Public Sub ElCatalogoSinInventarioSeListaConElFiltroInicial()
+        Dim F = Abrir(Of frmArticulosSinInv)(Principal.MnuArticulosSinInv)
+        Buscar(F, F.Grid, "")
+        Assert.Subset(New HashSet(Of String)(Columna(F.Grid, "ColArticulo")), New HashSet(Of String)({"C0001", "C0002", "C0003"}))
+    End Sub
+
+    <Fact>
     Public Sub ElCatalogoSinInventarioSeImprimeYSeExporta()
         Dim F = Abrir(Of frmArticulosSinInv)(Principal.MnuArticulosSinInv)
         Valor("Insert Into ArticulosSinInv (Id_Empresa, Articulo, Nombre, Codigo, CodigoBarra, Division, Depto, Familia, Marca, Unidad_Operacion, Estatus, Fum, Id_Usuario)" &
