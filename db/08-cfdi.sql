@@ -382,16 +382,18 @@ $$;
 
 -- Seed data: requests of GDL sent by MTY today (so the hub's default dates show them), each with its
 -- posted TRAENV: C08-S1 and C08-S2 for the CFDI without and with Carta Porte, C08-S3 for a cancelled
--- Carta Porte, C08-S4 already with its CFDI and XML; C08-S5 is accepted and not sent yet.
+-- Carta Porte, C08-S4 already with its CFDI and XML; C08-S5 is accepted and not sent yet. The lines
+-- carry the articles' average costs (06-traspasos.sql).
 INSERT INTO dbo.movtosinvent (id_empresa, movimiento, id_sucursal, id_sucursal1, tipo, folio, estatus, coment1, renglones, cantart, movimiento1, id_usuario)
 SELECT 'EAGLE', 'C08-S' || n, 'GDL', 'MTY', 'SOLTRA', 'F08-' || n, CASE WHEN n = 5 THEN 'ACEPTADO' ELSE 'ENVIADO' END, 'CFDI ' || n, 2, 7,
        CASE WHEN n = 5 THEN NULL ELSE 'C08-E' || n END, 'ROOT'
 FROM generate_series(1, 5) n;
 INSERT INTO dbo.movtosinvent (id_empresa, movimiento, id_sucursal, id_sucursal1, tipo, folio, estatus, coment1, renglones, cantart, movimiento1, id_usuario)
 SELECT 'EAGLE', 'C08-E' || n, 'MTY', 'GDL', 'TRAENV', 'G08-' || n, 'ACTUALIZAD', 'CFDI ' || n, 2, 7, NULL, 'ROOT' FROM generate_series(1, 4) n;
-INSERT INTO dbo.movtosinventdet (id_empresa, movimiento, renglon, id_sucursal, id_sucursal1, articulo, cantidad, pedida, id_usuario)
+INSERT INTO dbo.movtosinventdet (id_empresa, movimiento, renglon, id_sucursal, id_sucursal1, articulo, cantidad, pedida, costoneto, costoprom, fum, id_usuario)
 SELECT 'EAGLE', m, r, CASE WHEN m LIKE 'C08-S%' THEN 'GDL' ELSE 'MTY' END, CASE WHEN m LIKE 'C08-S%' THEN 'MTY' ELSE 'GDL' END,
-       CASE r WHEN 1 THEN '100001' ELSE '200001' END, CASE r WHEN 1 THEN 2 ELSE 5 END, CASE r WHEN 1 THEN 2 ELSE 5 END, 'ROOT'
+       CASE r WHEN 1 THEN '100001' ELSE '200001' END, CASE r WHEN 1 THEN 2 ELSE 5 END, CASE r WHEN 1 THEN 2 ELSE 5 END,
+       CASE r WHEN 1 THEN 850 ELSE 320 END, CASE r WHEN 1 THEN 850 ELSE 320 END, LOCALTIMESTAMP, 'ROOT'
 FROM unnest(ARRAY['C08-S1', 'C08-S2', 'C08-S3', 'C08-S4', 'C08-S5', 'C08-E1', 'C08-E2', 'C08-E3', 'C08-E4']) m, generate_series(1, 2) r;
 INSERT INTO dbo.cfdi_traslados (id_empresa, movimiento, id_cliente, tipo, xml, id_usuario)
 VALUES ('EAGLE', 'C08-S4', 'XXX', 'TRASPASO', '<?xml version="1.0" encoding="UTF-8"?><cfdi:Comprobante xmlns:cfdi="http://www.sat.gob.mx/cfd/4" TipoDeComprobante="T"/>', 'ROOT');

@@ -26,11 +26,11 @@ Partial Public Module Conexiones
         Return CDbl(Cmd.ExecuteScalar())
     End Function
 
-    ''' <summary>(0) the packaging cost of an article at a branch: its average cost there.</summary>
+    ''' <summary>(0) the packaging cost of an article at a store (the branch's key that the screen passes): its average cost there.</summary>
     Public Function TraeCostoEnvasado(ByVal sArticulo As String, ByVal sSucursal As String) As String()
         Dim Cmd As New SqlCommand("Select Coalesce(Max(CostoProm), 0) From Existencias Where Id_Empresa = @Id_Empresa And Tienda = @Tienda And Articulo = @Articulo", Glb_cnnServer)
         Cmd.Parameters.AddWithValue("@Id_Empresa", Trim(Glb_Id_Empresa))
-        Cmd.Parameters.AddWithValue("@Tienda", pubTraerClaveSucursal(sSucursal))
+        Cmd.Parameters.AddWithValue("@Tienda", Trim(sSucursal))
         Cmd.Parameters.AddWithValue("@Articulo", Trim(sArticulo))
         Return {CStr(CDbl(Cmd.ExecuteScalar()))}
     End Function

@@ -94,6 +94,7 @@ Public Class ConversionTests
     <Fact>
     Public Sub UnTamborSeConvierteEnDosCubetasYSeActualiza()
         Dim Tambor As Decimal = Existencia("01", "100002"), Cubeta As Decimal = Existencia("01", "100001")
+        Dim Costo As Object = Valor("Select CostoProm From Existencias Where Id_Empresa = 'EAGLE' And Tienda = '01' And Articulo = '100001'")
         Dim F As FrmConversionProductos = NuevaConversion()
         Dim Movimiento As String = F.txtMovimiento.Text
         Assert.Empty(Teclea(F, "TxtArticuloS", "100002"))
@@ -107,6 +108,8 @@ Public Class ConversionTests
         Assert.Equal("ACTUALIZAD", DameValorMovtoAlmacen("EAGLE", "MTY", Movimiento, "Estatus"))
         Assert.Equal(Tambor - 1, Existencia("01", "100002"))
         Assert.Equal(Cubeta + 2, Existencia("01", "100001"))
+        ' The buckets come in at the average cost of the branch's last posted movement: it stays.
+        Assert.Equal(Costo, Valor("Select CostoProm From Existencias Where Id_Empresa = 'EAGLE' And Tienda = '01' And Articulo = '100001'"))
         F.Close()
     End Sub
 
@@ -130,6 +133,9 @@ Public Class ConversionTests
         Assert.Equal(2, F.GridArti.Rows.Count)
         Dim M As List(Of String) = Clic(F, "CmdAceptar")
         Assert.True(M.Any(Function(t) t.EndsWith("se ha modificado satisfactoriamente")), String.Join(" | ", M))
+        ' A line costs what the article averages at the origin.
+        Assert.Equal(Valor("Select CostoProm From Existencias Where Id_Empresa = 'EAGLE' And Tienda = '01' And Articulo = '100001'"),
+                     Valor("Select CostoNeto From MovtosInventDet Where Movimiento = @p0 And Articulo = '100001'", Movimiento))
         F.txtMovimientoConsulta.Text = Movimiento
         Clic(F, "cmdRefrescar")
         Assert.Equal(1, F.Grid.Rows.Count)
