@@ -320,8 +320,13 @@ Public Class ArticulosTests
     <Fact>
     Public Sub ElCatalogoSinInventarioSeListaConElFiltroInicial()
         Dim F = Abrir(Of frmArticulosSinInv)(Principal.MnuArticulosSinInv)
-        Buscar(F, F.Grid, "")
+        Buscar(F, F.Grid, "", "C0001")
         Assert.Subset(New HashSet(Of String)(Columna(F.Grid, "ColArticulo")), New HashSet(Of String)({"C0001", "C0002", "C0003"}))
+        ' A seeded article is consulted as one that the screen wrote.
+        Dim P As New Pantalla()
+        P.Correr(Sub() Clic(F, "cmdConsultar"))
+        Assert.Empty(P.Mensajes)
+        Assert.Equal("CASCO DE SEGURIDAD", F.TxtNombreArticulo.Text)
     End Sub
 
     <Fact>
