@@ -54,6 +54,17 @@ Partial Module Conexiones
     End Function
 
     ''' <summary>
+    ''' Records a comment of an activity (CrmActividadesDet, PENDIENTE to be read), inside Tran when given.
+    ''' </summary>
+    Public Sub AgregaComentarioActividadCRM(ByVal sId_Actividad As String, ByVal sComentario As String, Optional ByVal Tran As SqlTransaction = Nothing)
+        Dim Cmd As New SqlCommand("Insert Into CrmActividadesDet (Id_Actividad, Comentario, Estatus, Id_Usuario, Fum) Values (@Id_Actividad, @Comentario, 'PENDIENTE', @Id_Usuario, GetDate())", Glb_cnnServer, Tran)
+        Cmd.Parameters.AddWithValue("@Id_Actividad", CLng(Val(sId_Actividad)))
+        Cmd.Parameters.AddWithValue("@Comentario", Trim(sComentario))
+        Cmd.Parameters.AddWithValue("@Id_Usuario", Trim(Glb_Usuario))
+        Cmd.ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>
     ''' The comment counters of an activity of GridActividades (ComActTot, ComActLeidos,
     ''' ComActNOLeidos), counted as that grid's query counts them.
     ''' </summary>

@@ -29,11 +29,7 @@ Public Class FrmComentariosActividadCRM
             TxtComentario.Focus()
             Exit Sub
         End If
-        Dim Cmd As New SqlCommand("Insert Into CrmActividadesDet (Id_Actividad, Comentario, Estatus, Id_Usuario, Fum) Values (@Id_Actividad, @Comentario, 'PENDIENTE', @Id_Usuario, GetDate())", Glb_cnnServer)
-        Cmd.Parameters.AddWithValue("@Id_Actividad", CLng(Val(TxtIdActividad.Text)))
-        Cmd.Parameters.AddWithValue("@Comentario", Trim(TxtComentario.Text))
-        Cmd.Parameters.AddWithValue("@Id_Usuario", Trim(Glb_Usuario))
-        Cmd.ExecuteNonQuery()
+        AgregaComentarioActividadCRM(TxtIdActividad.Text, TxtComentario.Text)
         Close()
     End Sub
 

@@ -68,11 +68,7 @@ Public Class frmResponderActividadCRM
             Transa.Rollback()
             Exit Sub
         End If
-        Dim Cmd As New SqlCommand("Insert Into CrmActividadesDet (Id_Actividad, Comentario, Estatus, Id_Usuario, Fum) Values (@Id_Actividad, @Comentario, 'PENDIENTE', @Id_Usuario, GetDate())", Conexiones.Glb_cnnServer(), Transa)
-        Cmd.Parameters.AddWithValue("@Id_Actividad", CLng(Val(txtIdActividad.Text)))
-        Cmd.Parameters.AddWithValue("@Comentario", Trim(TxtRespuesta.Text))
-        Cmd.Parameters.AddWithValue("@Id_Usuario", Trim(Glb_Usuario))
-        Cmd.ExecuteNonQuery()
+        Conexiones.AgregaComentarioActividadCRM(txtIdActividad.Text, TxtRespuesta.Text, Transa)
         Transa.Commit()
         MsgBox("La Actividad : " + Trim(txtIdActividad.Text) + " Fue Marcada Como " + opcion, MsgBoxStyle.Information, "Actividad Respondida")
         Me.Close()
