@@ -95,8 +95,10 @@ DECLARE
     d record;
     r text;
     vcosto numeric;
+    vtienda text;
 BEGIN
     SELECT * INTO m FROM dbo.movtosinvent WHERE id_empresa = pempresa AND movimiento = pmovimiento;
+    vtienda := dbo.alm_tienda(pempresa, m.id_sucursal);
     IF m.tipo <> 'CONVER' THEN
         PERFORM dbo.alm_postea_movto(pempresa, pmovimiento, psigno);
         IF m.tipo = 'ENVASE' AND psigno = 1 THEN
@@ -109,14 +111,14 @@ BEGIN
     END IF;
     FOR d IN SELECT * FROM dbo.movtosinventdet WHERE id_empresa = pempresa AND movimiento = pmovimiento ORDER BY renglon LOOP
         vcosto := CASE WHEN d.entrada > 0 THEN d.costoneto ELSE 0 END;
-        r := dbo.alm_mueve(pempresa, dbo.alm_tienda(pempresa, m.id_sucursal), d.articulo, psigno * (d.entrada - d.salida), vcosto);
+        r := dbo.alm_mueve(pempresa, vtienda, d.articulo, psigno * (d.entrada - d.salida), vcosto);
         IF r <> '' THEN
             RETURN r || ' en la sucursal ' || m.id_sucursal;
         END IF;
         -- A posted line keeps the branch's average cost, as the posting of 06-traspasos.sql does.
         IF psigno = 1 THEN
-            UPDATE dbo.movtosinventdet SET costoprom = (SELECT x.costoprom FROM dbo.existencias x WHERE x.id_empresa = pempresa
-                   AND x.tienda = dbo.alm_tienda(pempresa, m.id_sucursal) AND x.articulo = d.articulo)
+            UPDATE dbo.movtosinventdet SET costoprom = (SELECT x.costoprom FROM dbo.existencias x
+                   WHERE x.id_empresa = pempresa AND x.tienda = vtienda AND x.articulo = d.articulo)
              WHERE id_empresa = pempresa AND movimiento = pmovimiento AND renglon = d.renglon;
         END IF;
     END LOOP;
