@@ -395,5 +395,7 @@ SELECT 'EAGLE', m, r, 'MTY', 'GDL',
        CASE r WHEN 1 THEN '100001' ELSE '200001' END, CASE r WHEN 1 THEN 2 ELSE 5 END, CASE r WHEN 1 THEN 2 ELSE 5 END,
        CASE r WHEN 1 THEN 850 ELSE 320 END, CASE r WHEN 1 THEN 850 ELSE 320 END, LOCALTIMESTAMP, 'ROOT'
 FROM unnest(ARRAY['C08-S1', 'C08-S2', 'C08-S3', 'C08-S4', 'C08-S5', 'C08-E1', 'C08-E2', 'C08-E3', 'C08-E4']) m, generate_series(1, 2) r;
+-- Their headers take the totals, cost and fum of their lines, as the screens' saves do.
+SELECT dbo.alm_totales('EAGLE', m) FROM unnest(ARRAY['C08-S1', 'C08-S2', 'C08-S3', 'C08-S4', 'C08-S5', 'C08-E1', 'C08-E2', 'C08-E3', 'C08-E4']) m;
 INSERT INTO dbo.cfdi_traslados (id_empresa, movimiento, id_cliente, tipo, xml, id_usuario)
 VALUES ('EAGLE', 'C08-S4', 'XXX', 'TRASPASO', '<?xml version="1.0" encoding="UTF-8"?><cfdi:Comprobante xmlns:cfdi="http://www.sat.gob.mx/cfd/4" TipoDeComprobante="T"/>', 'ROOT');

@@ -281,9 +281,9 @@ CREATE TABLE IF NOT EXISTS dbo.nom_empleados (
 
 -- Seed: custody articles of EAGLE and what MTY holds of them, and the employees who keep them.
 INSERT INTO dbo.articulossininv (id_empresa, articulo, nombre, codigo, codigobarra, division, depto, familia, marca, unidad_operacion, estatus, fum, id_usuario) VALUES
-    ('EAGLE', 'C0001', 'CASCO DE SEGURIDAD', '1', '', 'LUB', 'AUT', 'ACM', '', 'PIEZA', 'ACTIVO', LOCALTIMESTAMP, 'ROOT'),
-    ('EAGLE', 'C0002', 'CHALECO REFLEJANTE', '2', '', 'LUB', 'AUT', 'ACM', '', 'PIEZA', 'ACTIVO', LOCALTIMESTAMP, 'ROOT'),
-    ('EAGLE', 'C0003', 'RADIO PORTATIL', '3', '', 'LUB', 'AUT', 'ACM', '', 'PIEZA', 'ACTIVO', LOCALTIMESTAMP, 'ROOT');
+    ('EAGLE', 'C0001', 'CASCO DE SEGURIDAD', '1', '', 'LUB', 'AUT', 'ACM', '1', 'PIEZA', 'ACTIVO', LOCALTIMESTAMP, 'ROOT'),
+    ('EAGLE', 'C0002', 'CHALECO REFLEJANTE', '2', '', 'LUB', 'AUT', 'ACM', '1', 'PIEZA', 'ACTIVO', LOCALTIMESTAMP, 'ROOT'),
+    ('EAGLE', 'C0003', 'RADIO PORTATIL', '3', '', 'LUB', 'AUT', 'ACM', '1', 'PIEZA', 'ACTIVO', LOCALTIMESTAMP, 'ROOT');
 INSERT INTO dbo.nom_empleados (id_empleado, nombre, id_sucursal) VALUES
     (9101, 'LUIS MORALES DIAZ', 'MTY'), (9102, 'ANA RUIZ SOTO', 'MTY')
 ON CONFLICT (id_empleado) DO NOTHING;

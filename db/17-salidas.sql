@@ -371,7 +371,7 @@ BEGIN
 END $$;
 
 -- An invoice that could not be delivered (in the exit on the road that carries it), or the
--- reason of a late delivery (in its latest exit).
+-- reason of a late delivery (in the latest exit where it is flagged late).
 CREATE FUNCTION regrep.salidafacturareporta(paropcion int, parcadfactura text, parcadoperador text, parcadmotivo text, parcadusuario text,
                                             OUT parbitopexitosa boolean, OUT parcadmsg text)
 LANGUAGE plpgsql AS $$
@@ -385,7 +385,7 @@ BEGIN
     END IF;
     SELECT f.idsalida INTO id FROM regrep.salidasfacturas f JOIN regrep.salidas s ON s.idsalida = f.idsalida
     WHERE f.factura = parcadfactura
-      AND (paropcion = 2 OR (s.ocurresalida AND NOT s.ocurreretorno AND s.id_empleado = coalesce(parcadoperador, '')))
+      AND (paropcion = 2 AND f.retraso OR paropcion <> 2 AND s.ocurresalida AND NOT s.ocurreretorno AND s.id_empleado = coalesce(parcadoperador, ''))
     ORDER BY s.fechasalida DESC, s.idsalida DESC LIMIT 1;
     IF id IS NULL THEN
         parcadmsg := 'La factura ' || coalesce(parcadfactura, '') || ' no está en una salida en ruta de ese operador.';

@@ -619,7 +619,7 @@ L0:
     Private Sub GridKardex_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridKardex.CellContentClick
     End Sub
 
-    Private Sub GridKardex_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridKardex.CellContentDoubleClick, GridKardex.CellDoubleClick
+    Private Sub GridKardex_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridKardex.CellDoubleClick
         If e.RowIndex >= 0 Then
             Dim Movimiento As String = GridKardex.Rows.Item(e.RowIndex).Cells("ColMovimiento").Value
             Dim Id_Sucursal = Cbo_Id_Sucursal.Text

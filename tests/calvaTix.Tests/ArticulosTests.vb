@@ -327,6 +327,7 @@ Public Class ArticulosTests
         P.Correr(Sub() Clic(F, "cmdConsultar"))
         Assert.Empty(P.Mensajes)
         Assert.Equal("CASCO DE SEGURIDAD", F.TxtNombreArticulo.Text)
+        Assert.Equal("EAGLE", F.CmbMarca.Text)
     End Sub
 
     <Fact>

@@ -277,6 +277,40 @@ Public Class EnviadosRecibidosTests
     End Sub
 
     <Fact>
+    Public Sub UnEnvioSembradoSeRecibeSeListaYSeActualiza()
+        Dim F = Abrir(Of FrmTraspasosRecibidos)(Function(m) m.MnuTraspasosRecibidos)
+        Dim Antes As Decimal() = {Existencia("02", "100001"), Existencia("02", "200001")}
+        Dim Nuevo As Boolean = CInt(Valor("Select Count(*) From Existencias Where Tienda = '02' And Articulo = @M", "200001")) = 0
+        Dim Recibo As String = ""
+        Dim P As New Pantalla(Sub(d)
+                                  Fila(Pantalla.Control(Of DataGridView)(d, "Grid"), "Movimiento", "C08-E3")
+                                  Pantalla.Control(Of Button)(d, "CmdAceptar").PerformClick()
+                              End Sub)
+        Try
+            P.Correr(Sub() Boton(F, "btnRecepcionar").PerformClick())
+            F.cboOrigen.Text = "MTY"
+            F.cboDestino.Text = "GDL"
+            P.Correr(Sub() Boton(F, "btnBuscaOC").PerformClick())
+            P.Correr(Sub() Boton(F, "CmdAceptar").PerformClick())
+            Recibo = CStr(Valor("Select Movimiento From MovtosInvent Where Tipo = 'TRAREC' And Movimiento1 = @M And Estatus <> 'CANCELADO'", "C08-E3"))
+            P.Mensajes.Clear()
+            P.Correr(Sub() Boton(F, "cmdRefrescar").PerformClick())
+            Assert.Empty(P.Mensajes)
+            Fila(F.GridRecibidos, "colRMovimiento1", Recibo)
+            Assert.Equal(3300D, CDec(F.GridRecibidos.CurrentRow.Cells("ColRSubtotal").Value))
+            P.Correr(Sub() Boton(F, "BtnActualizar").PerformClick())
+            Assert.Equal({Antes(0) + 2, Antes(1) + 5}, {Existencia("02", "100001"), Existencia("02", "200001")})
+        Finally
+            P.Correr(Sub()
+                         SP_DesactualizarMovtoInvent("EAGLE", "GDL", Recibo)
+                         SP_EliminarMovtoInvent("EAGLE", "GDL", Recibo)
+                     End Sub)
+            F.Close()
+            If Nuevo Then Valor("Delete From Existencias Where Tienda = '02' And Articulo = @M And Existencia = 0", "200001")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnEnvioRecibidoEnElHubNoSeRecibeOtraVezEnTraspasosRecibidos()
         Dim F = Abrir(Of FrmTraspasosRecibidos)(Function(m) m.MnuTraspasosRecibidos)
         Dim Envio As String = Enviado("Envio recibido en el hub")

@@ -231,8 +231,10 @@ Public Class RecepcionesTests
         Sel.Correr(Sub() Clic(F, "btnSelRecPed"))
         Assert.Equal(Recepcion, F.txtMovimientoRecPed.Text)
         Assert.True(2 = F.GridArti.Rows.Count, String.Join(" | ", Sel.Mensajes))
-        Teclear(F.GridArti, 0, "ColDevuelto", "3")
-        Teclear(F.GridArti, 1, "ColDevuelto", "0")
+        ' The receipt's lines come in no set order: 3 of 100001 and none of 200001 go back.
+        Dim Cubetas = F.GridArti.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("CodigoArticulo").Value) = "100001").Index
+        Teclear(F.GridArti, Cubetas, "ColDevuelto", "3")
+        Teclear(F.GridArti, 1 - Cubetas, "ColDevuelto", "0")
         F.TxtConcepto.Text = "CUBETAS GOLPEADAS"
         Call New Pantalla().Correr(Sub() Clic(F, "CmdAceptar"))
         Dim Devolucion = CStr(Sql("Select Movimiento From MovtosInvent Where Tipo = 'DEVPRO' And Movimiento1 = @P0", Recepcion))

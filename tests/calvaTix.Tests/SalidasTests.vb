@@ -242,6 +242,9 @@ Public Class SalidasTests
 
     <Fact>
     Public Sub SoloUnaFacturaEntregadaConRetrasoRecibeSuMotivo()
+        ' A later exit holds FAC-1002 too, not late: the reason goes to SAL-000001, where it is.
+        Ejecuta("Insert Into regrep.salidas (idsalida, id_empresa, sucursal, id_empleado, fechasalida) Values ('SAL-999999', 'EAGLE', 'MTY', '1701', CURRENT_DATE)")
+        Ejecuta("Insert Into regrep.salidasfacturas (idsalida, factura) Values ('SAL-999999', 'FAC-1002')")
         Dim Mdi = Principal()
         Dim P As New Pantalla(Paso(Sub(f)
                                        Dim Retardo = CType(f, frmSalidasIndicarMotivoRetardo)
@@ -257,8 +260,10 @@ Public Class SalidasTests
                      F.btnMotivoRetardo.PerformClick()
                  End Sub)
         Assert.Equal({"La factura no se entregó con retraso.", "Se guardó el motivo del retraso de la factura FAC-1002."}, P.Mensajes)
-        Assert.Equal("Tráfico en carretera", CStr(RepartoConfiguracionTests.Valor("Select motivoretraso From regrep.salidasfacturas Where idsalida = 'SAL-000001' And factura = 'FAC-1002'")))
+        Assert.Equal("SAL-000001 Tráfico en carretera", CStr(RepartoConfiguracionTests.Valor("Select string_agg(idsalida || ' ' || motivoretraso, ',') From regrep.salidasfacturas Where factura = 'FAC-1002' And motivoretraso <> ''")))
         Ejecuta("Update regrep.salidasfacturas Set motivoretraso = '' Where idsalida = 'SAL-000001'")
+        Ejecuta("Delete From regrep.salidasfacturas Where idsalida = 'SAL-999999'")
+        Ejecuta("Delete From regrep.salidas Where idsalida = 'SAL-999999'")
         Mdi.Close()
     End Sub
 
