@@ -99,6 +99,14 @@ Public Class EnviadosRecibidosTests
         Return Hub
     End Function
 
+    ''' <summary>A new receipt from MTY to GDL in Traspasos Recibidos, with "Traspaso..." opening the picker of TRAENV (P's step).</summary>
+    Private Shared Sub Recepcionar(ByVal F As FrmTraspasosRecibidos, ByVal P As Pantalla)
+        P.Correr(Sub() Boton(F, "btnRecepcionar").PerformClick())
+        F.cboOrigen.Text = "MTY"
+        F.cboDestino.Text = "GDL"
+        P.Correr(Sub() Boton(F, "btnBuscaOC").PerformClick())
+    End Sub
+
     Private Shared Function Enviados(ByVal F As FrmTraspasosEnviados, ByVal P As Pantalla) As DataGridView
         F.CboSucursalOriConsultaE.Text = "MTY"
         P.Correr(Sub() Boton(F, "cmdRefrescar").PerformClick())
@@ -225,10 +233,7 @@ Public Class EnviadosRecibidosTests
                                       Fila(Lista, "Movimiento", Envio)
                                       Pantalla.Control(Of Button)(d, "CmdAceptar").PerformClick()
                                   End Sub)
-            P.Correr(Sub() Boton(F, "btnRecepcionar").PerformClick())
-            F.cboOrigen.Text = "MTY"
-            F.cboDestino.Text = "GDL"
-            P.Correr(Sub() Boton(F, "btnBuscaOC").PerformClick())
+            Recepcionar(F, P)
             Assert.Equal(Envio, F.txtMovTraEnv.Text)
             Assert.Equal("Envio a recibir", F.TxtConcepto.Text)
             ' The whole sent quantity is proposed as received.
@@ -287,10 +292,7 @@ Public Class EnviadosRecibidosTests
                                   Pantalla.Control(Of Button)(d, "CmdAceptar").PerformClick()
                               End Sub)
         Try
-            P.Correr(Sub() Boton(F, "btnRecepcionar").PerformClick())
-            F.cboOrigen.Text = "MTY"
-            F.cboDestino.Text = "GDL"
-            P.Correr(Sub() Boton(F, "btnBuscaOC").PerformClick())
+            Recepcionar(F, P)
             P.Correr(Sub() Boton(F, "CmdAceptar").PerformClick())
             Recibo = CStr(Valor("Select Movimiento From MovtosInvent Where Tipo = 'TRAREC' And Movimiento1 = @M And Estatus <> 'CANCELADO'", "C08-E3"))
             P.Mensajes.Clear()
@@ -328,10 +330,7 @@ Public Class EnviadosRecibidosTests
                                  Lista.AddRange(Pantalla.Control(Of DataGridView)(d, "Grid").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Movimiento").Value)))
                                  Pantalla.Control(Of Button)(d, "CmdCancelar").PerformClick()
                              End Sub)
-            P.Correr(Sub() Boton(F, "btnRecepcionar").PerformClick())
-            F.cboOrigen.Text = "MTY"
-            F.cboDestino.Text = "GDL"
-            P.Correr(Sub() Boton(F, "btnBuscaOC").PerformClick())
+            Recepcionar(F, P)
             Assert.NotEmpty(Lista)
             Assert.DoesNotContain(Envio, Lista)
             Assert.Equal("", F.txtMovTraEnv.Text)
