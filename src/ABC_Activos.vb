@@ -383,14 +383,15 @@ salir:
 
         Comando.ExecuteNonQuery()
 
-        ' There is no GoTo before err, so a reported failure continues into the handler, shows a
-        ' second message box and returns False.
+        ' A reported failure shows its message box and returns False without reaching the
+        ' handler.
         If Comando.Parameters("@iError").Value = 1 Then
             MsgBox(Comando.Parameters("@msg").Value, MsgBoxStyle.Critical, Application.ProductName)
         Else
             MsgBox(Comando.Parameters("@msg").Value, MsgBoxStyle.Information, Application.ProductName)
             Return True
         End If
+        Return False
 
 err:
         MsgBox("Error crear solicitud de gasolina: . " + Err.Description, MsgBoxStyle.Critical, Application.ProductName)
@@ -631,8 +632,8 @@ err:
         MsgBox("Error: " & Err.Description, MsgBoxStyle.Exclamation, "SP_ConciliacionAutomatica")
     End Function
     ''' <summary>
-    ''' Same flow as ABC_solGAsolinas: True only on success, while a reported failure reaches the
-    ''' handler, shows a second box and returns False.
+    ''' Same flow as ABC_solGAsolinas: True only on success, while a reported failure shows its
+    ''' message box and returns False.
     ''' </summary>
     Public Function Deconciliar_Folios(sFolio As Integer) As Boolean
         Dim Comando As SqlClient.SqlCommand = Nothing
@@ -664,6 +665,7 @@ err:
             MsgBox(Comando.Parameters("@msg").Value, MsgBoxStyle.Information, Application.ProductName)
             Return True
         End If
+        Return False
 
 err:
         MsgBox("Error(Deconciliar_Folios): . " + Err.Description, MsgBoxStyle.Critical, Application.ProductName)

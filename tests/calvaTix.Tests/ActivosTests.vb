@@ -309,7 +309,7 @@ Public Class ActivosTests
         Assert.Equal({"Se importaron 2 folios de 2.", "Se Conciliaron los movimienos: 9001 ",
                       "Error al Intenar Conciliar el folio [9002] [Ninguna solicitud tiene el ticket con folio 9002.]",
                       "Folio 9001 desconciliado.", "El folio 9001 no está conciliado.",
-                      "Error(Deconciliar_Folios): . ", "Folio 9002 eliminado."}, P.Mensajes)
+                      "Folio 9002 eliminado."}, P.Mensajes)
     End Sub
 
     <Fact>
