@@ -56,6 +56,9 @@ Public Class Cargando : Inherits System.Windows.Forms.Form
         Me.Cancelar_Proceso_Carga = True
         ' The null check lets a repeated FormClosing skip the dispose.
         If (_Gif IsNot Nothing) Then
+            Dim Img As Image = picGif.Image
+            picGif.Image = Nothing
+            If (Img IsNot Nothing) Then Img.Dispose()
             _Gif.Close()
             _Gif.Dispose()
             _Gif = Nothing
