@@ -228,16 +228,19 @@ MError1:
             bandera(0) = MyDataReader.GetValue(0).ToString  'Nombre del responsable
             bandera(1) = MyDataReader.GetValue(1).ToString  'Nombre_Activo del responsable
             bandera(2) = MyDataReader.GetValue(2).ToString
+            MyDataReader.Close()
             Return bandera      'Se devuelve el nombre del responsable
 
         Else
             bandera(0) = "No se encontro registro" 'Nombre del responsable
             bandera(1) = "No se encontro registro" 'Nombre_Activo del responsable
             bandera(2) = "0"
+            MyDataReader.Close()
             Return bandera      'Se devuelve el nombre del responsable
         End If
         Exit Function
 MError1:
+        If MyDataReader IsNot Nothing AndAlso Not MyDataReader.IsClosed Then MyDataReader.Close()
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( ConsultasActivos 'TraerEmpActv' )")
     End Function
     ''' <summary>
@@ -1313,7 +1316,7 @@ MError1:
         sqlstr += " 	P.cantidad, RutaOdometro"
         sqlstr += " FROM  "
         sqlstr += " 	pedidos AS P  "
-        sqlstr += " 	LEFT JOIN acf.Vehiculos AS V ON (P.Referencia = V.ID_Vehiculo) "
+        sqlstr += " 	LEFT JOIN acf.Vehiculos AS V ON (P.Referencia = CAST(V.ID_Vehiculo AS NVARCHAR(50))) "
         sqlstr += " 	LEFT JOIN Nom_Empleados AS E ON (P.id_solicita = E.Id_Empleado)  "
         sqlstr += " WHERE  "
         sqlstr += " 	P.TIPO = 'COMBUSTIBLE' AND  "
@@ -1562,8 +1565,8 @@ MError1:
             ' the whole row.
             If Grid.ColumnCount - 1 >= 20 Then
                 Dim lastRow As Integer = Grid.Rows.Count
-                For i = 1 To lastRow
-                    If xlWorkSheet.Cells(i, 21).Value.ToString = "0" Then
+                For i = 2 To lastRow + 1
+                    If Not xlWorkSheet.Cells(i, 21).Value Is Nothing AndAlso xlWorkSheet.Cells(i, 21).Value.ToString = "0" Then
                         xlWorkSheet.Rows(i).Interior.Color = Color.LightSalmon
                     End If
                 Next
