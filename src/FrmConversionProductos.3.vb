@@ -24,7 +24,7 @@ Partial Public Class FrmConversionProductos
             While RecordReader.Read()
                 Barra.Value = contador
 
-                Grid.Rows.Add(Trim(RecordReader.Item("Id_Sucursal")), Trim(RecordReader.Item("Movimiento")), Trim(RecordReader.Item("TipoMovimiento")), Trim(RecordReader.Item("Folio")), Trim(RecordReader.Item("Estatus")), Format(RecordReader.Item("Fecha"), "dd/MM/yyyy"), Trim(RecordReader.Item("Concepto")), Trim(RecordReader.Item("CantidadSalida")), Trim(RecordReader.Item("CantidadEntrada")), Format(RecordReader.Item("Fum"), "dd/MM/yyyy hh:mm:ss"), Trim(RecordReader.Item("id_Usuario")))
+                Grid.Rows.Add(Trim(RecordReader.Item("Id_Sucursal")), Trim(RecordReader.Item("Movimiento")), Trim(RecordReader.Item("TipoMovimiento")), Trim(RecordReader.Item("Folio")), Trim(RecordReader.Item("Estatus")), Format(RecordReader.Item("Fecha"), "dd/MM/yyyy"), Trim(RecordReader.Item("Concepto")), Trim(RecordReader.Item("CantidadSalida")), Trim(RecordReader.Item("CantidadEntrada")), Format(RecordReader.Item("Fum"), "dd/MM/yyyy HH:mm:ss"), Trim(RecordReader.Item("id_Usuario")))
                 ' Statuses are compared trimmed and upper-cased. A status other than the three
                 ' handled here gets no row colouring, only the status cell override below.
                 If Trim(RecordReader.Item("Estatus")).ToString().ToUpper() = "CAPTURA" Then
@@ -109,6 +109,7 @@ Partial Public Class FrmConversionProductos
         Exit Sub
 2950:
         Cursor = Cursors.Default
+        If RecordReader IsNot Nothing AndAlso Not RecordReader.IsClosed Then RecordReader.Close()
         RecordReader = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGrid )")
     End Sub
@@ -312,6 +313,7 @@ Partial Public Class FrmConversionProductos
         Exit Function
 
 2950:
+        If RecordReader IsNot Nothing AndAlso Not RecordReader.IsClosed Then RecordReader.Close()
         RecordReader = Nothing
         TraerDatosMovimientoSinInv = False
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( TraerDatosMovimientoSinInv )")
@@ -377,6 +379,7 @@ Partial Public Class FrmConversionProductos
         Exit Sub
 2950:
         Cursor = Cursors.Default
+        If RecordReader IsNot Nothing AndAlso Not RecordReader.IsClosed Then RecordReader.Close()
         RecordReader = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGridDetalle )")
 
