@@ -129,8 +129,13 @@ Partial Public Class FrmConversionProductos
         Exit Sub
 Falla:
         MsgBox(Err.Description, MsgBoxStyle.Critical, Str(Err.Number) & "Al traer articulo")
-        TxtArticuloS.Text = ""
-        TxtArticuloS.Focus()
+        If iOpc = 2 Then
+            TxtArticuloE.Text = ""
+            TxtArticuloE.Focus()
+        Else
+            TxtArticuloS.Text = ""
+            TxtArticuloS.Focus()
+        End If
     End Sub
     ''' <summary>
     ''' Runs the lookup every time focus leaves the box, even if the code is unchanged.
@@ -225,9 +230,9 @@ Falla:
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevamente", MsgBoxStyle.Information, "No ahi Articulo seleccinado")
             Exit Sub
         Else
-            ' The grid's row index is used as the table's row index, which matches only while the
-            ' grid shows the table in its own order, unsorted and unfiltered.
-            dtDetalleMovtoConverInv.Rows(GridArti.CurrentRow.Index).Delete()
+            ' The row is taken from the grid's bound item, so the line removed is the one shown
+            ' in the current grid row whatever its order.
+            CType(GridArti.CurrentRow.DataBoundItem, DataRowView).Row.Delete()
             GridArti.DataSource = dtDetalleMovtoConverInv
             TotalesCotizacion()
         End If
@@ -355,6 +360,7 @@ Falla:
                 Dim TraeDatos As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(instruccionsql, Glb_cnnServer)
                 Dim Lector As System.Data.SqlClient.SqlDataReader
                 Lector = TraeDatos.ExecuteReader
+                Try
                 If Lector.HasRows Then
                     ' If the query returns several rows, the last one sets the header fields. With
                     ' no rows, the fields keep whatever the report file defines.
@@ -372,7 +378,12 @@ Falla:
                 ' The reader must be closed before GeneraReporteMovtoAlmacen runs its own query on
                 ' Glb_cnnServer, because a SqlClient connection without MARS allows only one open
                 ' reader at a time.
-                Lector.Close()
+                Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Critical, "Error al generar reporte")
+                    Exit Sub
+                Finally
+                    Lector.Close()
+                End Try
                 Lector = Nothing
                 'Traemos la información adecuada para poblar el reporte
                 DtMovtoConver = GeneraReporteMovtoAlmacen(MdiPrincipal.CboEmpresas.Text.Trim, Trim(sMovimiento))
@@ -430,6 +441,7 @@ Falla:
 
         Exit Function
 Falla:
+        If Lector IsNot Nothing Then Lector.Close()
         Lector = Nothing
         GeneraReporteMovtoAlmacen.Rows.Clear()
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( GeneraReporteMovtoAlmacen ) ")
