@@ -12,7 +12,7 @@ Partial Public Class FrmGasolinas
 
         If esMidaza Then
             tab_Conciliar.TabPages(0).Text = "ARY"
-            tab_Conciliar.TabPages(0).Text = ""
+            tab_Conciliar.TabPages(1).Text = ""
         End If
 
         _consActivos.LlenaProvedores(cmb_provedor)
