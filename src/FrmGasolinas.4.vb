@@ -17,6 +17,12 @@ Partial Public Class FrmGasolinas
             MsgBox("Inserte nuevo odometro por favor.")
             Return False
         End If
+        Dim odometroNuevo As Decimal = 0
+        If Not Decimal.TryParse(txt_nuevoOdometro.Text.ToString, odometroNuevo) Then
+            MsgBox("El nuevo odometro no tiene un valor numérico válido.")
+            txt_nuevoOdometro.Focus()
+            Return False
+        End If
 
         If cmb_provedor.SelectedIndex = -1 Then
             MsgBox("Seleccione un provedor por favor.")
@@ -81,8 +87,8 @@ Partial Public Class FrmGasolinas
         ' (cancel) sends "8". Only the modify call sends the detail lines; the other two pass
         ' Nothing.
         If Accion = 1 Then ' Nuevo Registro
-            ' Decimal.Parse throws if the new odometer text is not numeric. The checks above only
-            ' ensure it is not empty. SelectedValue is non-null here because SelectedIndex = -1
+            ' The checks above ensure the new odometer text is numeric, so Decimal.Parse does not
+            ' throw. SelectedValue is non-null here because SelectedIndex = -1
             ' was already rejected.
             If _absActivos.ABC_solGAsolinas(cmb_sucursalnew.Text, id_vehiculo, empP, "", "COMBUSTIBLE", dtp_fechaSol.Value,
                                              cmb_provedor.SelectedValue.ToString, txt_Concepto.Text, 0, 0, 0, 0,
@@ -198,9 +204,10 @@ Partial Public Class FrmGasolinas
             btn_Prestamo.Enabled = True
         Else
             btn_Prestamo.Enabled = False
-            ' Only the displayed name is cleared. id_EmpleadoPrestamos keeps its value, and
-            ' RedireccionAccion uses that field when it picks empP.
+            ' The displayed name and id_EmpleadoPrestamos are both cleared, so RedireccionAccion
+            ' falls back to id_Empleado when it picks empP.
             Nom_EmpleadoPrestamo.Clear()
+            id_EmpleadoPrestamos = ""
         End If
     End Sub
 
