@@ -12,8 +12,8 @@ Partial Public Class FrmGasolinas
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Both sets of total boxes get the same values. The line count comes from dtDetallePedido,
-    ''' while the sums come from the grid rows.
+    ''' Both sets of total boxes get the same values. The line count and the sums both come
+    ''' from the grid rows.
     ''' </summary>
     Private Sub contarysumar()
         Dim sumSubtotal As Double = 0.0
@@ -22,8 +22,9 @@ Partial Public Class FrmGasolinas
         Dim sumTotal As Double = 0.0
         Dim Sumreal As Double = 0.0
         Dim conteoRenglones As Integer
-        conteoRenglones = dtDetallePedido.Rows.Count
+        conteoRenglones = 0
         For Each row As DataGridViewRow In DGV_Detalle.Rows
+            If Not row.IsNewRow Then conteoRenglones += 1
             ' Verificar que la celda no sea DBNull antes de convertirla
             If Not IsDBNull(row.Cells("Subtotal").Value) Then
                 ' A cell holding Nothing passes the DBNull check and converts to 0, so blank new
@@ -307,7 +308,7 @@ ErrorCarga:
         Else
             ruta = rutaXMLIMAGE
             Try
-                Dim reader As XmlTextReader = New XmlTextReader(rutaXMLIMAGE)
+                Using reader As XmlTextReader = New XmlTextReader(rutaXMLIMAGE)
                 ' With no resolver, DTDs and external references named in the file are not fetched
                 ' while it is read.
                 reader.XmlResolver = Nothing
@@ -318,6 +319,7 @@ ErrorCarga:
                 ' path to the XML text itself; the upload further down reads the file again
                 ' through ruta.
                 rutaXMLIMAGE = myXml.Value.ToString
+                End Using
             Catch ex As Exception
 
                 MsgBox("El XML que quiere importar no tiene el formato correcto, favor de abrirlo con un explorador web como EDGE." &
@@ -464,8 +466,8 @@ ErrorCarga:
             ' passed to the upload below.
             Dim rutaSaveAzure As String = "Ticket/" & tipeFile & "/" & Efecto
 
-            ' If the upload throws, the Catch below shows the message, the staged row stays in
-            ' dtDetallePedido, and the next successful import copies it to the grid as well.
+            ' If the upload throws, the Catch below shows the message and clears the staged row
+            ' from dtDetallePedido, so the next import does not copy it to the grid.
             Await AzureBlobs.UploadFilesAsyncGasolinas(Efecto, tipeFile, fileContent, "Ticket")
 
 
@@ -500,6 +502,7 @@ ErrorCarga:
             contarysumar()
 
         Catch ex As Exception
+            dtDetallePedido.Rows.Clear()
             MsgBox(ex.Message)
             Exit Sub
         End Try

@@ -177,6 +177,7 @@ Public Class ActivosTests
                                       Texto(F, "txt_total_o").Text = "458.25"
                                       Boton(F, "Button7").PerformClick()
                                       Esperar(Function() F.DGV_Detalle.Rows.Count = 1)
+                                      Assert.Equal("1", Texto(F, "lbl1_Renglones").Text)
                                       Boton(F, "CmdAceptar").PerformClick()
                                   End Sub)
                          Assert.Equal({"Ingrese los litros del ticket, por favor.", "Solicitud " & Pedido & " modificada."}, P.Mensajes)
