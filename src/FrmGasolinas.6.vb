@@ -87,6 +87,13 @@ Partial Public Class FrmGasolinas
             Exit Sub
         End If
 
+        Dim litrosValor As Double
+        Dim totalValor As Double
+        If Not Double.TryParse(txt_litros_o.Text, litrosValor) OrElse Not Double.TryParse(txt_total_o.Text, totalValor) Then
+            MsgBox("Los litros y el total deben ser numéricos.")
+            Exit Sub
+        End If
+
         If rutaXMLIMAGE.Length = 0 Or txt_oxxoT.Text.Length = 0 Then
             MsgBox("Se tiene que agregar el ticket.")
             Exit Sub
@@ -121,7 +128,7 @@ Partial Public Class FrmGasolinas
         nuevoRenglon2.Cells("articulo").Value = "15101514"
         nuevoRenglon2.Cells("Fecha").Value = dtp_fecha_o.Value
         nuevoRenglon2.Cells("concepto").Value = "COMBUSTIBLE"
-        ' Litros and total must parse as Double in the current culture; otherwise Parse throws.
+        ' Litros and total were checked above to parse as Double in the current culture.
         nuevoRenglon2.Cells("cantidad").Value = Double.Parse(txt_litros_o.Text.ToString)
         nuevoRenglon2.Cells("Subtotal").Value = 0
         nuevoRenglon2.Cells("impuestos").Value = 0
@@ -199,7 +206,7 @@ Partial Public Class FrmGasolinas
                 ' Limpiamos las variables en caso de error
                 rutaOdometroLocal = ""
                 urlAzureOdometroFinal = ""
-                txt_Odometro.Clear()
+                txt_odo.Clear()
             Finally
                 btn_sel_odometro.Enabled = True
                 Me.Cursor = Cursors.Default ' Restauramos el cursor
