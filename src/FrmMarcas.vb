@@ -125,6 +125,7 @@ L0:
     Text = My.Application.Info.ProductName & " (" & Registros & ") Marcas Encontradas "
     Exit Function
 L0:
+    If Reg IsNot Nothing AndAlso Not Reg.IsClosed Then Reg.Close()
     Reg = Nothing
     MsgBox(Err.Description, vbOKOnly, "Error (RellenaGrid)")
   End Function 'TraerDatos
@@ -244,6 +245,7 @@ L0:
     Exit Sub
 L0:
     Cursor = Cursors.Default
+    If Reg IsNot Nothing AndAlso Not Reg.IsClosed Then Reg.Close()
     MsgBox(Err.Description, vbOKOnly, "Error ( RellenaGrid )")
   End Sub
   Public Function Insertar() As Boolean
@@ -318,10 +320,10 @@ L0:
     Return True
   End Function
   Private Function EliminarMarca(ByVal Id As Integer) As Boolean
+    Dim transaccion As SqlTransaction = Nothing
     Try
       Cursor = Cursors.Default
       Dim Instruc As String = ""
-      Dim transaccion As SqlTransaction
       ' The delete runs in its own transaction on the shared connection. A failure shows a message
       ' and returns False. The caller resets the form either way.
       transaccion = Glb_cnnServer.BeginTransaction
@@ -337,6 +339,7 @@ L0:
     Catch ex As Exception
       EliminarMarca = False
       MsgBox(Err.Description, vbOKOnly, "Error ( EliminarMarca )")
+      If transaccion IsNot Nothing Then transaccion.Dispose()
     End Try
   End Function
   Private Sub cmdAceptar_Click(sender As System.Object, e As System.EventArgs) Handles CmdAceptar.Click
