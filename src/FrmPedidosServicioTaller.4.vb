@@ -212,6 +212,9 @@ Error_RellenaGridPedidosArti:
 
         Me.Cursor = Cursors.Default
 
+        If drTmpP IsNot Nothing Then drTmpP.Close()
+        If dr IsNot Nothing Then dr.Close()
+
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error (RellenaGridPedidosArti)")
 
 
