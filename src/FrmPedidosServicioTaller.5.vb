@@ -101,6 +101,7 @@ Partial Public Class FrmPedidosServicioTaller
 ' printed.
 MyError:
         Me.Cursor = Cursors.Default
+        If MilectorSql IsNot Nothing AndAlso Not MilectorSql.IsClosed Then MilectorSql.Close()
         MilectorSql = Nothing
         GeneraReportePedido = False
         MsgBox(Err.Description, , "Error ( GeneraReportePedidos)")
@@ -310,11 +311,11 @@ MyError:
                 Case "TABPEDIDOS"
                     '28NOV2023
                     NetVariables.AccionPedidos = 0
-                    Me.Dispose()
 
 
                     TabPedidos.Parent = SSTab
                     TabArticulos.Parent = Nothing
+                    Me.Dispose()
                 Case "TABDATOSGRALES", "TABARTICULOS"
                     TabArticulos.Parent = Nothing
                     TabPedidos.Parent = SSTab
