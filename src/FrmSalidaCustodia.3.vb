@@ -43,7 +43,7 @@ Partial Public Class FrmSalidaCustodia
                               Trim(dr("Articulos")),
                               Trim(dr("Recibe")),
                               Trim(dr("Entrega")),
-                              Strings.Format(dr("Fum"), "dd/MM/yyyy hh:mm:ss"),
+                              Strings.Format(dr("Fum"), "dd/MM/yyyy HH:mm:ss"),
                               Trim(dr("id_Usuario"))
                               )
 
@@ -119,6 +119,7 @@ Partial Public Class FrmSalidaCustodia
         Exit Sub
 L0:
         Me.Cursor = Cursors.Default
+        If dr IsNot Nothing Then dr.Close()
         dr = Nothing
         MsgBox(Err.Description, vbOKOnly, "Error ( RellenaGrid )")
     End Sub
@@ -311,6 +312,7 @@ L0:
 
         Exit Function
 L0:
+        If dr IsNot Nothing Then dr.Close()
         dr = Nothing
         TraerDatosMovimientoSinInv = False
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( TraerDatosMovimientoSinInv )")
@@ -325,8 +327,7 @@ L0:
         Sql = "SELECT D.movimiento,D.renglon,D.articulo,D.cantidad ,B.Nombre , B.unidad_operacion  "
         Sql = Sql & " FROM movtosSinInvDet D"
         ' The left join keeps lines whose article is missing from the catalogue. Nombre then comes
-        ' through ToString as empty text. A NULL unidad_operacion still raises at the Trim, and
-        ' that goes to L0.
+        ' through ToString as empty text, and so does a NULL unidad_operacion.
         Sql = Sql & " left join articulosSinInv B on D.articulo=B.articulo "
         Sql = Sql & " WHERE D.id_empresa = @id_empresa"
         Sql = Sql & " AND D.movimiento = @movimiento "
@@ -351,7 +352,7 @@ L0:
                 RowTemDetalle("Renglon") = Trim(dr("Renglon"))
                 RowTemDetalle("Articulo") = Trim(dr("articulo"))
                 RowTemDetalle("Descripcion") = dr("Nombre").ToString.Trim
-                RowTemDetalle("UnidadOperacion") = Trim(dr("unidad_operacion"))
+                RowTemDetalle("UnidadOperacion") = dr("unidad_operacion").ToString.Trim
                 RowTemDetalle("cantidad") = dr("cantidad")
                 RowTemDetalle("movimiento") = Trim(dr("movimiento"))
                 dtDetalleMovtosSinInv.Rows.Add(RowTemDetalle)
@@ -371,6 +372,7 @@ L0:
         Exit Sub
 L0:
         Me.Cursor = Cursors.Default
+        If dr IsNot Nothing Then dr.Close()
         dr = Nothing
         MsgBox(Err.Description, vbOKOnly, "Error ( RellenaGridDetalle )")
     End Sub
