@@ -136,9 +136,7 @@ L0:
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevamente", MsgBoxStyle.Information, "No ahi Articulo seleccinado")
             Exit Sub
         Else
-            ' The grid row index is used as the DataTable row index, so the grid must stay bound
-            ' to dtDetalleMovtosSinInv in the same order, with no sorting or filtering.
-            dtDetalleMovtosSinInv.Rows(GridArti.CurrentRow.Index).Delete()
+            CType(GridArti.CurrentRow.DataBoundItem, DataRowView).Row.Delete()
             GridArti.DataSource = dtDetalleMovtosSinInv
             TotalesCotizacion()
         End If
@@ -164,9 +162,9 @@ L0:
 #Region "CONTROL DE TABS"
     Public Sub TotalesCotizacion()
         If dtDetalleMovtosSinInv.Rows.Count > 0 Then
-            ' count(Articulo) counts lines that have an article, not units. For three lines with
-            ' quantities 2, 5 and 1, both totals show 3.
-            TxtTotArticulos.Text = FormatNumber(dtDetalleMovtosSinInv.Compute("count(Articulo)", ""), 0)
+            ' sum(cantidad) adds the units of all lines. For three lines with quantities 2, 5 and
+            ' 1, the article total shows 8 and the line total shows 3.
+            TxtTotArticulos.Text = FormatNumber(dtDetalleMovtosSinInv.Compute("sum(cantidad)", ""), 0)
             TxtTotRenglones.Text = FormatNumber(dtDetalleMovtosSinInv.Rows.Count, 0)
         Else
             TxtTotArticulos.Text = 0
@@ -271,6 +269,7 @@ L0:
             sSql = EstableceSqlReporteMovtosAlmacen(Trim(sVariable), sTipoMovto)
             Dim oCmd As New SqlClient.SqlCommand(sSql, Glb_cnnServer)
             Dim rsMovtoInv As SqlClient.SqlDataReader = oCmd.ExecuteReader
+            Try
 
             If rsMovtoInv.HasRows Then
                 ' These formulas are overwritten on every row read, so the report header shows the
@@ -290,10 +289,12 @@ L0:
                     Reporte.DataDefinition.FormulaFields.Item("id_Usuario").Text = "'" & Trim(rsMovtoInv.Item("id_Usuario")) & "'"
                 End While
             End If
+            Finally
             ' Close this reader before GeneraReporteMovtoSinInvAlmacen runs, because both use
             ' Glb_cnnServer and a SqlConnection without MARS allows only one open reader at a
             ' time.
             rsMovtoInv.Close()
+            End Try
             rsMovtoInv = Nothing
 
             DtMovtoSinInv = GeneraReporteMovtoSinInvAlmacen(MdiPrincipal.CboEmpresas.Text.Trim, Trim(sVariable))
@@ -344,6 +345,7 @@ L0:
 ' L0 is reached only on error, because the normal path returns first. On error the caller gets an
 ' empty table, so the report still opens without detail lines.
 L0:
+        If Not rsMovtoInv Is Nothing Then rsMovtoInv.Close()
         rsMovtoInv = Nothing
         DtMovtoSinInv.Rows.Clear()
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( GeneraReporteMovtoSinInvAlmacen ) ")

@@ -255,6 +255,7 @@ Public Class ConversionTests
             Assert.Empty(Clic(F, "cmdAgregaaArt"))
         Next
         Assert.Equal(2, F.GridArti.Rows.Count)
+        Assert.Equal("3", F.TxtTotArticulos.Text)
         Dim M As List(Of String) = Clic(F, "CmdAceptar")
         Assert.EndsWith("se ha modificado satisfactoriamente", M.Last())
         F.txtMovimientoConsulta.Text = Movimiento
@@ -286,6 +287,16 @@ Public Class ConversionTests
     Public Sub UnaSalidaDeCustodiaEnCapturaSeElimina()
         Dim F As FrmSalidaCustodia = NuevaSalida("ANA RUIZ").Item1
         Dim Movimiento As String = F.txtMovimiento.Text
+        For Each Articulo In {"C0001", "C0003"}
+            Teclea(F, "TxtCodigoArticulo", Articulo)
+            F.CmbCantidad.Text = "1"
+            Clic(F, "cmdAgregaaArt")
+        Next
+        ' Sorted by article, the line removed is the one in the current grid row.
+        F.GridArti.Sort(F.GridArti.Columns("Articulo"), System.ComponentModel.ListSortDirection.Descending)
+        F.GridArti.CurrentCell = F.GridArti.Rows(1).Cells("Articulo")
+        Clic(F, "cmdQuitarArt")
+        Assert.Equal({"C0003"}, Columna(F.GridArti, "Articulo"))
         Clic(F, "CmdCancela")
         Lista(F, Movimiento)
         Assert.Equal("El Movimiento se Elimino satisfactoriamente ", Clic(F, "cmdEliminar").Last())
