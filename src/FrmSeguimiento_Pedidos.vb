@@ -27,7 +27,7 @@ Public Class FrmSeguimiento_Pedidos
         ' A row that has no reception yet ("-") and whose estimated arrival has already passed is
         ' painted red.
         If fechaRecepcion = "-" AndAlso IsDate(fechaEstimada) Then
-            If Convert.ToDateTime(fechaEstimada) < DateTime.Now Then
+            If Convert.ToDateTime(fechaEstimada) < DateTime.Today Then
                 drv.DefaultCellStyle.BackColor = Color.Red
             End If
         End If
@@ -50,6 +50,8 @@ Public Class FrmSeguimiento_Pedidos
         Dim fechaInicioFinalizada As DateTime = New DateTime(fechaInicio.Year, fechaInicio.Month, fechaInicio.Day, 0, 0, 0)
         Dim fechaFin As DateTime = dtp_Fin.Value
         Dim fechaFinFinalizada As DateTime = New DateTime(fechaFin.Year, fechaFin.Month, fechaFin.Day, 23, 59, 59)
+        Dim proveedor As Integer = 0
+        Integer.TryParse(txtProveedorConsulta.Text, proveedor)
 
         ' A blank tracking or item filter is sent as "0" rather than an empty string.
         Dim ss As New Dictionary(Of String, Object) From {
@@ -62,7 +64,7 @@ Public Class FrmSeguimiento_Pedidos
             {"@Estatus", cmbEstatus.Text},
             {"@FechaInicio", fechaInicioFinalizada},
             {"@FechaFin", fechaFinFinalizada},
-            {"@Proveedor", If(String.IsNullOrWhiteSpace(txtProveedorConsulta.Text), 0, CInt(txtProveedorConsulta.Text))},
+            {"@Proveedor", If(String.IsNullOrWhiteSpace(txtProveedorConsulta.Text), 0, proveedor)},
             {"@Empresa", Glb_Id_Empresa},
             {"@iError", 0},
             {"@msg", ""}
@@ -146,7 +148,7 @@ Public Class FrmSeguimiento_Pedidos
                 Dim iniciotrans As Date = DateTime.ParseExact(fecha_recepcion, "yyyy-MM-dd", Nothing)
                 Dim iniciotrans2 As Date = DateTime.ParseExact(fecha_estimada_utilizar, "yyyy-MM-dd", Nothing)
 
-                Dim dias1 As Integer = CInt(DateDiff(DateInterval.Day, iniciotrans, iniciotrans2))
+                Dim dias1 As Integer = Math.Max(0, CInt(DateDiff(DateInterval.Day, iniciotrans, iniciotrans2)))
                 Dim dias2 As Integer = CInt(DateDiff(DateInterval.Day, iniciotrans, Date.Now))
 
                 ' Maximum is the planned transit length in days, and Value is the elapsed days
