@@ -74,8 +74,8 @@ Partial Public Class FrmTraspasos
 
         DpFechaIni.Format = DateTimePickerFormat.Custom
         DpFechaFin.Format = DateTimePickerFormat.Custom
-        DpFechaIni.CustomFormat = "dd/MM/yyyy hh:mm:ss:mmm"
-        DpFechaFin.CustomFormat = "dd/MM/yyyy hh:mm:ss:mmm"
+        DpFechaIni.CustomFormat = "dd/MM/yyyy HH:mm:ss"
+        DpFechaFin.CustomFormat = "dd/MM/yyyy HH:mm:ss"
 
         ' The destination list is filled with option 1 and True, and the origin list with option 2
         ' and False. Both are filtered by the current company and user group.
