@@ -60,7 +60,7 @@ Partial Public Class FrmTraspasos
                     ' Rows.Add is positional, so the order of these values must match the column
                     ' order of Grid. Amounts show two decimals: 1234.5 shows as "1,234.50" under a
                     ' locale that groups with commas.
-                    Grid.Rows.Add(Trim(Sqltext("Movimiento")), Trim(Sqltext("TipoMovimiento")), Trim(Sqltext("FolioAlmacen")), Trim(Sqltext("SucDestino")), Trim(Sqltext("SucOrigen")), Trim(Sqltext("Estatus")), Trim(Sqltext("TraEnv")), Trim(Sqltext("TraRec")), Format(Sqltext("Fecha"), "dd/MM/yyyy"), Format(Sqltext("FechaEnvio"), "dd/MM/yyyy"), Format(Sqltext("FechaRecepcion"), "dd/MM/yyyy"), Trim(Sqltext("Comentarios")), Trim(Sqltext("Renglones")), Trim(Sqltext("CantArt")), FormatNumber(Sqltext("SubTotal"), 2), FormatNumber(Sqltext("ImpIva"), 2), FormatNumber(Sqltext("Importe"), 2), Format(Sqltext("Fum"), "dd/MM/yyyy hh:mm:ss"), Trim(Sqltext("id_Usuario")))
+                    Grid.Rows.Add(Trim(Sqltext("Movimiento")), Trim(Sqltext("TipoMovimiento")), Trim(Sqltext("FolioAlmacen")), Trim(Sqltext("SucDestino")), Trim(Sqltext("SucOrigen")), Trim(Sqltext("Estatus")), Trim(Sqltext("TraEnv")), Trim(Sqltext("TraRec")), Format(Sqltext("Fecha"), "dd/MM/yyyy"), Format(Sqltext("FechaEnvio"), "dd/MM/yyyy"), Format(Sqltext("FechaRecepcion"), "dd/MM/yyyy"), Trim(Sqltext("Comentarios")), Trim(Sqltext("Renglones")), Trim(Sqltext("CantArt")), FormatNumber(Sqltext("SubTotal"), 2), FormatNumber(Sqltext("ImpIva"), 2), FormatNumber(Sqltext("Importe"), 2), Format(Sqltext("Fum"), "dd/MM/yyyy HH:mm:ss"), Trim(Sqltext("id_Usuario")))
 
                     ' Status is compared after Trim and ToUpper, so "Pendiente " matches
                     ' "PENDIENTE". A status not listed here keeps the grid's default colours.
@@ -158,8 +158,8 @@ Partial Public Class FrmTraspasos
                     ' CFDI_Traslado or XML_Traslado into an empty cell. The empty string between
                     ' them fills the column in between, so removing it would shift XML_Traslado
                     ' one column left.
-                    GridEnviados.Rows.Add(Trim(Sqltext("SucOrigen")), Trim(Sqltext("Movimiento")), Trim(Sqltext("TipoMovimiento")), Trim(Sqltext("FolioAlmacen")), Trim(Sqltext("SucDestino")), Trim(Sqltext("Movimiento1")), Trim(Sqltext("TipoMovimiento1")), Trim(Sqltext("FolioAlmacen1")), Trim(Sqltext("Estatus")), Trim(Sqltext("Poliza")), Format(Sqltext("Fecha"), "dd/MM/yyyy"), Trim(Sqltext("Concepto")), Trim(Sqltext("Renglones")), Trim(Sqltext("CantArt")), FormatNumber(Sqltext("SubTotal"), 2), FormatNumber(Sqltext("ImpIva"), 2), FormatNumber(Sqltext("Importe"), 2), Format(Sqltext("Fum"), "dd/MM/yyyy hh:mm:ss"), Trim(Sqltext("id_Usuario")), Trim(Sqltext("Entrada_Salida")), Trim(Sqltext("CFDI_Traslado").ToString), "", Trim(Sqltext("XML_Traslado").ToString))
-                    If Trim(Sqltext("CFDI_Traslado")) <> "" Then
+                    GridEnviados.Rows.Add(Trim(Sqltext("SucOrigen")), Trim(Sqltext("Movimiento")), Trim(Sqltext("TipoMovimiento")), Trim(Sqltext("FolioAlmacen")), Trim(Sqltext("SucDestino")), Trim(Sqltext("Movimiento1")), Trim(Sqltext("TipoMovimiento1")), Trim(Sqltext("FolioAlmacen1")), Trim(Sqltext("Estatus")), Trim(Sqltext("Poliza")), Format(Sqltext("Fecha"), "dd/MM/yyyy"), Trim(Sqltext("Concepto")), Trim(Sqltext("Renglones")), Trim(Sqltext("CantArt")), FormatNumber(Sqltext("SubTotal"), 2), FormatNumber(Sqltext("ImpIva"), 2), FormatNumber(Sqltext("Importe"), 2), Format(Sqltext("Fum"), "dd/MM/yyyy HH:mm:ss"), Trim(Sqltext("id_Usuario")), Trim(Sqltext("Entrada_Salida")), Trim(Sqltext("CFDI_Traslado").ToString), "", Trim(Sqltext("XML_Traslado").ToString))
+                    If Trim(Sqltext("CFDI_Traslado").ToString) <> "" Then
                         Trim(Sqltext("CFDI_Traslado").ToString)
                     End If
                     ' Within each status, Entrada_Salida decides which side is coloured. TS
@@ -288,7 +288,7 @@ Partial Public Class FrmTraspasos
                     ' ES, but the colouring below reads Entrada_Salida. The result must return
                     ' both names, because reading a missing column raises an error that goes to
                     ' Carga.
-                    GridRecibidos.Rows.Add(Trim(Sqltext("SucOrigen")), Trim(Sqltext("Movimiento")), Trim(Sqltext("TipoMovimiento")), Trim(Sqltext("FolioAlmacen")), Trim(Sqltext("SucDestino")), Trim(Sqltext("Movimiento1")), Trim(Sqltext("TipoMovimiento1")), Trim(Sqltext("FolioAlmacen1")), Trim(Sqltext("Estatus")), Trim(Sqltext("Poliza")), Format(Sqltext("Fecha"), "dd/MM/yyyy"), Trim(Sqltext("Concepto")), Trim(Sqltext("Renglones")), Trim(Sqltext("CantArt")), FormatNumber(Sqltext("SubTotal"), 2), FormatNumber(Sqltext("ImpIva"), 2), FormatNumber(Sqltext("Importe"), 2), Format(Sqltext("Fum"), "dd/MM/yyyy hh:mm:ss"), Trim(Sqltext("id_Usuario")), Trim(Sqltext("ES")))
+                    GridRecibidos.Rows.Add(Trim(Sqltext("SucOrigen")), Trim(Sqltext("Movimiento")), Trim(Sqltext("TipoMovimiento")), Trim(Sqltext("FolioAlmacen")), Trim(Sqltext("SucDestino")), Trim(Sqltext("Movimiento1")), Trim(Sqltext("TipoMovimiento1")), Trim(Sqltext("FolioAlmacen1")), Trim(Sqltext("Estatus")), Trim(Sqltext("Poliza")), Format(Sqltext("Fecha"), "dd/MM/yyyy"), Trim(Sqltext("Concepto")), Trim(Sqltext("Renglones")), Trim(Sqltext("CantArt")), FormatNumber(Sqltext("SubTotal"), 2), FormatNumber(Sqltext("ImpIva"), 2), FormatNumber(Sqltext("Importe"), 2), Format(Sqltext("Fum"), "dd/MM/yyyy HH:mm:ss"), Trim(Sqltext("id_Usuario")), Trim(Sqltext("ES")))
 
                     If Trim(Sqltext("Estatus")).ToString.ToUpper = "CAPTURA" Then
                         GridRecibidos.Rows.Item(GridRecibidos.Rows.Count - 1).DefaultCellStyle.BackColor = Color.LightGray
@@ -392,6 +392,7 @@ Partial Public Class FrmTraspasos
 Carga:
         ' Restoring the cursor here keeps the form from staying in the wait state after a failure.
         Me.Cursor = Cursors.Default
+        If Sqltext IsNot Nothing Then Sqltext.Close()
         Sqltext = Nothing
         MsgBox(Err.Description, , "Error ( RellenaGrid )")
     End Sub
