@@ -42,6 +42,10 @@ Partial Public Class FrmTraspasos
     End Sub
 
     Private Sub cmdModificar_Click(sender As Object, e As EventArgs) Handles cmdModificar.Click
+        If Grid.Rows.Count < 1 OrElse Grid.CurrentCell Is Nothing Then
+            MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", vbInformation, "Celda Invalida")
+            Exit Sub
+        End If
         glb_iAccionTraspasos = 2
         MovimientoInv = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColMovimiento").Value.ToString
         sOrigen = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColSucursalori").Value.ToString
@@ -141,10 +145,9 @@ L0:
         Sucursal_Ori = Grid.Rows(Grid.CurrentCell.RowIndex).Cells("ColSucursalOri").Value.ToString
         sTipoMovimiento = Grid.Rows(iFila).Cells("ColTipoMovimiento").Value
         EstatusMovimientoInv = DameValorMovtoAlmacen(Glb_Id_Empresa, Sucursal_Ori, Movto, "Estatus")
-        ' This comparison is exact and case-sensitive, unlike the trimmed upper-case check inside
-        ' Solicitar. A status such as "Captura" or one with trailing spaces never reaches the
-        ' confirmation and gives no message.
-        If EstatusMovimientoInv = "CAPTURA" Then
+        ' This comparison is trimmed and in upper case, like the check inside Solicitar. A status
+        ' other than CAPTURA never reaches the confirmation and gives no message.
+        If UCase(Trim(EstatusMovimientoInv)) = "CAPTURA" Then
             Solicitar(sTipoMovimiento, Movto, Sucursal_Ori)
         End If
     End Sub
@@ -219,16 +222,17 @@ L0:
             Call DatosEmpresa(Glb_Id_Empresa)
             ' Crystal formula text must be a string literal, so each value is wrapped in single
             ' quotes.
-            Reporte.DataDefinition.FormulaFields.Item("Empresa").Text = "'" & Trim(GLb_NombreEmpresa) & "'"
-            Reporte.DataDefinition.FormulaFields.Item("CiudadEdoPaisEmpresa").Text = "'" & Trim(Glb_CiudadEdoPaisEmpresa) & "'"
-            Reporte.DataDefinition.FormulaFields.Item("DireccionEmpresa").Text = "'" & Trim(Glb_DomicilioEmpresa) & "'"
-            Reporte.DataDefinition.FormulaFields.Item("RFCEmpresa").Text = "'" & Trim(Glb_Rfc_Empresa) & "'"
-            Reporte.DataDefinition.FormulaFields.Item("TelefonoEmpresa").Text = "'" & Trim(Glb_TelefonoEmpresa) & "'"
+            Reporte.DataDefinition.FormulaFields.Item("Empresa").Text = "'" & Replace(Trim(GLb_NombreEmpresa), "'", "''") & "'"
+            Reporte.DataDefinition.FormulaFields.Item("CiudadEdoPaisEmpresa").Text = "'" & Replace(Trim(Glb_CiudadEdoPaisEmpresa), "'", "''") & "'"
+            Reporte.DataDefinition.FormulaFields.Item("DireccionEmpresa").Text = "'" & Replace(Trim(Glb_DomicilioEmpresa), "'", "''") & "'"
+            Reporte.DataDefinition.FormulaFields.Item("RFCEmpresa").Text = "'" & Replace(Trim(Glb_Rfc_Empresa), "'", "''") & "'"
+            Reporte.DataDefinition.FormulaFields.Item("TelefonoEmpresa").Text = "'" & Replace(Trim(Glb_TelefonoEmpresa), "'", "''") & "'"
 
             sSql = EstableceSqlReporteMovtosAlmacen(Trim(Desde), sTipoMovimiento)
             Dim cmd As SqlCommand = New SqlCommand(sSql, Glb_cnnServer)
             Dim rdr As SqlDataReader = cmd.ExecuteReader
 
+            Try
             If rdr.HasRows Then
                 ' Every row read overwrites the same formula fields, so when the query returns
                 ' several rows the last one read is the one printed.
@@ -236,41 +240,43 @@ L0:
                     If sTipoMovimiento.Trim.ToUpper = "SOLTRA" Then
                         Reporte.DataDefinition.FormulaFields.Item("txtFirma").Text = "'Solicitud Mercancia'"
                         Reporte.DataDefinition.FormulaFields.Item("txtPiePag").Text = "'SOLICITUD DE TRASPASO'"
-                        Reporte.DataDefinition.FormulaFields.Item("Sucursal").Text = "'" & Trim(rdr.Item("SucOrigen")) & "'"
-                        Reporte.DataDefinition.FormulaFields.Item("Sucursal1").Text = "'" & Trim(rdr.Item("SucDestino")) & "'"
+                        Reporte.DataDefinition.FormulaFields.Item("Sucursal").Text = "'" & Replace(Trim(rdr.Item("SucOrigen")), "'", "''") & "'"
+                        Reporte.DataDefinition.FormulaFields.Item("Sucursal1").Text = "'" & Replace(Trim(rdr.Item("SucDestino")), "'", "''") & "'"
                     ElseIf sTipoMovimiento.Trim.ToUpper = "TRAENV" Then
                         Reporte.DataDefinition.FormulaFields.Item("txtFirma").Text = "'Entrega Mercancia'"
                         Reporte.DataDefinition.FormulaFields.Item("txtPiePag").Text = "'TRASPASO ENVIADO'"
-                        Reporte.DataDefinition.FormulaFields.Item("Sucursal").Text = "'" & Trim(rdr.Item("SucOrigen")) & "'"
-                        Reporte.DataDefinition.FormulaFields.Item("Sucursal1").Text = "'" & Trim(rdr.Item("SucDestino")) & "'"
+                        Reporte.DataDefinition.FormulaFields.Item("Sucursal").Text = "'" & Replace(Trim(rdr.Item("SucOrigen")), "'", "''") & "'"
+                        Reporte.DataDefinition.FormulaFields.Item("Sucursal1").Text = "'" & Replace(Trim(rdr.Item("SucDestino")), "'", "''") & "'"
                     Else
                         ' For a received transfer the two branches are swapped, so Sucursal shows
                         ' the receiving branch and Sucursal1 the sending one. SOLTRA and TRAENV
                         ' both show the origin first.
                         Reporte.DataDefinition.FormulaFields.Item("txtFirma").Text = "'Recibe Mercancia'"
                         Reporte.DataDefinition.FormulaFields.Item("txtPiePag").Text = "'TRASPASO RECIBIDO'"
-                        Reporte.DataDefinition.FormulaFields.Item("Sucursal").Text = "'" & Trim(rdr.Item("SucDestino")) & "'"
-                        Reporte.DataDefinition.FormulaFields.Item("Sucursal1").Text = "'" & Trim(rdr.Item("SucOrigen")) & "'"
+                        Reporte.DataDefinition.FormulaFields.Item("Sucursal").Text = "'" & Replace(Trim(rdr.Item("SucDestino")), "'", "''") & "'"
+                        Reporte.DataDefinition.FormulaFields.Item("Sucursal1").Text = "'" & Replace(Trim(rdr.Item("SucOrigen")), "'", "''") & "'"
                     End If
 
-                    Reporte.DataDefinition.FormulaFields.Item("TipoMovto").Text = "'" & Trim(rdr.Item("TipoMovimiento")) & "'"
-                    Reporte.DataDefinition.FormulaFields.Item("Movimiento").Text = "'" & Trim(Desde) & "'"
-                    Reporte.DataDefinition.FormulaFields.Item("FolioMovto").Text = "'" & Trim(rdr.Item("FolioAlmacen")) & "'"
+                    Reporte.DataDefinition.FormulaFields.Item("TipoMovto").Text = "'" & Replace(Trim(rdr.Item("TipoMovimiento")), "'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields.Item("Movimiento").Text = "'" & Replace(Trim(Desde), "'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields.Item("FolioMovto").Text = "'" & Replace(Trim(rdr.Item("FolioAlmacen")), "'", "''") & "'"
                     ' Printed day first, for example "05/03/2024" for 5 March 2024.
                     Reporte.DataDefinition.FormulaFields.Item("FechaMovto").Text = "'" & Format(rdr.Item("Fecha"), "dd/MM/yyyy") & "'"
-                    Reporte.DataDefinition.FormulaFields.Item("Estatus").Text = "'" & Trim(rdr.Item("Estatus")) & "'"
-                    Reporte.DataDefinition.FormulaFields.Item("DoctoOrigen").Text = "'" & Trim(rdr.Item("DoctoRef")) & "'"
-                    Reporte.DataDefinition.FormulaFields.Item("FolioDoctoOrigen").Text = "'" & Trim(rdr.Item("FolioDoctoRef")) & "'"
-                    Reporte.DataDefinition.FormulaFields.Item("FechaDoctoOrigen").Text = "'" & Trim(rdr.Item("FechaDoctoOrigen")) & "'"
-                    Reporte.DataDefinition.FormulaFields.Item("Comentarios").Text = "'" & Trim(rdr.Item("Comentarios")) & "'"
-                    Reporte.DataDefinition.FormulaFields.Item("ConceptoMovto").Text = "'" & Trim(rdr.Item("Concepto")) & "'"
-                    Reporte.DataDefinition.FormulaFields.Item("id_Usuario").Text = "'" & Trim(rdr.Item("id_Usuario")) & "'"
+                    Reporte.DataDefinition.FormulaFields.Item("Estatus").Text = "'" & Replace(Trim(rdr.Item("Estatus")), "'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields.Item("DoctoOrigen").Text = "'" & Replace(Trim(rdr.Item("DoctoRef")), "'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields.Item("FolioDoctoOrigen").Text = "'" & Replace(Trim(rdr.Item("FolioDoctoRef")), "'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields.Item("FechaDoctoOrigen").Text = "'" & Replace(Trim(rdr.Item("FechaDoctoOrigen")), "'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields.Item("Comentarios").Text = "'" & Replace(Trim(rdr.Item("Comentarios")), "'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields.Item("ConceptoMovto").Text = "'" & Replace(Trim(rdr.Item("Concepto")), "'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields.Item("id_Usuario").Text = "'" & Replace(Trim(rdr.Item("id_Usuario")), "'", "''") & "'"
                 End While
             End If
+            Finally
             ' The reader must be closed before the detail query below runs, because both commands
             ' share Glb_cnnServer and a SqlConnection without MARS allows only one open reader at
             ' a time.
             rdr.Close()
+            End Try
             rdr = Nothing
             DtMovtoAlmacen = GeneraReporteMovtoAlmacen(Glb_Id_Empresa, Trim(Desde))
             Reporte.SetDataSource(DtMovtoAlmacen)
@@ -322,6 +328,7 @@ L0:
         rdr = Nothing
         Exit Function
 L0:
+        If rdr IsNot Nothing Then rdr.Close()
         rdr = Nothing
         ' On failure the returned table is left empty, so the report shows no detail lines.
         GeneraReporteMovtoAlmacen.Rows.Clear()
