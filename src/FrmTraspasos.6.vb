@@ -7,7 +7,7 @@ Partial Public Class FrmTraspasos
     Private Sub GridEnviados_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridEnviados.CellContentClick
         ' A RowIndex of -1 is the header row, which has no data to read.
         If e.RowIndex >= 0 Then
-            If GridEnviados.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLEPOLIZA" Or GridEnviados.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLCPOLIZA" Then
+            If GridEnviados.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLEPOLIZA" Or GridEnviados.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLECPOLIZA" Then
                 Dim MiPoliza As String
 
                 If GridEnviados.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLEPOLIZA" Then
@@ -82,7 +82,7 @@ Partial Public Class FrmTraspasos
     Private Sub GridRecibidos_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridRecibidos.CellContentClick
 
         If e.RowIndex >= 0 Then
-            If GridRecibidos.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLRPOLIZA" Or GridRecibidos.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLCPOLIZA" Then
+            If GridRecibidos.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLRPOLIZA" Or GridRecibidos.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLRCPOLIZA" Then
                 Dim MiPoliza As String
 
                 If GridRecibidos.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLRPOLIZA" Then
