@@ -209,7 +209,7 @@ lError:
                 gpoEnv.Text = "SOLICITUD TRASPASO                         "
                 gpoEnv.BackColor = Color.Moccasin
             ElseIf sTipoMovto = "TRAREC" Then
-                gpoEnv.Text = "SOLICITUD TRASPASO                         "
+                gpoEnv.Text = "TRASPASO RECIBIDO                          "
                 gpoEnv.BackColor = Color.Khaki
             End If
             TraerDatosMovimientoInv = True
@@ -226,6 +226,7 @@ lError:
 
 
 lError:
+        If drRs IsNot Nothing AndAlso Not drRs.IsClosed Then drRs.Close()
         drRs = Nothing
         TraerDatosMovimientoInv = False
         MsgBox(Err.Description, vbOKOnly, "Error ( TraerDatosMovimientoInv )")
@@ -356,6 +357,7 @@ lError:
 lError:
         ' Restores the cursor so an error does not leave the wait cursor showing.
         Me.Cursor = Cursors.Default
+        If drRs IsNot Nothing AndAlso Not drRs.IsClosed Then drRs.Close()
         drRs = Nothing
         MsgBox(Err.Description, vbOKOnly, "Error ( RellenaGridDetalle )")
 
