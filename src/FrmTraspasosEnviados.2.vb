@@ -120,9 +120,9 @@ Partial Public Class FrmTraspasosEnviados
         DpFecha.Format = DateTimePickerFormat.Custom
         DpFechaIni.Format = DateTimePickerFormat.Custom
         DpFechaFin.Format = DateTimePickerFormat.Custom
-        DpFecha.CustomFormat = "dd/MM/yyyy hh:mm:ss:mmm"
-        DpFechaIni.CustomFormat = "dd/MM/yyyy hh:mm:ss:mmm"
-        DpFechaFin.CustomFormat = "dd/MM/yyyy hh:mm:ss:mmm"
+        DpFecha.CustomFormat = "dd/MM/yyyy HH:mm:ss"
+        DpFechaIni.CustomFormat = "dd/MM/yyyy HH:mm:ss"
+        DpFechaFin.CustomFormat = "dd/MM/yyyy HH:mm:ss"
 
         'Rellenar los combos de CORPORATIVO
         pubRellenarCboSucursalesTrapasos(cboSucursalDesConsultaE, Glb_Id_Empresa, Glb_GrupoUsuario, 1, True, "")
