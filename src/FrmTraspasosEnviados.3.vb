@@ -67,7 +67,7 @@ Partial Public Class FrmTraspasosEnviados
                                            FormatNumber(reg_Poliza!SubTotal, 2), _
                                            FormatNumber(reg_Poliza!ImpIva, 2), _
                                            FormatNumber(reg_Poliza!Importe, 2), _
-                                           Format(reg_Poliza!Fum, "dd/MM/yyyy hh:mm:ss"), _
+                                           Format(reg_Poliza!Fum, "dd/MM/yyyy HH:mm:ss"), _
                                            Trim(reg_Poliza!id_Usuario), _
                                            Trim(reg_Poliza!Entrada_Salida))
 
@@ -262,6 +262,7 @@ Partial Public Class FrmTraspasosEnviados
 error_handler:
         Me.Cursor = Cursors.Default
 
+        If Not reg_Poliza Is Nothing Then reg_Poliza.Close()
         reg_Poliza = Nothing
         MsgBox(Err.Description, , "Error ( RellenaGrid )")
     End Sub
