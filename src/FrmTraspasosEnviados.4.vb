@@ -193,6 +193,7 @@ Err_Renamed:
         read = Nothing
         Exit Function
 Err_Renamed:
+        If read IsNot Nothing Then read.Close()
         read = Nothing
         TraerDatosMovimientoInv = False
         MsgBox(Err.Description, vbOKOnly, "Error ( TraerDatosMovimientoInv )")
@@ -308,6 +309,7 @@ Err_Renamed:
 Err_Renamed:
         ' The wait cursor set above is restored on the error path as well.
         Me.Cursor = Cursors.Default
+        If read IsNot Nothing Then read.Close()
         read = Nothing
         MsgBox(Err.Description, vbOKOnly, "Error ( RellenaGridDetalle )")
     End Sub
