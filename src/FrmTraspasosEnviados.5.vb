@@ -170,7 +170,7 @@ Partial Public Class FrmTraspasosEnviados
                         FrameArticulos.Enabled = True
                     Else
                         FrameArticulos.Enabled = False
-                        EstatusMovimientoInv = DameValorMovtoAlmacen(MdiPrincipal.CboEmpresas.Text.Trim, cboOrigen.Text.Trim, txtMovimiento1.Text.Trim, "Estatus")
+                        EstatusMovimientoInv = DameValorMovtoAlmacen(MdiPrincipal.CboEmpresas.Text.Trim, cboDestino.Text.Trim, txtMovimiento1.Text.Trim, "Estatus")
                         If EstatusMovimientoInv.Trim.ToUpper = "CAPTURA" Then
                             Actualizar(txtTipo1.Text, txtMovimiento1.Text.Trim, cboDestino.Text.Trim)
                         End If
@@ -394,9 +394,9 @@ MError:
         If GridArti.Rows.Count < 1 Then
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevamente", MsgBoxStyle.Information, "No ahi Articulo seleccinado")
         Else
-            ' The grid's current row index is used as the table row index. An error with no
+            ' The table row bound to the grid's current row is deleted. An error with no
             ' current row goes to the message below.
-            Me.dtDetalleMovtosInv.Rows(Me.GridArti.CurrentRow.Index).Delete()
+            CType(Me.GridArti.CurrentRow.DataBoundItem, System.Data.DataRowView).Row.Delete()
             GridArti.DataSource = dtDetalleMovtosInv
             TotalesCotizacion()
         End If
