@@ -11,8 +11,8 @@ Partial Public Class FrmTraspasosEnviados
         Dim sTipo As String
         Dim sMovto As String
         Dim sId_Sucursal As String
-        Dim iRow As Integer = GridEnviados.CurrentRow.Index
-        If GridEnviados.Rows.Count < 1 Then
+        Dim iRow As Integer = If(GridEnviados.CurrentRow Is Nothing, -1, GridEnviados.CurrentRow.Index)
+        If GridEnviados.Rows.Count < 1 OrElse iRow < 0 Then
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", MsgBoxStyle.Information, "Celda Invalida")
             Exit Sub
         End If
@@ -60,9 +60,9 @@ Partial Public Class FrmTraspasosEnviados
     Sub GenerarReporte()
         Dim sMovto As String
         Dim sTipo As String
-        Dim iRow As Integer = GridEnviados.CurrentRow.Index
+        Dim iRow As Integer = If(GridEnviados.CurrentRow Is Nothing, -1, GridEnviados.CurrentRow.Index)
 
-        If GridEnviados.Rows.Count < 1 Then
+        If GridEnviados.Rows.Count < 1 OrElse iRow < 0 Then
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", MsgBoxStyle.Information, "Celda Invalida")
             Exit Sub
         End If
@@ -97,6 +97,7 @@ Partial Public Class FrmTraspasosEnviados
         Dim cmd As New SqlCommand(Mostrador, Glb_cnnServer)
         Dim dr As SqlDataReader
         dr = cmd.ExecuteReader
+        Try
         If dr.HasRows Then
             ' Formula fields are overwritten on every row read, so when the query returns several
             ' rows the last row's values are the ones printed.
@@ -106,13 +107,13 @@ Partial Public Class FrmTraspasosEnviados
                 If sTipo.Trim.ToUpper = "TRAENV" Then
                     Reporte.DataDefinition.FormulaFields("txtFirma").Text = "'Entrega Mercancia'"
                     Reporte.DataDefinition.FormulaFields("txtPiePag").Text = "'TRASPASO ENVIADO'"
-                    Reporte.DataDefinition.FormulaFields("Sucursal").Text = "'" & Trim(dr("SucOrigen")) & "'"
-                    Reporte.DataDefinition.FormulaFields("Sucursal1").Text = "'" & Trim(dr("SucDestino")) & "'"
+                    Reporte.DataDefinition.FormulaFields("Sucursal").Text = "'" & Trim(dr("SucOrigen")).Replace("'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields("Sucursal1").Text = "'" & Trim(dr("SucDestino")).Replace("'", "''") & "'"
                 Else
                     Reporte.DataDefinition.FormulaFields("txtFirma").Text = "'Recibe Mercancia'"
                     Reporte.DataDefinition.FormulaFields("txtPiePag").Text = "'TRASPASO RECIBIDO'"
-                    Reporte.DataDefinition.FormulaFields("Sucursal").Text = "'" & Trim(dr("SucDestino")) & "'"
-                    Reporte.DataDefinition.FormulaFields("Sucursal1").Text = "'" & Trim(dr("SucOrigen")) & "'"
+                    Reporte.DataDefinition.FormulaFields("Sucursal").Text = "'" & Trim(dr("SucDestino")).Replace("'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields("Sucursal1").Text = "'" & Trim(dr("SucOrigen")).Replace("'", "''") & "'"
                 End If
 
 
@@ -126,14 +127,16 @@ Partial Public Class FrmTraspasosEnviados
                 Reporte.DataDefinition.FormulaFields("DoctoOrigen").Text = "'" & Trim(dr("DoctoRef")) & "'"
                 Reporte.DataDefinition.FormulaFields("FolioDoctoOrigen").Text = "'" & Trim(dr("FolioDoctoRef")) & "'"
                 Reporte.DataDefinition.FormulaFields("FechaDoctoOrigen").Text = "'" & Trim(dr("FechaDoctoOrigen")) & "'"
-                Reporte.DataDefinition.FormulaFields("Comentarios").Text = "'" & Trim(dr("Comentarios")) & "'"
-                Reporte.DataDefinition.FormulaFields("ConceptoMovto").Text = "'" & Trim(dr("Concepto")) & "'"
+                Reporte.DataDefinition.FormulaFields("Comentarios").Text = "'" & Trim(dr("Comentarios")).Replace("'", "''") & "'"
+                Reporte.DataDefinition.FormulaFields("ConceptoMovto").Text = "'" & Trim(dr("Concepto")).Replace("'", "''") & "'"
                 Reporte.DataDefinition.FormulaFields("id_Usuario").Text = "'" & Trim(dr("id_Usuario")) & "'"
 
 
             End While
         End If
-        dr.Close()
+        Finally
+            dr.Close()
+        End Try
         dr = Nothing
 
 
@@ -191,6 +194,7 @@ Partial Public Class FrmTraspasosEnviados
 
         Exit Function
 MyError:
+        If dr IsNot Nothing Then dr.Close()
         dr = Nothing
         GeneraReporteMovtoAlmacen.Rows.Clear()
         MsgBox(Err.Description, , "Error ( GeneraReporteMovtoAlmacen ) ")
@@ -289,16 +293,20 @@ MyError:
         ' This clears dtDetalleMovtosInv as a side effect on every call, whatever the result.
         dtDetalleMovtosInv.Rows.Clear()
         If drDetalle.HasRows = True Then
+            drDetalle.Close()
+            Me.Cursor = Cursors.Default
             Return True
         Else
 
             drDetalle.Close()
             drDetalle = Nothing
+            Me.Cursor = Cursors.Default
             Return False
         End If
         Exit Function
 MyError:
         ValidarOCxRecibir = False
+        Me.Cursor = Cursors.Default
         MsgBox(Err.Description, vbCritical, "Error ( ValidarOCxRecibir )")
     End Function
     Private Sub GridArti_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles GridArti.RowsAdded
@@ -322,8 +330,8 @@ MyError:
         Dim sTipo As String = ""
         Dim sMovto As String = ""
         Dim sId_Sucursal As String = ""
-        Dim iRow As Integer = GridEnviados.CurrentRow.Index
-        If GridEnviados.Rows.Count < 1 Then
+        Dim iRow As Integer = If(GridEnviados.CurrentRow Is Nothing, -1, GridEnviados.CurrentRow.Index)
+        If GridEnviados.Rows.Count < 1 OrElse iRow < 0 Then
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", MsgBoxStyle.Information, "Celda Invalida")
             Exit Sub
         End If

@@ -179,6 +179,10 @@ Public Class EnviadosRecibidosTests
         Dim F = Abrir(Of FrmTraspasosEnviados)(Function(m) m.MnuTraspasosEnviados)
         Try
             Dim P As New Pantalla
+            ' Nothing is listed yet: posting asks for a row.
+            P.Correr(Sub() Boton(F, "BtnActualizar").PerformClick())
+            Assert.Equal({"Selecciona Una Celda Valida e Intenta de Nuevo La Funcion"}, P.Mensajes)
+            P.Mensajes.Clear()
             P.Correr(Sub() Boton(F, "cmdNuevo").PerformClick())
             F.cboOrigen.Text = "MTY"
             F.cboDestino.Text = "GDL"
