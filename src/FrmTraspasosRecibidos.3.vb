@@ -10,20 +10,20 @@ Partial Public Class FrmTraspasosRecibidos
     Private Function EstableceSql(ByVal Sqlcmd As SqlCommand) As String
         Dim SQL As String = " "
 
-        SQL = SQL + " Select ENV.Movimiento,ENV.id_sucursal as SucOrigen,"
+        SQL = SQL + " Select coalesce(ENV.Movimiento,'') as Movimiento,coalesce(ENV.id_sucursal,'') as SucOrigen,"
         ' Reference document type and number fall back to '' when the sent movement has none.
-        SQL = SQL + " ENV.id_sucursal1 as SucDestino,coalesce(ENV.TipoFactura,'') as DoctoRef,coalesce(ENV.NumeroFactura,'') as FolioDoctoRef, "
-        SQL = SQL + " ENV.Tipo as TipoMovimiento,ENV.Folio as FolioAlmacen, REC.estatus,REC.fecha, coalesce(REC.Movimiento,'') as Movimiento1,"
+        SQL = SQL + " coalesce(ENV.id_sucursal1,'') as SucDestino,coalesce(ENV.TipoFactura,'') as DoctoRef,coalesce(ENV.NumeroFactura,'') as FolioDoctoRef, "
+        SQL = SQL + " coalesce(ENV.Tipo,'') as TipoMovimiento,coalesce(ENV.Folio,'') as FolioAlmacen, REC.estatus,REC.fecha, coalesce(REC.Movimiento,'') as Movimiento1,"
         SQL = SQL + " Coalesce(REC.Tipo,'') as TipoMovimiento1,COALESCE(REC.Folio,'') as FolioAlmacen1, coalesce(REC.Movimiento,'') as X, "
         SQL = SQL + " coalesce(ENV.coment1,'') as Concepto, coalesce(ENV.coment2,'') as Comentarios, coalesce(ENV.renglones,0) as Renglones, "
         SQL = SQL + " coalesce(ENV.cantart,0) as CantArt , coalesce(ENV.costo,0)  as Subtotal, coalesce(ENV.ivacosto,0) as ImpIva, 0 as Descuento, "
         ' Importe is cost plus VAT on the sent movement. For example, costo 100.00 and ivacosto
         ' 16.00 give 116.00. Descuento is always 0.
-        SQL = SQL + " coalesce(ENV.costo,0) + coalesce(ENV.ivacosto,0) as Importe, ENV.fum, ENV.id_usuario,  O.Entrada_Salida , "
+        SQL = SQL + " coalesce(ENV.costo,0) + coalesce(ENV.ivacosto,0) as Importe, ENV.fum, coalesce(ENV.id_usuario,'') as id_usuario,  O.Entrada_Salida , "
         ' The Poliza column shows '...' when the received movement's detail lines carry more than
         ' one distinct Poliza. Otherwise it shows that single value, or '' when there is none.
         SQL = SQL + " Case When Coalesce((Select count(distinct(Poliza)) From movtosinventdet Det Where Det.MOVIMIENTO=Rec.MOVIMIENTO),0) >1 Then "
-        SQL = SQL + " '...' else Coalesce((Select distinct(Poliza) From movtosinventdet Det Where Det.MOVIMIENTO=Rec.MOVIMIENTO),'') end"
+        SQL = SQL + " '...' else Coalesce((Select distinct(Poliza) From movtosinventdet Det Where Det.MOVIMIENTO=Rec.MOVIMIENTO And Det.Poliza Is Not Null),'') end"
         SQL = SQL + " as Poliza"
         SQL = SQL + " From  movtosinvent REC"
         SQL = SQL + " inner join operacionesinv O on REC.tipo=O.Tipo and REC.id_empresa=O.id_Empresa and REC.id_sucursal=O.id_sucursal  "
@@ -107,7 +107,7 @@ Partial Public Class FrmTraspasosRecibidos
                                        Trim(ReadSQL("SucDestino")), Trim(ReadSQL("Movimiento1")), Trim(ReadSQL("TipoMovimiento1")), Trim(ReadSQL("FolioAlmacen1")), _
                                        Trim(ReadSQL("Estatus")), Trim(ReadSQL("Poliza")), Trim(ReadSQL("DoctoRef")), Trim(ReadSQL("FolioDoctoRef")), _
                                        Format((ReadSQL("Fecha")), "dd/MM/yyyy"), Trim(ReadSQL("Concepto")), Trim(ReadSQL("Renglones")), _
-                                        Trim(ReadSQL("CantArt")), FormatNumber(ReadSQL("SubTotal"), 2), FormatNumber(ReadSQL("ImpIva"), 2), FormatNumber(ReadSQL("Importe"), 2), Format((ReadSQL("Fum")), "dd/MM/yyyy hh:mm:ss"), Trim(ReadSQL("id_Usuario")), Trim(ReadSQL("Entrada_Salida")))
+                                        Trim(ReadSQL("CantArt")), FormatNumber(ReadSQL("SubTotal"), 2), FormatNumber(ReadSQL("ImpIva"), 2), FormatNumber(ReadSQL("Importe"), 2), If(IsDBNull(ReadSQL("Fum")), "", Format(ReadSQL("Fum"), "dd/MM/yyyy HH:mm:ss")), Trim(ReadSQL("id_Usuario")), Trim(ReadSQL("Entrada_Salida")))
 
                 ' Colours depend on the trimmed, upper-cased status. CAPTURA rows are grey,
                 ' ACTUALIZAD rows white with green cells, and CANCELADO rows red. These
@@ -222,6 +222,7 @@ Partial Public Class FrmTraspasosRecibidos
 
 L0:
         Me.Cursor = Cursors.Default
+        If ReadSQL IsNot Nothing Then ReadSQL.Close()
         ReadSQL = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGrid )")
     End Sub
