@@ -153,6 +153,7 @@ err_Eliminar:
         Rs = Nothing
         Exit Function
 err_TraerDatosCotizacionCliente:
+        If Rs IsNot Nothing Then Rs.Close()
         Rs = Nothing
         TraerDatosMovimientoInv = False
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( TraerDatosMovimientoInv )")
@@ -256,6 +257,7 @@ err_TraerDatosCotizacionCliente:
         Exit Sub
 Err_RellenaGrid:
         Cursor = Cursors.Default
+        If Rs IsNot Nothing Then Rs.Close()
         Rs = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGridDetalle )")
     End Sub
@@ -445,11 +447,11 @@ Err_RellenaGrid:
 
     Private Sub BtnActualizar_Click(sender As Object, e As EventArgs) Handles BtnActualizar.Click
         Dim Rowindice As Integer
-        Rowindice = GridRecibidos.CurrentRow.Index
-        If GridRecibidos.Rows.Count < 1 Then
+        If GridRecibidos.Rows.Count < 1 OrElse GridRecibidos.CurrentRow Is Nothing Then
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", vbInformation, "Celda Invalida")
             Exit Sub
         End If
+        Rowindice = GridRecibidos.CurrentRow.Index
         Dim sSucursal As String
         Dim sMovimiento As String
         Dim sTipoFactura As String
