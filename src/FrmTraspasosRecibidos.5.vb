@@ -69,6 +69,7 @@ Partial Public Class FrmTraspasosRecibidos
             Dim cmd As New SqlCommand(Sql, Conexiones.Glb_cnnServer)
             Dim Rs As SqlDataReader
             Rs = cmd.ExecuteReader
+            Try
             If Rs.HasRows Then
                 ' If several header rows come back, the formulas keep the values of the last row
                 ' read.
@@ -79,14 +80,14 @@ Partial Public Class FrmTraspasosRecibidos
                     If xid_sucursal.Trim.ToUpper = "TRAENV" Then
                         Reporte.DataDefinition.FormulaFields("txtFirma").Text = "'" & "Entrega Mercancia" & "'"
                         Me.Reporte.DataDefinition.FormulaFields("txtPiePag").Text = "'" & "TRASPASO ENVIADO" & "'"
-                        Me.Reporte.DataDefinition.FormulaFields("Sucursal").Text = "'" & Trim(Rs.Item("SucOrigen")) & "'"
-                        Me.Reporte.DataDefinition.FormulaFields("Sucursal1").Text = "'" & Trim(Rs.Item("SucDestino")) & "'"
+                        Me.Reporte.DataDefinition.FormulaFields("Sucursal").Text = "'" & Trim(Rs.Item("SucOrigen")).Replace("'", "''") & "'"
+                        Me.Reporte.DataDefinition.FormulaFields("Sucursal1").Text = "'" & Trim(Rs.Item("SucDestino")).Replace("'", "''") & "'"
                     Else
                         Reporte.DataDefinition.FormulaFields("txtFirma").Text = "'" & "Recibe Mercancia" & "'"
                         Me.Reporte.DataDefinition.FormulaFields("txtPiePag").Text = "'" & "TRASPASO RECIBIDO" & "'"
 
-                        Me.Reporte.DataDefinition.FormulaFields("Sucursal").Text = "'" & Trim(Rs.Item("SucDestino")) & "'"
-                        Me.Reporte.DataDefinition.FormulaFields("Sucursal1").Text = "'" & Trim(Rs.Item("SucOrigen")) & "'"
+                        Me.Reporte.DataDefinition.FormulaFields("Sucursal").Text = "'" & Trim(Rs.Item("SucDestino")).Replace("'", "''") & "'"
+                        Me.Reporte.DataDefinition.FormulaFields("Sucursal1").Text = "'" & Trim(Rs.Item("SucOrigen")).Replace("'", "''") & "'"
                     End If
 
                     Me.Reporte.DataDefinition.FormulaFields("TipoMovto").Text = "'" & Trim(Rs.Item("TipoMovimiento")) & "'"
@@ -97,11 +98,16 @@ Partial Public Class FrmTraspasosRecibidos
                     Me.Reporte.DataDefinition.FormulaFields("DoctoOrigen").Text = "'" & Trim(Rs.Item("DoctoRef")) & "'"
                     Me.Reporte.DataDefinition.FormulaFields("FolioDoctoOrigen").Text = "'" & Trim(Rs.Item("FolioDoctoRef")) & "'"
                     Me.Reporte.DataDefinition.FormulaFields("FechaDoctoOrigen").Text = "'" & Trim(Rs.Item("FechaDoctoOrigen")) & "'"
-                    Me.Reporte.DataDefinition.FormulaFields("Comentarios").Text = "'" & Trim(Rs.Item("Comentarios")) & "'"
-                    Me.Reporte.DataDefinition.FormulaFields("ConceptoMovto").Text = "'" & Trim(Rs.Item("Concepto")) & "'"
+                    Me.Reporte.DataDefinition.FormulaFields("Comentarios").Text = "'" & Trim(Rs.Item("Comentarios")).Replace("'", "''") & "'"
+                    Me.Reporte.DataDefinition.FormulaFields("ConceptoMovto").Text = "'" & Trim(Rs.Item("Concepto")).Replace("'", "''") & "'"
                     Me.Reporte.DataDefinition.FormulaFields("id_Usuario").Text = "'" & Trim(Rs.Item("id_Usuario")) & "'"
                 End While
             End If
+            Catch ex As Exception
+                Rs.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Critical, "Error ( GenerarReporte )")
+                Exit Sub
+            End Try
             ' The reader is closed before the detail query, which runs on the same shared
             ' connection. A SqlConnection allows only one open reader at a time unless MARS is
             ' enabled.
@@ -166,6 +172,7 @@ Partial Public Class FrmTraspasosRecibidos
         GeneraReporteMovtoAlmacen = DtReporteMovtoAlmacen
         Exit Function
 Err_Renamed:
+        If Rs IsNot Nothing AndAlso Not Rs.IsClosed Then Rs.Close()
         Rs = Nothing
 
         DtReporteMovtoAlmacen.Rows.Clear()
@@ -204,9 +211,11 @@ Err_Renamed:
         Else
             ValidarOCxRecibir = False
         End If
+        Rs.Close()
         Exit Function
 
 ErrorCarga:
+        If Rs IsNot Nothing AndAlso Not Rs.IsClosed Then Rs.Close()
         ValidarOCxRecibir = False
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Error ( ValidarOCxRecibir )")
     End Function
@@ -393,14 +402,14 @@ Err_CellEndEdit:
         ' An empty selection leaves the form as it was.
         If sTraEnv_Sel.Trim.Length > 0 Then
             ' Choosing a different transfer when one is already loaded asks before replacing the
-            ' detail. The header fields are overwritten before the question is asked.
+            ' detail. The header fields are overwritten only after the change is confirmed.
             If txtMovTraEnv.Text.Trim.Length > 0 And sTraEnv_Sel.Trim.Length > 0 And txtMovTraEnv.Text <> sTraEnv_Sel Then
-                TxtConcepto.Text = sConceptoTraEnv_Sel
-                dpFecha.Text = Pub_Muestra_Fecha(dFechaTraEnv_Sel, 0)
-                txtMovTraEnv.Text = sTraEnv_Sel
 
 
                 If MsgBox("Estas seguro de cambiar el TraEnv, se actualizara la informacion del detalle de la Recepcion de Traspaso", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "TraEnv ha sido modificado") = vbYes Then
+                    TxtConcepto.Text = sConceptoTraEnv_Sel
+                    dpFecha.Text = Pub_Muestra_Fecha(dFechaTraEnv_Sel, 0)
+                    txtMovTraEnv.Text = sTraEnv_Sel
                     TraerDatosMovimientoInv(txtMovTraEnv.Text)
                 Else
                     Exit Sub
