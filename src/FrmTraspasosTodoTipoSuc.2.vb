@@ -72,8 +72,8 @@ Partial Public Class FrmTraspasosTodoTipoSuc
         iOpcCbos = 0
         DpFechaIni.Format = DateTimePickerFormat.Custom
         DpFechaFin.Format = DateTimePickerFormat.Custom
-        DpFechaIni.CustomFormat = "dd/MM/yyyy hh:mm:ss:mmm"
-        DpFechaFin.CustomFormat = "dd/MM/yyyy hh:mm:ss:mmm"
+        DpFechaIni.CustomFormat = "dd/MM/yyyy HH:mm:ss"
+        DpFechaFin.CustomFormat = "dd/MM/yyyy HH:mm:ss"
 
         '\ Rellena los combos en el Load
         pubRellenarCboSucursalesTodas(Me.cboSucursalDesConsultaE, "")
