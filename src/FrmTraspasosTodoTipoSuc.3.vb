@@ -64,7 +64,7 @@ Partial Public Class FrmTraspasosTodoTipoSuc
                                   Format(SQLTRA!Fecha, "dd/MM/yyyy"), Format(SQLTRA.Item("FechaEnvio"), "dd/MM/yyyy"), Format(SQLTRA.Item("FechaRecepcion"), "dd/MM/yyyy"),
                                   Trim(SQLTRA!Comentarios), Trim(SQLTRA!Renglones), Trim(SQLTRA!CantArt),
                                   FormatNumber(SQLTRA!SubTotal, 2), FormatNumber(SQLTRA!ImpIva, 2), FormatNumber(SQLTRA!Importe, 2),
-                                  Format(SQLTRA!Fum, "dd/MM/yyyy hh:mm:ss"), Trim(SQLTRA!id_Usuario))
+                                  Format(SQLTRA!Fum, "dd/MM/yyyy HH:mm:ss"), Trim(SQLTRA!id_Usuario))
                     ' Status is trimmed and upper-cased before comparing, and a status not listed
                     ' here keeps the grid's default colours. The row DefaultCellStyle colours the
                     ' whole row, and a cell Style set after it takes precedence for that one cell.
@@ -151,7 +151,7 @@ Partial Public Class FrmTraspasosTodoTipoSuc
                                           Trim(SQLTRA.Item("Estatus")), Trim(SQLTRA!Poliza), Format(SQLTRA!Fecha, "dd/MM/yyyy"),
                                           Trim(SQLTRA!Concepto), Trim(SQLTRA!Renglones), Trim(SQLTRA!CantArt),
                                           FormatNumber(SQLTRA!SubTotal, 2), FormatNumber(SQLTRA!ImpIva, 2), FormatNumber(SQLTRA!Importe, 2),
-                                          Format(SQLTRA!Fum, "dd/MM/yyyy hh:mm:ss"), Trim(SQLTRA!id_Usuario), Trim(SQLTRA!Entrada_Salida))
+                                          Format(SQLTRA!Fum, "dd/MM/yyyy HH:mm:ss"), Trim(SQLTRA!id_Usuario), Trim(SQLTRA!Entrada_Salida))
                     ' Only CAPTURA, ACTUALIZAD and CANCELADO get row colours in this grid. Other
                     ' statuses keep the default row style but still get the overrides that follow
                     ' the branches.
@@ -276,7 +276,7 @@ Partial Public Class FrmTraspasosTodoTipoSuc
                                            Trim(SQLTRA.Item("Estatus")), Trim(SQLTRA!Poliza), Format(SQLTRA!Fecha, "dd/MM/yyyy"),
                                            Trim(SQLTRA!Concepto), Trim(SQLTRA!Renglones), Trim(SQLTRA!CantArt),
                                            FormatNumber(SQLTRA!SubTotal, 2), FormatNumber(SQLTRA!ImpIva, 2), FormatNumber(SQLTRA!Importe, 2),
-                                           Format(SQLTRA!Fum, "dd/MM/yyyy hh:mm:ss"), Trim(SQLTRA!id_Usuario), Trim(SQLTRA!ES))
+                                           Format(SQLTRA!Fum, "dd/MM/yyyy HH:mm:ss"), Trim(SQLTRA!id_Usuario), Trim(SQLTRA!ES))
                     ' The colouring follows the sent grid, except that there is no SOLTRA override
                     ' and ACTUALIZAD entries use khaki.
                     If Trim(SQLTRA!Estatus).ToString.ToUpper = "CAPTURA" Then
@@ -380,6 +380,7 @@ Partial Public Class FrmTraspasosTodoTipoSuc
 ' before the error stay in the grid.
 Falla:
         Cursor = Cursors.Default
+        If SQLTRA IsNot Nothing Then SQLTRA.Close()
         SQLTRA = Nothing
         MsgBox(Err.Description, vbOKOnly, "Error ( RellenaGrid )")
     End Sub
