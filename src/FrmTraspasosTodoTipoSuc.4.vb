@@ -40,6 +40,11 @@ Partial Public Class FrmTraspasosTodoTipoSuc
     Private Sub cmdModificar_Click(sender As Object, e As EventArgs) Handles cmdModificar.Click
         glb_iAccionTraspasos = 2
 
+        If Me.Grid.Rows.Count < 1 OrElse Me.Grid.CurrentCell Is Nothing Then
+            MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", vbInformation + vbOKOnly, "Celda Invalida")
+            Exit Sub
+        End If
+
 
         MovimientoInv = Me.Grid.Rows(Me.Grid.CurrentCell.RowIndex).Cells("ColMovimiento").Value.ToString()
         sOrigen = Me.Grid.Rows(Me.Grid.CurrentCell.RowIndex).Cells("ColSucursalori").Value.ToString()
@@ -159,7 +164,7 @@ error_:
 
     End Sub
     Private Sub BtnSolicitar_Click(sender As Object, e As EventArgs) Handles BtnSolicitar.Click
-        Dim iRen As Integer = Me.Grid.CurrentRow.Index
+        Dim iRen As Integer
 
         Dim Tipo As String
         Dim Movto As String
@@ -169,6 +174,7 @@ error_:
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", vbInformation + vbOKOnly, "Celda Invalida")
             Exit Sub
         End If
+        iRen = Me.Grid.CurrentRow.Index
 
         Movto = Me.Grid.Rows(Me.Grid.CurrentCell.RowIndex).Cells("ColMovimiento").Value.ToString()
         sId_Sucursal = Me.Grid.Rows(Me.Grid.CurrentCell.RowIndex).Cells("ColSucursalOri").Value.ToString()
@@ -178,9 +184,7 @@ error_:
 
         EstatusMovimientoInv = DameValorMovtoAlmacen(Glb_Id_Empresa, sId_Sucursal, Movto, "Estatus")
 
-        ' This compares the exact text "CAPTURA". Solicitar checks it again, trimmed and
-        ' upper-cased.
-        If EstatusMovimientoInv = "CAPTURA" Then
+        If UCase(Trim(EstatusMovimientoInv)) = "CAPTURA" Then
             Call Solicitar(Tipo, Movto, sId_Sucursal)
 
         End If
@@ -229,33 +233,31 @@ error_:
 
         Select Case Tab
             Case Is = "TabSolicitudes"
-                iRen = Me.Grid.CurrentRow.Index
-
                 If Me.Grid.Rows.Count < 1 Then
                     MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", vbInformation + vbOKOnly, "Celda Invalida")
                     Exit Sub
                 End If
+                iRen = Me.Grid.CurrentRow.Index
 
                 sMovimiento = Me.Grid.Rows(Me.Grid.CurrentCell.RowIndex).Cells("ColMovimiento").Value.ToString()
                 sTipoMovto = Me.Grid.Rows(iRen).Cells("ColTipoMovimiento").Value
 
             Case Is = "TabEnviados"
-                iRen = Me.GridEnviados.CurrentRow.Index
                 If Me.GridEnviados.Rows.Count < 1 Then
                     MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", vbInformation + vbOKOnly, "Celda Invalida")
                     Exit Sub
                 End If
+                iRen = Me.GridEnviados.CurrentRow.Index
 
                 sMovimiento = Me.GridEnviados.Rows(Me.GridEnviados.CurrentCell.RowIndex).Cells("ColEMovimiento").Value.ToString()
                 sTipoMovto = Me.GridEnviados.Rows(iRen).Cells("ColETipoMovimiento").Value
 
             Case Is = "TabRecibidos"
-                iRen = Me.GridRecibidos.CurrentRow.Index
-
                 If Me.GridRecibidos.Rows.Count < 1 Then
                     MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", vbInformation + vbOKOnly, "Celda Invalida")
                     Exit Sub
                 End If
+                iRen = Me.GridRecibidos.CurrentRow.Index
 
                 sMovimiento = Me.GridRecibidos.Rows(Me.GridRecibidos.CurrentCell.RowIndex).Cells("ColRMovimiento1").Value.ToString()
                 sTipoMovto = Me.GridRecibidos.Rows(iRen).Cells("ColES").Value
@@ -278,17 +280,18 @@ error_:
             DatosEmpresa(Glb_Id_Empresa)
             ' Crystal formula fields hold formula text, so each value is wrapped in single quotes
             ' to become a string literal.
-            Reporte.DataDefinition.FormulaFields("Empresa").Text = "'" & Trim(NetVariables.GLb_NombreEmpresa) & "'"
-            Reporte.DataDefinition.FormulaFields("CiudadEdoPaisEmpresa").Text = "'" & Trim(NetVariables.Glb_CiudadEdoPaisEmpresa) & "'"
-            Reporte.DataDefinition.FormulaFields("DireccionEmpresa").Text = "'" & Trim(NetVariables.Glb_DomicilioEmpresa) & "'"
-            Reporte.DataDefinition.FormulaFields("RFCEmpresa").Text = "'" & Trim(NetVariables.Glb_Rfc_Empresa) & "'"
-            Reporte.DataDefinition.FormulaFields("TelefonoEmpresa").Text = "'" & Trim(NetVariables.Glb_TelefonoEmpresa) & "'"
+            Reporte.DataDefinition.FormulaFields("Empresa").Text = "'" & Replace(Trim(NetVariables.GLb_NombreEmpresa), "'", "''") & "'"
+            Reporte.DataDefinition.FormulaFields("CiudadEdoPaisEmpresa").Text = "'" & Replace(Trim(NetVariables.Glb_CiudadEdoPaisEmpresa), "'", "''") & "'"
+            Reporte.DataDefinition.FormulaFields("DireccionEmpresa").Text = "'" & Replace(Trim(NetVariables.Glb_DomicilioEmpresa), "'", "''") & "'"
+            Reporte.DataDefinition.FormulaFields("RFCEmpresa").Text = "'" & Replace(Trim(NetVariables.Glb_Rfc_Empresa), "'", "''") & "'"
+            Reporte.DataDefinition.FormulaFields("TelefonoEmpresa").Text = "'" & Replace(Trim(NetVariables.Glb_TelefonoEmpresa), "'", "''") & "'"
 
 
             sSql = EstableceSqlReporteMovtosAlmacen(Trim(sMovimiento), sTipoMovto)
 
             Dim Cmd As New SqlClient.SqlCommand(sSql, Glb_cnnServer())
             Dim dr As SqlClient.SqlDataReader = Cmd.ExecuteReader
+            Try
 
             ' Every row overwrites the same formula fields, so with several rows the last one read
             ' is what prints.
@@ -324,13 +327,16 @@ error_:
                     Reporte.DataDefinition.FormulaFields("DoctoOrigen").Text = "'" & Trim(dr("DoctoRef")) & "'"
                     Reporte.DataDefinition.FormulaFields("FolioDoctoOrigen").Text = "'" & Trim(dr("FolioDoctoRef")) & "'"
                     Reporte.DataDefinition.FormulaFields("FechaDoctoOrigen").Text = "'" & Trim(dr("FechaDoctoOrigen")) & "'"
-                    Reporte.DataDefinition.FormulaFields("Comentarios").Text = "'" & Trim(dr("Comentarios")) & "'"
-                    Reporte.DataDefinition.FormulaFields("ConceptoMovto").Text = "'" & Trim(dr("Concepto")) & "'"
+                    Reporte.DataDefinition.FormulaFields("Comentarios").Text = "'" & Replace(Trim(dr("Comentarios")), "'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields("ConceptoMovto").Text = "'" & Replace(Trim(dr("Concepto")), "'", "''") & "'"
                     Reporte.DataDefinition.FormulaFields("id_Usuario").Text = "'" & Trim(dr("id_Usuario")) & "'"
                 End While
             End If
 
-            dr.Close()
+            Finally
+                dr.Close()
+                Cmd.Dispose()
+            End Try
             dr = Nothing
             ' The header comes from the formula fields above, and the item lines come from this
             ' separate detail query bound as the data source.
@@ -400,6 +406,7 @@ error_:
         Return DTDetalleMovtoAlmacen
 
 Err_GeneraReporteMovtoAlmacen:
+        If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         dr = Nothing
 
         DTDetalleMovtoAlmacen.Rows.Clear()
@@ -454,7 +461,7 @@ Err_GeneraReporteMovtoAlmacen:
         ' This follows the same rule as the requests grid: only the policy button columns react,
         ' and only on data rows with a non-empty policy.
         If e.RowIndex >= 0 Then
-            If GridEnviados.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLEPOLIZA" Or GridEnviados.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLCPOLIZA" Then
+            If GridEnviados.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLEPOLIZA" Or GridEnviados.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLECPOLIZA" Then
                 If GridEnviados.Columns(e.ColumnIndex).Name.ToUpper.Trim = "COLEPOLIZA" Then
                     sPoliza = Trim(GridEnviados.Rows(GridEnviados.CurrentCell.RowIndex).Cells("ColEPoliza").Value.ToString)
                 Else
