@@ -54,7 +54,7 @@ Partial Class Login
         Me.txtUsuario.Name = "txtUsuario"
         Me.txtUsuario.Size = New System.Drawing.Size(116, 26)
         Me.txtUsuario.TabIndex = 1
-        Me.txtUsuario.Text = "ROOT"
+        Me.txtUsuario.Text = ""
         Me.txtUsuario.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'txtPassword
@@ -65,7 +65,7 @@ Partial Class Login
         Me.txtPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.txtPassword.Size = New System.Drawing.Size(116, 26)
         Me.txtPassword.TabIndex = 2
-        Me.txtPassword.Text = "A"
+        Me.txtPassword.Text = ""
         Me.txtPassword.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'lblLeyendo
