@@ -37,18 +37,22 @@ Public Class RegistroRepartoConexiones
             reporteDisplay.KmRecorridos = Decimal.Parse(dr.Item("totalDistanciaRecorrida"))
             reporteDisplay.TotalSalarios = Decimal.Parse(dr.Item("totalSalarios"))
             reporteDisplay.TotalGasto = reporteDisplay.TotalOtrosGastos + reporteDisplay.TotalGasolina + reporteDisplay.TotalSalarios
-            ' Decimal division, so zero delivered units raises DivideByZeroException and ends the
-            ' whole list instead of skipping the row. The divisor is the Integer property, not the
+            ' Decimal division, done only when delivered units are not zero; otherwise the row
+            ' keeps a cost per unit of 0. The divisor is the Integer property, not the
             ' parsed column, so a fractional count has already been rounded. Example: 100 other
             ' costs + 250.50 fuel + 649.50 salaries = 1000, over 40 units gives 25.
-            reporteDisplay.CostoPorUnidad = reporteDisplay.TotalGasto / reporteDisplay.UnidadesEntregadas
+            If reporteDisplay.UnidadesEntregadas <> 0 Then
+                reporteDisplay.CostoPorUnidad = reporteDisplay.TotalGasto / reporteDisplay.UnidadesEntregadas
+            End If
             ' The Eagle and Lincoln piece counts are narrowed to Integer in the same way. They
             ' take no part in the cost figures.
             reporteDisplay.UnidadesEagle = Decimal.Parse(dr.Item("piezasEagle"))
             reporteDisplay.UnidadesLincoln = Decimal.Parse(dr.Item("piezasLincoln"))
-            ' The same zero rule applies to kilometres: a row with 0 km travelled throws. Example:
+            ' Done only when km travelled is not zero; otherwise 0. Example:
             ' a total of 1000 over 200 km gives 5 per km.
-            reporteDisplay.CostoPorKm = reporteDisplay.TotalGasto / reporteDisplay.KmRecorridos
+            If reporteDisplay.KmRecorridos <> 0 Then
+                reporteDisplay.CostoPorKm = reporteDisplay.TotalGasto / reporteDisplay.KmRecorridos
+            End If
 
             lstResultados.Add(reporteDisplay)
         Next
