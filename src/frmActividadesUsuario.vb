@@ -216,7 +216,7 @@ Public Class frmActividadesUsuario
                     Format(Tabla.Item("FechaVenceActividad"), "dd/MM/yyyy"),
                     Trim(Solicitante),
                     Trim(Asignado),
-                    Format(Tabla.Item("fum"), "dd/MM/yyyy hh:mm:ss"))
+                    Format(Tabla.Item("fum"), "dd/MM/yyyy HH:mm:ss"))
                 '--------------------
                 'Estatus
                 Select Case Trim(UCase(Tabla.Item("Estatus")))
@@ -237,7 +237,7 @@ Public Class frmActividadesUsuario
                 End Select
                 ' Violet flags at least one PENDIENTE comment not written by the requester.
                 If Tabla.Item("CNL") >= 1 Then
-                    GridActividades.Rows(GridActividades.Rows.Count - 1).Cells(6).Style.BackColor = Color.Violet
+                    GridActividades.Rows(GridActividades.Rows.Count - 1).Cells(5).Style.BackColor = Color.Violet
                 End If
 
                 '------------
@@ -249,6 +249,7 @@ Public Class frmActividadesUsuario
         Tabla = Nothing
         Exit Sub
 L7:
+        If Tabla IsNot Nothing Then Tabla.Close()
         Tabla = Nothing
         Cursor = Cursors.Default
         Barra.Value = Barra.Maximum
@@ -310,7 +311,7 @@ L7:
                     Format(Tabla.Item("FechaVenceActividad"), "dd/MM/yyyy"),
                     Trim(Solicitante),
                     Trim(Asignado),
-                    Format(Tabla.Item("fum"), "dd/MM/yyyy hh:mm:ss"))
+                    Format(Tabla.Item("fum"), "dd/MM/yyyy HH:mm:ss"))
                 '--------------------
                 'Estatus
                 Select Case Trim(UCase(Tabla.Item("Estatus")))
@@ -330,7 +331,7 @@ L7:
                         GridEncargos.Rows(GridEncargos.Rows.Count - 1).DefaultCellStyle.BackColor = Color.White
                 End Select
                 If Tabla.Item("CNL") >= 1 Then
-                    GridEncargos.Rows(GridEncargos.Rows.Count - 1).Cells(6).Style.BackColor = Color.Violet
+                    GridEncargos.Rows(GridEncargos.Rows.Count - 1).Cells(5).Style.BackColor = Color.Violet
                 End If
 
                 '------------
@@ -345,6 +346,7 @@ L7:
         Tabla = Nothing
         Exit Sub
 L7:
+        If Tabla IsNot Nothing Then Tabla.Close()
         Tabla = Nothing
         Cursor = Cursors.Default
         Barra.Value = Barra.Maximum

@@ -90,6 +90,8 @@ Public Class ServicioTests
         Assert.Contains("2", Columna(F.GridActividades, "ColIdActividad"))
         Assert.DoesNotContain("4", Columna(F.GridActividades, "ColIdActividad"))
         Assert.Equal({"6", "3"}, Columna(F.GridEncargos, "ColIdActEncargo"))
+        ' SUPERVISOR's unread comment on activity 6 paints its unread-comments cell violet.
+        Assert.Equal(System.Drawing.Color.Violet, F.GridEncargos.Rows(0).Cells("ColComEncargosNL").Style.BackColor)
 
         ' The comment dialog marks SUPERVISOR's comment as read and adds ROOT's.
         Dim P As New Pantalla(Sub(d)
