@@ -149,6 +149,7 @@ Partial Public Class frmArticulos
         txtCodigoBarra.Enabled = False
         TxtNombreArticulo.Enabled = False
         CmbMarca.Enabled = False
+        BtnNuevaMarca.Enabled = False
         CmbDivision.Enabled = False
         BtnNuevaDivision.Enabled = False
 
@@ -261,7 +262,7 @@ Partial Public Class frmArticulos
 
         If Trim(Me.CboEstatusConsulta.Text) <> "TODOS" And Trim(Me.CboEstatusConsulta.Text).Length > 0 Then
             Cad = Cad & " and  A.Estatus ='" & Replace(Trim(CboEstatusConsulta.Text), "'", "''") & "'"
-        Else
+        ElseIf Trim(Me.CboEstatusConsulta.Text).Length = 0 Then
             Cad = Cad & " and A.Estatus ='ACTIVO' "
         End If
 

@@ -148,6 +148,9 @@ Public Class ArticulosTests
             P.Correr(Sub() Clic(F, "CmdAceptar"))
             Assert.Equal("INACTIVO", Valor("Select Estatus From alm.Articulos Where Articulo = @p0", A))
             Assert.DoesNotContain(A, Columna(F.Grid, "ColArticulo"))
+            F.CboEstatusConsulta.Text = "TODOS"
+            Buscar(F, F.Grid, "FILTRO PRUEBA", A)
+
 
             F.Grid.CurrentCell = F.Grid.Rows(Columna(F.Grid, "ColArticulo").IndexOf(B)).Cells(0)
             P.Correr(Sub() Clic(F, "cmdEliminar"))
