@@ -26,13 +26,13 @@ Partial Public Class frmArticulos
                               Trim(dr("codigoproveedor")), Trim(dr("c_ClaveProdServ")), Trim(dr("NumAplicaciones")) & " ...", Trim(dr("Nombre")),
                               Trim(dr("UnidadVta")), Trim(dr("c_ClaveUnidad")), Trim(dr("Division")), Trim(dr("Depto")), Trim(dr("Familia")), Trim(dr("Marca")), Trim(dr("Iva")), Trim(dr("Estatus")),
                               Format(dr("Fum"), "dd/MM/yyyy HH:mm:ss"), Trim(dr("id_Usuario")), Trim(dr("unidad_venta")), Trim(dr("capacidad_vta")), Trim(dr("peso_uvta")), Trim(dr("unidad_operacion")), Trim(dr("capacidad_operacion")))
-                If Trim(dr("Estatus")) <> "ACTIVO" Then
-                    Grid.Rows(Grid.Rows.Count - 1).Cells(0).Style.BackColor = Color.LightPink
-                End If
                 If Trim(dr("Inventariable")) = 1 Then
                     Grid.Rows(Grid.Rows.Count - 1).Cells(0).Style.BackColor = Color.Chartreuse
                 Else
                     Grid.Rows(Grid.Rows.Count - 1).Cells(0).Style.BackColor = Color.PaleGoldenrod
+                End If
+                If Trim(dr("Estatus")) <> "ACTIVO" Then
+                    Grid.Rows(Grid.Rows.Count - 1).Cells(0).Style.BackColor = Color.LightPink
                 End If
                 ' Salmon flags an empty classification field. Division, department, family and
                 ' brand are each checked separately.
@@ -70,6 +70,7 @@ Partial Public Class frmArticulos
 ' Restores the default cursor so a failed load does not leave the wait cursor showing.
 Error_Renamed:
         Cursor = Cursors.Default
+        If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         dr = Nothing
         MsgBox(Err.Description, vbOKOnly, "Error ( RellenaGrid )")
     End Sub
@@ -214,6 +215,7 @@ Error_Renamed:
         Cmd.Parameters.AddWithValue("@Articulo", Trim(Articulo))
         Dim dr As SqlDataReader
         dr = Cmd.ExecuteReader
+        Try
         r = False
         Dim Ctos As Integer
         Ctos = 0
@@ -259,7 +261,9 @@ Error_Renamed:
             r = True
         End If
 
-        dr.Close()
+        Finally
+            dr.Close()
+        End Try
         dr = Nothing
         Return r
     End Function
