@@ -341,7 +341,7 @@ Partial Public Class frmArticulosConv
                               FormatNumber(dr("SubTotal"), 2), _
                               FormatNumber(dr("ImpIva"), 2), _
                               FormatNumber(dr("Importe"), 2), _
-                              Format(dr("Fum"), "dd/MM/yyyy hh:mm:ss"), _
+                              Format(dr("Fum"), "dd/MM/yyyy HH:mm:ss"), _
                               Trim(dr("id_Usuario")), _
                               ""
                               )
@@ -426,6 +426,7 @@ Partial Public Class frmArticulosConv
 
 L0:
         Me.Cursor = Cursors.Default
+        If dr IsNot Nothing Then dr.Close()
         dr = Nothing
         MsgBox(Err.Description, vbOKOnly, "Error ( RellenaGrid )")
     End Sub
