@@ -159,6 +159,7 @@ FIN:
 
             Loop
 
+            RsDatos.Close()
             TraerDatosMovimientoInv = True
             iOpcEx1 = 1
 
@@ -175,6 +176,7 @@ FIN:
         Exit Function
 
 A:
+        If RsDatos IsNot Nothing Then RsDatos.Close()
         RsDatos = Nothing
         TraerDatosMovimientoInv = False
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( TraerDatosMovimientoInv )")
@@ -275,6 +277,7 @@ A:
 
 error_Renamed:
         Me.Cursor = Cursors.Default
+        If RsDatos IsNot Nothing Then RsDatos.Close()
         RsDatos = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGridDetalle )")
     End Sub
