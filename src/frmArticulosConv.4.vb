@@ -103,9 +103,9 @@ L0:
             Exit Sub
         End If
 
-        ' The grid's current row index is used as the table row index, so the grid and
-        ' dtDetalleMovtosInv must list rows in the same order.
-        Me.dtDetalleMovtosInv.Rows(GridArti.CurrentRow.Index).Delete()
+        ' The table row bound to the grid's current row is the one deleted from
+        ' dtDetalleMovtosInv.
+        CType(GridArti.CurrentRow.DataBoundItem, DataRowView).Row.Delete()
 
         Me.GridArti.DataSource = dtDetalleMovtosInv
         ' Totals are recomputed after each removal so the summary boxes follow the remaining rows.
@@ -204,11 +204,12 @@ L0:
     End Sub
 
     Private Sub BtnActualizar_Click(sender As Object, e As EventArgs) Handles BtnActualizar.Click
-        Dim iRow As Integer = Me.Grid.CurrentRow.Index
-        If Me.Grid.Rows.Count <= 0 Then
+        Dim iRow As Integer
+        If Me.Grid.Rows.Count <= 0 OrElse Me.Grid.CurrentRow Is Nothing Then
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", MsgBoxStyle.Information, "Celda Invalida")
             Exit Sub
         End If
+        iRow = Me.Grid.CurrentRow.Index
 
         'Actualizando 
         Dim iRequisicion As String
@@ -260,12 +261,12 @@ L0:
 
         'Reportes normales con fila escogida del grid
 
-        iRow = Me.Grid.CurrentRow.Index
-
-        If Me.Grid.Rows.Count <= 0 Then
+        If Me.Grid.Rows.Count <= 0 OrElse Me.Grid.CurrentRow Is Nothing Then
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", MsgBoxStyle.Information, "Celda Invalida")
             Exit Sub
         End If
+
+        iRow = Me.Grid.CurrentRow.Index
 
         ' The movement number and type both come from the currently selected grid row.
         Movimiento = Me.Grid.Rows(Me.Grid.CurrentCell.RowIndex).Cells("ColMovimiento").Value.ToString()
@@ -291,6 +292,7 @@ L0:
             Sql = Conexiones.EstableceSqlReporteMovtosAlmacen(Trim(Movimiento), tMovto)
             cm = New SqlClient.SqlCommand(Sql, Conexiones.Glb_cnnServer())
             dr = cm.ExecuteReader()
+            Try
 
             If dr.HasRows Then
                 ' Every returned row overwrites the same header formulas, so when the query
@@ -315,8 +317,13 @@ L0:
                     Reporte.DataDefinition.FormulaFields().Item("id_Usuario").Text = "'" & Trim(dr("id_Usuario")) & "'"
                 Loop
             End If
-            ' The header reader is closed before the detail query opens its own reader.
-            dr.Close()
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error ( GenerarReporte )")
+                Exit Sub
+            Finally
+                ' The header reader is closed before the detail query opens its own reader.
+                dr.Close()
+            End Try
             dr = Nothing
 
             DtMovtoAlmacen = GeneraReporteMovtoAlmacen(MdiPrincipal.CboEmpresas.Text.Trim, Trim(Movimiento))
@@ -376,6 +383,7 @@ L0:
 ' On error the caller still gets a table, emptied rather than Nothing, so SetDataSource in
 ' GenerarReporte receives an empty detail.
 L0:
+        If dr IsNot Nothing Then dr.Close()
         dr = Nothing
         DtMovimiento.Rows.Clear()
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( GeneraReporteMovtoAlmacen ) ")
@@ -416,7 +424,10 @@ L0:
         ' Side effect: the movement detail table is emptied whenever the query succeeds, whether
         ' or not the order has pending lines.
         Me.dtDetalleMovtosInv.Rows.Clear()
-        If dr.HasRows Then
+        Dim bPendientes As Boolean = dr.HasRows
+        dr.Close()
+        Cursor = Cursors.Default
+        If bPendientes Then
             Return True
         Else
             Return False
@@ -424,6 +435,7 @@ L0:
         End If
 L0:
         ValidarOCxRecibir = False
+        Cursor = Cursors.Default
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Error ( ValidarOCxRecibir )")
     End Function
 
