@@ -74,15 +74,17 @@ ErrorCant:
     Private Sub GridArti_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles GridArti.RowsAdded
         ' Received quantities are editable only for action 5, or for action 2 with option 2, and
         ' yellow marks them as editable. Otherwise they are read-only and white.
-        If AccionMovtosInv = 5 Or (AccionMovtosInv = 2 And iTipoOpc = 2) Then
-            GridArti.CurrentCell = GridArti.Rows(e.RowIndex).Cells("Recibida")
-            GridArti.CurrentCell.ReadOnly = False
-            GridArti.Rows(e.RowIndex).Cells("Recibida").Style.BackColor = Color.LightYellow
-        Else
-            GridArti.CurrentCell = GridArti.Rows(e.RowIndex).Cells("Recibida")
-            GridArti.CurrentCell.ReadOnly = True
-            GridArti.Rows(e.RowIndex).Cells("Recibida").Style.BackColor = Color.White
-        End If
+        For iRow As Integer = e.RowIndex To e.RowIndex + e.RowCount - 1
+            If AccionMovtosInv = 5 Or (AccionMovtosInv = 2 And iTipoOpc = 2) Then
+                GridArti.CurrentCell = GridArti.Rows(iRow).Cells("Recibida")
+                GridArti.CurrentCell.ReadOnly = False
+                GridArti.Rows(iRow).Cells("Recibida").Style.BackColor = Color.LightYellow
+            Else
+                GridArti.CurrentCell = GridArti.Rows(iRow).Cells("Recibida")
+                GridArti.CurrentCell.ReadOnly = True
+                GridArti.Rows(iRow).Cells("Recibida").Style.BackColor = Color.White
+            End If
+        Next
     End Sub
 
     Private Sub btnDesactualizar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesactualizar.Click
