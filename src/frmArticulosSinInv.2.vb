@@ -200,9 +200,11 @@ Partial Public Class frmArticulosSinInv
         Cadena = Cadena & " left join  Marcas  M on M.Id_Marca  =A.Marca"
         Cadena = Cadena & " Where "
 
-        ' An empty status box falls back to ACTIVO, so the query always carries a status condition
-        ' and the Where clause is never left empty.
-        If Trim(CboEstatusConsulta.Text) <> "TODOS" And Trim(CboEstatusConsulta.Text).Length > 0 Then
+        ' An empty status box falls back to ACTIVO and TODOS adds an always-true condition, so the
+        ' Where clause is never left empty.
+        If Trim(CboEstatusConsulta.Text) = "TODOS" Then
+            Cadena = Cadena & " 1=1 "
+        ElseIf Trim(CboEstatusConsulta.Text).Length > 0 Then
             ' Each single quote in the text is doubled so that it stays inside the SQL string
             ' literal.
             Cadena = Cadena & " A.Estatus ='" & Replace(Trim(CboEstatusConsulta.Text), "'", "''") & "'"
