@@ -54,12 +54,12 @@ Partial Public Class frmArticulosSinInv
                               Format(Drd("Fum"), "dd/MM/yyyy HH:mm:ss"),
                               Trim(Drd("id_Usuario")))
 
+                ' Column 0 is painted PaleGoldenrod, or LightPink when the item is not active.
+                Grid.Rows(Grid.Rows.Count - 1).Cells(0).Style.BackColor = Color.PaleGoldenrod
+
                 If Trim(Drd("Estatus")) <> "ACTIVO" Then
                     Grid.Rows(Grid.Rows.Count - 1).Cells(0).Style.BackColor = Color.LightPink
                 End If
-
-                ' Column 0 is painted PaleGoldenrod on every row.
-                Grid.Rows(Grid.Rows.Count - 1).Cells(0).Style.BackColor = Color.PaleGoldenrod
 
                 ' Salmon marks a missing division, department, family or brand: a value that is
                 ' empty after trimming.
@@ -112,6 +112,7 @@ MError:
 
         Cursor = Cursors.Default
 
+        If Not Drd Is Nothing Then Drd.Close()
         Drd = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGrid )")
 
@@ -273,6 +274,7 @@ MError:
 
         TraerDatosArticulo = False
         Conteo = 0
+        Try
         If Drd.HasRows Then
             While Drd.Read()
 
@@ -311,8 +313,13 @@ MError:
 
         End If
 
-        Drd.Close()
-        Drd = Nothing
+        Catch ex As Exception
+            TraerDatosArticulo = False
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error ( TraerDatosArticulo )")
+        Finally
+            Drd.Close()
+            Drd = Nothing
+        End Try
 
     End Function
 
@@ -549,7 +556,7 @@ MError:
             .Parameters.AddWithValue("@division", Trim(CmbDivision.SelectedValue))
             .Parameters.AddWithValue("@depto", Trim(CmbDepartamento.SelectedValue))
             .Parameters.AddWithValue("@Familia", Trim(CmbFamilia.SelectedValue))
-            .Parameters.AddWithValue("@marca", CmbMarca.SelectedValue)
+            .Parameters.AddWithValue("@marca", Trim(CmbMarca.SelectedValue))
             .Parameters.AddWithValue("@unidad_operacion", Trim(CmbUnidadUso.Text))
             ' Empty capacity is stored as 0. Text that CDec can't convert raises an error and
             ' lands in MError.
