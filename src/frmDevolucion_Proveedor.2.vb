@@ -77,7 +77,7 @@ Partial Public Class frmDevolucion_Proveedor
         TxtTotImpIva.Text = 0
         txtTotDescuentos.Text = 0
         txtTotImporte.Text = 0
-        DpFecha.Value = Format(Date.Today, "dd/MM/yyyy")
+        DpFecha.Value = Date.Today
 
 
         ''Poner el foco
@@ -114,7 +114,7 @@ Partial Public Class frmDevolucion_Proveedor
     End Sub
     ''' <summary>
     ''' Actions 1 to 4 open the capture tab. Otherwise the consult tab opens only when
-    ''' NetVariables.AccionClientes is 0, and the tab stays as it is in any other case.
+    ''' AccionDevoluciones is 0, and the tab stays as it is in any other case.
     ''' </summary>
     Public Sub ResetTABS()
         If AccionDevoluciones = 1 Or _
@@ -123,7 +123,7 @@ Partial Public Class frmDevolucion_Proveedor
                     AccionDevoluciones = 4 Then
             iSelectTab = 1
             SSTab.SelectTab(TabCaptura)
-        ElseIf NetVariables.AccionClientes = 0 Then
+        ElseIf AccionDevoluciones = 0 Then
             iSelectTab = 1
             SSTab.SelectTab(TabConsulta)
         End If
@@ -188,7 +188,7 @@ Partial Public Class frmDevolucion_Proveedor
         sSql = sSql + " Coalesce((Select  Folio From Movtosinvent Where Movimiento =M.Movimiento1),'') as FolioOrigen,"
         sSql = sSql + " Coalesce(M.Movimiento1,'') as MovimientoOrigen,M.estatus,M.fecha,M.proveedor ,"
         ' The supplier name is matched within the movement's own company.
-        sSql = sSql + " (Select nombre from proveedores where proveedor = M.proveedor and id_empresa=M.id_empresa) as NomProveedor,"
+        sSql = sSql + " Coalesce((Select nombre from proveedores where proveedor = M.proveedor and id_empresa=M.id_empresa),'') as NomProveedor,"
         sSql = sSql + " coalesce(M.coment1,'') as Concepto,"
         sSql = sSql + " coalesce(M.renglones,0) as Renglones,"
         sSql = sSql + " coalesce(M.cantart,0) as CantArt ,"
@@ -205,7 +205,7 @@ Partial Public Class frmDevolucion_Proveedor
         ' the single Poliza appears, or an empty string when there is none. The second subquery
         ' returns one value only because the count has already been checked to be one or less.
         sSql = sSql + " Case When Coalesce((Select count(distinct(Poliza)) From movtosinventdet Det Where Det.MOVIMIENTO=M.MOVIMIENTO),0) >1 Then "
-        sSql = sSql + " '...' else Coalesce((Select distinct(Poliza) From movtosinventdet Det Where Det.MOVIMIENTO=M.MOVIMIENTO),'') end"
+        sSql = sSql + " '...' else Coalesce((Select distinct(Poliza) From movtosinventdet Det Where Det.MOVIMIENTO=M.MOVIMIENTO And Det.Poliza is not null),'') end"
         sSql = sSql + " as Poliza"
         sSql = sSql + " From  movtosinvent M"
         sSql = sSql + " inner join  operacionesinv O on M.tipo=O.Tipo and M.id_empresa=O.id_Empresa and M.id_sucursal=O.id_sucursal "
@@ -296,7 +296,7 @@ Partial Public Class frmDevolucion_Proveedor
                             FormatNumber(MiReader("ImpIva"), 2),
                             FormatNumber(MiReader("Descuento"), 2),
                             FormatNumber(MiReader("Importe"), 2),
-                            Format(MiReader("Fum"), "dd/MM/yyyy hh:mm:ss"),
+                            Format(MiReader("Fum"), "dd/MM/yyyy HH:mm:ss"),
                             Trim(MiReader("id_Usuario")))
 
                 ' Statuses are compared trimmed and in upper case. CAPTURA colours only the status
@@ -333,6 +333,7 @@ Partial Public Class frmDevolucion_Proveedor
         Exit Sub
 L0:
         Me.Cursor = Cursors.Default
+        If MiReader IsNot Nothing Then MiReader.Close()
         MiReader = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGrid )")
     End Sub
