@@ -18,7 +18,7 @@ Partial Public Class frmDevolucion_Proveedor
         tSql = tSql & " Select M.Movimiento,M.id_sucursal,M.Tipo as TipoMovimiento,M.Folio as FolioDevPro,"
         tSql = tSql & " RecPed.Tipo as TipoMovimientoOrigen,RecPed.Folio as FolioOrigen, "
         tSql = tSql & " Coalesce(M.Movimiento1,'') as MovimientoOrigen,M.estatus,M.fecha,M.proveedor , "
-        tSql = tSql & " (Select nombre from proveedores where Id_Empresa =M.Id_Empresa and proveedor = M.proveedor) as NomProveedor, "
+        tSql = tSql & " Coalesce((Select nombre from proveedores where Id_Empresa =M.Id_Empresa and proveedor = M.proveedor),'') as NomProveedor, "
         tSql = tSql & " coalesce(M.coment1,'') as Concepto,Coalesce(RecPed.Coment1,'' ) as ConceptoRecPed, Coalesce(RecPed.Fecha,'01/01/1999') as FechaRecPed ,"
         tSql = tSql & " coalesce(M.renglones,0) as Renglones, coalesce(M.cantart,0) as CantArt , coalesce(M.costo,0)  as Subtotal, "
         ' Descuento is always 0, and Importe is cost plus VAT cost. For example, costo 100 and
@@ -28,9 +28,8 @@ Partial Public Class frmDevolucion_Proveedor
         tSql = tSql & " coalesce(RecPed.ivacosto,0) as ImpIvaRecPed, 0 as DescuentoRecPed, coalesce(RecPed.costo,0) + coalesce(RecPed.ivacosto,0) as ImporteRecPed, "
         tSql = tSql & " M.fum, M.id_usuario "
         tSql = tSql & " From  movtosinvent M "
-        ' A left join, so a return with no origin receipt still loads. Every origin column is
-        ' coalesced, and the origin date falls back to a fixed date so the picker always gets a
-        ' value.
+        ' A left join, so a return with no origin receipt still loads. The origin date falls back
+        ' to a fixed date so the picker always gets a value.
         tSql = tSql & " left Join movtosinvent RecPed on m.movimiento1 =RecPed.movimiento "
         tSql = tSql & " and M.id_sucursal=RecPed.id_sucursal  "
         tSql = tSql & " Where M.Id_Empresa = @IdEmpresa "
@@ -65,7 +64,7 @@ Partial Public Class frmDevolucion_Proveedor
                 txtTotImporte.Text = FormatNumber(odtRegEdo.Item("Importe"), 2)
                 dpFechaFactura.Value = Format(odtRegEdo.Item("FechaRecPed"), "dd/MM/yyyy")
                 txtMovimientoRecPed.Text = Trim(odtRegEdo.Item("MovimientoOrigen"))
-                txtFolioRecPed.Text = Trim(odtRegEdo.Item("FolioOrigen"))
+                txtFolioRecPed.Text = odtRegEdo("FolioOrigen").ToString.Trim
                 TxtConceptoRecPed.Text = odtRegEdo("ConceptoRecPed").ToString.Trim
                 TxtTotRenglonesFact.Text = Trim(odtRegEdo.Item("RenglonesRecPed"))
                 TxtTotArticulosFact.Text = Trim(odtRegEdo.Item("CantArtRecPed"))
@@ -91,6 +90,7 @@ Partial Public Class frmDevolucion_Proveedor
         Exit Function
 
 L0:
+        If odtRegEdo IsNot Nothing Then odtRegEdo.Close()
         odtRegEdo = Nothing
         TraerDatosDevolucion = False
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( TraerDatosDevolucion )")
@@ -334,6 +334,7 @@ L0:
 
         Exit Sub
 L0:
+        If odtRegEdo IsNot Nothing Then odtRegEdo.Close()
         odtRegEdo = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( TraerDatosDevolucion )")
 
