@@ -12,7 +12,7 @@ Partial Public Class frmDevolucion_Proveedor
         Dim dTotSubtotal As Double
         Dim dTotArticulos As Double
         Dim dTotrenglones As Double
-        If GridArti.Rows.Count > 0 And GridArti.Columns(e.ColumnIndex).Name.Trim.ToUpper = "COLDEVUELTO" And AccionDevoluciones = 1 Or AccionDevoluciones = 2 Then
+        If GridArti.Rows.Count > 0 And GridArti.Columns(e.ColumnIndex).Name.Trim.ToUpper = "COLDEVUELTO" And (AccionDevoluciones = 1 Or AccionDevoluciones = 2) Then
             Dim dcantrecped As Double
             Dim dCantDevPr As Double
             Dim drecpros As Double
@@ -59,12 +59,13 @@ Partial Public Class frmDevolucion_Proveedor
             TotImpuesto = TotImporte * (dIva / 100)
             totsubtotal = TotImporte + TotImpuesto
 
-            ' The edited grid row index is used directly as the DataTable row index. This only
-            ' holds while the grid shows the table rows in their own order, as bound at load time.
-            dtDetalleDevolucion.Rows(e.RowIndex)("CantDevPro") = dDevolucion
-            dtDetalleDevolucion.Rows(e.RowIndex)("subtotalDevPro") = FormatNumber(totsubtotal, 2)
-            dtDetalleDevolucion.Rows(e.RowIndex)("impuestoDevPro") = FormatNumber(TotImpuesto, 2)
-            dtDetalleDevolucion.Rows(e.RowIndex)("ImporteDevPro") = FormatNumber(TotImporte, 2)
+            ' The edited grid row is mapped to the DataTable row it is bound to, so the grid's
+            ' display order does not matter.
+            Dim rowDev As System.Data.DataRow = CType(GridArti.Rows(e.RowIndex).DataBoundItem, System.Data.DataRowView).Row
+            rowDev("CantDevPro") = dDevolucion
+            rowDev("subtotalDevPro") = FormatNumber(totsubtotal, 2)
+            rowDev("impuestoDevPro") = FormatNumber(TotImpuesto, 2)
+            rowDev("ImporteDevPro") = FormatNumber(TotImporte, 2)
 
 
             ' Sum and count over no matching rows return DBNull, so each total falls back to 0.
@@ -182,6 +183,7 @@ Partial Public Class frmDevolucion_Proveedor
 ' rows were read.
 Err_LLena:
         Cursor = Cursors.Default
+        If Not dr Is Nothing AndAlso Not dr.IsClosed Then dr.Close()
         dr = Nothing
         MsgBox(Err.Description, , "Error ( RellenaGridDetalle )")
     End Sub
