@@ -59,6 +59,7 @@ Partial Public Class frmDevolucion_Proveedor
 
             rsRptMovtoAlmacen = Cmd.ExecuteReader
 
+            Try
             If rsRptMovtoAlmacen.HasRows Then
                 ' Each row overwrites the same formula fields, so if the query returns several
                 ' rows the header shows the last one; with no rows the fields keep whatever the
@@ -83,8 +84,8 @@ Partial Public Class frmDevolucion_Proveedor
                     Reporte.DataDefinition.FormulaFields("FechaDoctoOrigen").Text = "'" & Trim(rsRptMovtoAlmacen.Item("FechaDoctoOrigen")) & "'"
                     Reporte.DataDefinition.FormulaFields("MovimientoRecPed").Text = "'" & Trim(rsRptMovtoAlmacen.Item("MovimientoRecPed")) & "'"
 
-                    Reporte.DataDefinition.FormulaFields("Proveedor").Text = "'" & Trim(rsRptMovtoAlmacen.Item("Proveedor")) & "'"
-                    Reporte.DataDefinition.FormulaFields("NombreProveedor").Text = "'" & Trim(rsRptMovtoAlmacen.Item("NombreProveedor")) & "'"
+                    Reporte.DataDefinition.FormulaFields("Proveedor").Text = "'" & Trim(rsRptMovtoAlmacen.Item("Proveedor")).Replace("'", "''") & "'"
+                    Reporte.DataDefinition.FormulaFields("NombreProveedor").Text = "'" & Trim(rsRptMovtoAlmacen.Item("NombreProveedor")).Replace("'", "''") & "'"
 
                     Reporte.DataDefinition.FormulaFields("DireccionProveedor").Text = "'" & Trim(rsRptMovtoAlmacen.Item("DireccionProveedor")) & "'"
                     Reporte.DataDefinition.FormulaFields("ColoniaProveedor").Text = "'" & Trim(rsRptMovtoAlmacen.Item("ColoniaProveedor")) & "'"
@@ -101,8 +102,10 @@ Partial Public Class frmDevolucion_Proveedor
             ' The reader must be closed here because GeneraReporteMovtoAlmacen opens another
             ' reader on the same Glb_cnnServer connection, and SqlClient allows only one open
             ' reader per connection unless multiple active result sets are enabled.
+            Finally
             rsRptMovtoAlmacen.Close()
             rsRptMovtoAlmacen = Nothing
+            End Try
 
             ' Header values travel as formula fields, while the line items become the report's
             ' data source.
@@ -184,6 +187,7 @@ Partial Public Class frmDevolucion_Proveedor
 
         Exit Function
 L0:
+        If rsRptMovtoAlmacen IsNot Nothing Then rsRptMovtoAlmacen.Close()
         rsRptMovtoAlmacen = Nothing
         GeneraReporteMovtoAlmacen.Rows.Clear()
         MsgBox(Err.Description, vbOKOnly, "Error ( GeneraReporteMovtoAlmacen ) ")
