@@ -59,7 +59,7 @@ Partial Public Class frmEntradaPorAjuste
     ''' and the detail rows are dropped.
     ''' </summary>
     Private Sub Reset()
-        Me.DpFecha.Value = CDate(Format(Date.Today, "dd/MM/yyyy"))
+        Me.DpFecha.Value = Date.Today
         Me.TxtNombreProveedor.Text = ""
         Me.TxtConcepto.Text = ""
         Me.TxtProovedor.Text = ""
