@@ -83,7 +83,7 @@ Partial Public Class frmEntradaPorAjuste
         ' If the detail lines carry more than one distinct Poliza, the column shows '...'.
         ' Otherwise it shows the single Poliza, or '' when there is none.
         Consulta = Consulta + " Case When Coalesce((Select count(distinct(Poliza)) From movtosinventdet Det Where Det.MOVIMIENTO=M.MOVIMIENTO),0) >1 Then "
-        Consulta = Consulta + " '...' else Coalesce((Select distinct(Poliza) From movtosinventdet Det Where Det.MOVIMIENTO=M.MOVIMIENTO),'') end"
+        Consulta = Consulta + " '...' else Coalesce((Select distinct(Poliza) From movtosinventdet Det Where Det.MOVIMIENTO=M.MOVIMIENTO And Det.Poliza Is Not Null),'') end"
         Consulta = Consulta + " as Poliza"
         Consulta = Consulta + " From  movtosinvent M"
         Consulta = Consulta + " Where "
@@ -223,6 +223,7 @@ Partial Public Class frmEntradaPorAjuste
         Exit Sub
 L0:
         Cursor = Cursors.Default
+        If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         dr = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGrid )")
 
@@ -468,6 +469,7 @@ L0:
         Exit Function
 
 L0:
+        If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         dr = Nothing
         TraerDatosMovimientoInv = False
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( TraerDatosMovimientoInv )")
