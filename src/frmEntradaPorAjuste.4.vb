@@ -94,6 +94,7 @@ Partial Public Class frmEntradaPorAjuste
         Exit Sub
 Errores:
         Me.Cursor = Cursors.Default
+        If Sel_Reader IsNot Nothing Then Sel_Reader.Close()
         Sel_Reader = Nothing
         MsgBox(Err.Description, vbOKOnly, "Error ( RellenaGridDetalle )")
     End Sub
@@ -112,8 +113,8 @@ Errores:
 
         Sel_String = "SELECT D.Pedido, "
         Sel_String += " D.renglon, "
-        Sel_String += " D.id_sucursal,D.id_sucursal1, "
-        Sel_String += " D.cve_sucursal,D.cve_sucursal1, "
+        Sel_String += " D.id_sucursal,coalesce(D.id_sucursal1,'') id_sucursal1, "
+        Sel_String += " coalesce(D.cve_sucursal,'') cve_sucursal,coalesce(D.cve_sucursal1,'') cve_sucursal1, "
         Sel_String += " a.articulo, "
         Sel_String += " a.nombre, "
         Sel_String += " a.unidadvta, "
@@ -215,6 +216,7 @@ Errores:
         Exit Function
 Errores:
         Me.Cursor = Cursors.Default
+        If Sel_Reader IsNot Nothing Then Sel_Reader.Close()
         Sel_Reader = Nothing
         MsgBox(Err.Description, vbOKOnly, "Error ( RellenaGridDetalle )")
     End Function
