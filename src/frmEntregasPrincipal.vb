@@ -31,7 +31,8 @@ Public Class frmEntregasPrincipal
         ' This compares against each page's TabIndex, so it relies on TabIndex matching the page's
         ' position (0, 1, 2) in the tab control.
         If TabControl.SelectedIndex = TabRutas.TabIndex Then
-            TabEntregas.Controls.Clear()
+            LimpiarPagina(TabEntregas)
+            LimpiarPagina(TabRutas)
             _frmDiaria = Nothing
             _frmResultado = New frmEntregasResultado(_idOptimizacionActiva)
             _frmResultado.Dock = DockStyle.Fill
@@ -45,7 +46,8 @@ Public Class frmEntregasPrincipal
             btnNuevaOptimizacion.Enabled = False
             btnRefrescar.Enabled = False
         ElseIf TabControl.SelectedIndex = TabEntregas.TabIndex Then
-            TabRutas.Controls.Clear()
+            LimpiarPagina(TabRutas)
+            LimpiarPagina(TabEntregas)
             _frmResultado = Nothing
             _frmDiaria = New frmEntregasDia()
             _frmDiaria.Dock = DockStyle.Fill
@@ -59,7 +61,7 @@ Public Class frmEntregasPrincipal
             btnRefrescar.Enabled = True
         ElseIf TabControl.SelectedIndex = TabEntregasVendedor.TabIndex Then
             'Cargar control entregas por vendedor
-            TabEntregasVendedor.Controls.Clear()
+            LimpiarPagina(TabEntregasVendedor)
             _frmVendedor = Nothing
             _frmVendedor = New frmEntregasVendedor()
             _frmVendedor.Dock = DockStyle.Fill
@@ -85,8 +87,17 @@ Public Class frmEntregasPrincipal
         Dim sucursal As String = _frmVendedor.ObtenSucursal()
         Dim vendedor As String = _frmVendedor.ObtenVendedor()
 
-        Dim frmResumen As New frmEntregasVendedorSalida(sucursal, vendedor, listMovs)
-        frmResumen.ShowDialog()
+        Using frmResumen As New frmEntregasVendedorSalida(sucursal, vendedor, listMovs)
+            frmResumen.ShowDialog()
+        End Using
+    End Sub
+
+    Private Sub LimpiarPagina(pagina As TabPage)
+        While pagina.Controls.Count > 0
+            Dim ctl As Control = pagina.Controls(0)
+            pagina.Controls.Remove(ctl)
+            ctl.Dispose()
+        End While
     End Sub
 
     Private Sub btnSalir_Click(sender As Object, e As EventArgs) Handles btnSalir.Click
