@@ -44,6 +44,7 @@ Public Class frmInvFisicoMasivo
                 cboSnapshot.SelectedIndex = 0
             End If
         Catch ex As Exception
+            MsgBox("No se pudo cargar la lista de snapshots: " & ex.Message, MsgBoxStyle.Critical, "Generar Masivo")
         End Try
     End Sub
 
@@ -151,7 +152,7 @@ Public Class frmInvFisicoMasivo
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
             Else
-                MsgBox("Error al generar masivo: " & IIf(Not res Is Nothing, res(2), "sin respuesta"), MsgBoxStyle.Critical, "Generar Fisico Masivo")
+                MsgBox("Error al generar masivo: " & If(Not res Is Nothing, res(2), "sin respuesta"), MsgBoxStyle.Critical, "Generar Fisico Masivo")
             End If
         Catch ex As Exception
             Me.Cursor = Cursors.Default
