@@ -171,7 +171,7 @@ Partial Public Class frmInvFisicos
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, , "Error ( CargaOrigenExistencia )")
         End Try
     End Sub
 
@@ -377,7 +377,7 @@ Partial Public Class frmInvFisicos
                                   FormatNumber(rs("LtosTotalFisico"), 2), _
                                   FormatNumber(rs("LtosTotalSistema"), 2), _
                                   FormatNumber(rs("DifLtos"), 2), _
-                                  Format(rs("Fum"), "dd/MM/yyyy hh:mm:ss"), _
+                                  Format(rs("Fum"), "dd/MM/yyyy HH:mm:ss"), _
                                   Trim(rs("id_Usuario")))
 
                 If rs("Estatus") = 0 Then
@@ -418,6 +418,7 @@ Partial Public Class frmInvFisicos
 ' were added before the failure.
 L0:
         Me.Cursor = System.Windows.Forms.Cursors.Default
+        If rs IsNot Nothing AndAlso Not rs.IsClosed Then rs.Close()
         rs = Nothing
         MsgBox(Err.Description, , "Error ( RellenaGrid )")
 
