@@ -66,6 +66,7 @@ Partial Public Class frmInvFisicos : Inherits System.Windows.Forms.Form
         Rs = Nothing
         Exit Function
 L0:
+        If Not Rs Is Nothing Then Rs.Close()
         Rs = Nothing
         TraerDatosInvFisico = False
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( TraerDatosInvFisico )")
@@ -170,6 +171,7 @@ L0:
         Exit Sub
 L0:
         Cursor = Cursors.Default
+        If Not Rs Is Nothing Then Rs.Close()
         Rs = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGridDetalle )")
     End Sub
@@ -195,12 +197,12 @@ L0:
             End If
             If CboEjercicio.Text.Trim.Length <= 0 Then
                 MsgBox("Debes especificar el Ejercicio del Inventario", MsgBoxStyle.Critical, "Ejercico de Registro de Inventarios")
-                CboResponsable.Focus()
+                CboEjercicio.Focus()
                 Exit Sub
             End If
             If CboMes.Text.Trim.Length <= 0 Then
                 MsgBox("Debes especificar el Periodo del Inventario", MsgBoxStyle.Critical, "Periodo de Registro de Inventarios")
-                CboResponsable.Focus()
+                CboMes.Focus()
                 Exit Sub
             End If
         End If
