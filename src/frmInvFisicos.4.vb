@@ -39,6 +39,7 @@ Partial Public Class frmInvFisicos
         End If
         If Not File.Exists(TxtDirectorio) Then
             TxtDirectorio = ""
+            releaseObject()
             Exit Sub
         Else
         End If
@@ -95,10 +96,10 @@ Partial Public Class frmInvFisicos
                     ' row is updated.
                     If Dr.Length > 0 Then
                         Dr(0).Item("ExistenciaFisica") = Cantidad
-                        Dr(0).Item("Faltante") = xlWorkSheet.Cells(Fila, 8).Value
-                        Dr(0).Item("Dañado") = xlWorkSheet.Cells(Fila, 9).Value
-                        Dr(0).Item("Obsoleto") = xlWorkSheet.Cells(Fila, 10).Value
-                        Dr(0).Item("Sobrante") = xlWorkSheet.Cells(Fila, 11).Value
+                        Dr(0).Item("Faltante") = If(xlWorkSheet.Cells(Fila, 8).Value, DBNull.Value)
+                        Dr(0).Item("Dañado") = If(xlWorkSheet.Cells(Fila, 9).Value, DBNull.Value)
+                        Dr(0).Item("Obsoleto") = If(xlWorkSheet.Cells(Fila, 10).Value, DBNull.Value)
+                        Dr(0).Item("Sobrante") = If(xlWorkSheet.Cells(Fila, 11).Value, DBNull.Value)
                     End If
                 End If
             Else
@@ -133,6 +134,7 @@ Partial Public Class frmInvFisicos
         Exit Sub
 L0:
         MsgBox(Err.Description, MsgBoxStyle.Critical, Err.Number)
+        releaseObject()
     End Sub
 
     ''' <summary>
@@ -141,7 +143,7 @@ L0:
     ''' </summary>
     Private Sub releaseObject()
         Try
-            xlWorkBook.Close(False)
+            If Not xlWorkBook Is Nothing Then xlWorkBook.Close(False)
 
             XlApp.Quit()
             If Not xlWorkSheet Is Nothing Then Marshal.ReleaseComObject(xlWorkSheet)

@@ -206,7 +206,8 @@ Public Class InvFisicosTests
             Dim P As Pantalla = Importar(F, "Hoja1", {New Object() {"100001", "ACEITE", "CUBETA", 20, 15}})
             Assert.Equal({"La hoja  " & Movimiento & " para el inventaro actual no existe en el Archivo de Excel"}, P.Mensajes)
             Assert.Equal(0D, CDec(Linea(F, "100001")("ExistenciaFisica").Value))
-            P = Importar(F, Movimiento, {New Object() {"200001", "FILTRO", "PIEZA", 0, 7, -7, 0, 0, 0, 0, 0}, New Object() {"100001", "ACEITE", "CUBETA", 20, 19, 1, 20, 1, 0, 0, 0}})
+            ' The counted line's row stops at the counted quantity: its empty cells import as nothing.
+            P = Importar(F, Movimiento, {New Object() {"200001", "FILTRO", "PIEZA", 0, 7, -7, 0, 0, 0, 0, 0}, New Object() {"100001", "ACEITE", "CUBETA", 20, 19}})
             Assert.Equal({"La Importacin del Inventario Fisico se ha Cargado Satisfactoriamente"}, P.Mensajes)
             Assert.Equal(1, CInt(Sql("Select Count(*) From InvFisicosDet Where Movimiento = @P0", Movimiento)))
             Assert.Equal(19D, CDec(Sql("Select ExistenciaFisica From InvFisicosDet Where Movimiento = @P0 And Articulo = @P1", Movimiento, "100001")))
