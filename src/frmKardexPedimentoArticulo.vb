@@ -60,6 +60,8 @@ L0:
 #Region "Consultas"
     Private Function EstableceSqlExistencias_Ant() As Object
         Dim Sql As Object
+        Dim FechaCorte As String = Format(DpFechaIni.Value, "yyyy/MM/dd")
+        If ChkMensual.Checked Then FechaCorte = CInt(CmbEjercicio.Value) & "/" & String.Format("{0:00}", CInt(NumMes(CmbPeriodo.Text))) & "/01"
         Sql = "  Select Top 1 MI.Fecha,             " &
           " MI.Movimiento As Movimiento,  " &
           " MID.Articulo,                 " &
@@ -71,7 +73,7 @@ L0:
           " And D.Id_sucursal= @Id_Sucursal" &
           " And D.Pedimento= @Pedimento" &
           " And D.Articulo= @Articulo              " &
-          " And M.Fecha  < '" & Format(DpFechaIni.Value, "yyyy/MM/dd") & " 00:00:00') As Ex_Ant " &
+          " And M.Fecha  < '" & FechaCorte & " 00:00:00') As Ex_Ant " &
           " From MovtosInvent MI  " &
           " Inner Join  MovtosInventDetPedimento MID           " &
           " On MI.Movimiento = MID.Movimiento      " &
@@ -81,7 +83,7 @@ L0:
           " And MID.Id_sucursal   = @Id_Sucursal " &
           " And MID.Pedimento= @Pedimento" &
           " And  MID.Articulo = @Articulo         " &
-          " And MI.Fecha  < '" & Format(DpFechaIni.Value, "yyyy/MM/dd") & " 00:00:00' " &
+          " And MI.Fecha  < '" & FechaCorte & " 00:00:00' " &
           " Group By  MI.Fecha , MI.movimiento, MID.Articulo " &
           " Order By MI.Fecha Desc                    "
         Return Sql
@@ -203,6 +205,7 @@ L0:
         Exit Sub
 L0:
         Me.Cursor = Cursors.Default
+        If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGridKardex )")
     End Sub
 
@@ -295,6 +298,7 @@ L0:
         End If
 L0:
         TraeDatosArticulo = False
+        If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( TraeDatosArticulo )")
         Return TraeDatosArticulo
     End Function
@@ -371,12 +375,14 @@ L0:
         MesActual = NumMes(CmbPeriodo.Text)
         dAnio = CmbEjercicio.Value
 
+        Dim MesPrevio As Integer = MesActual - 1
         If MesActual = 1 Then
             dAnio = dAnio - 1
+            MesPrevio = 12
         End If
 
         If ChkMensual.Checked Then
-            dFecha = dAnio & "/" & MesActual - 1 & "/" & UltimoDiaMes(dAnio, NombreMes(MesActual - 1))
+            dFecha = dAnio & "/" & MesPrevio & "/" & UltimoDiaMes(dAnio, NombreMes(MesPrevio))
         Else
             dFecha = Format(DateAdd(DateInterval.Day, -1, DpFechaIni.Value), "dd/MM/yyyy")
         End If
@@ -413,7 +419,7 @@ L0:
         Else
             DrEx.Read()
             If ChkMensual.Checked Then
-                dFecha = dAnio & "/" & MesActual - 1 & "/" & UltimoDiaMes(dAnio, NombreMes(MesActual - 1))
+                dFecha = dAnio & "/" & MesPrevio & "/" & UltimoDiaMes(dAnio, NombreMes(MesPrevio))
                 ExistenciaInicial = ExistenciaArticulo(Trim(txt_Articulo.Text), Trim(Glb_Id_Empresa), Trim(Cbo_Id_Sucursal.Text), dFecha, "", "", Nothing)
             Else
                 ExistenciaInicial = ExistenciaArticulo(Trim(txt_Articulo.Text), Trim(Glb_Id_Empresa), Trim(Cbo_Id_Sucursal.Text), Format(DateAdd(DateInterval.Day, -1, DpFechaIni.Value), "yyyy/MM/dd"), "", "", Nothing)
@@ -446,6 +452,8 @@ L0:
         Dim dr As SqlClient.SqlDataReader
         dr = cmd.ExecuteReader
         If dr.HasRows = False Then
+            dr.Close()
+            Me.Cursor = Cursors.Default
             Return GeneraReporteKardex
         End If
         Do While dr.Read
