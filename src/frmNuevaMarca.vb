@@ -40,7 +40,7 @@ Public Class frmNuevaMarca
                 txtId_Marca.Focus()
             Else
 
-                aDivision = Trim(txtId_Marca.Text)
+                aMarca = Trim(txtId_Marca.Text)
                 txtId_Marca.Text = ""
                 TxtNombre.Text = ""
                 Me.Close()
