@@ -48,7 +48,7 @@ Partial Public Class frmOrdenReparto
                 lParametrosSql.Add(New SqlParameter("@Id_Cliente", TxtClienteConsulta.Text.Trim))
             End If
 
-            If CboVendedorC.SelectedValue <> "0" And CboVendedorC.SelectedValue = "TODOS" And CboVendedorC.Text = "" Then
+            If CboVendedorC.SelectedValue <> "0" And CboVendedorC.SelectedValue <> "TODOS" And CboVendedorC.Text <> "" Then
                 SQL_ = SQL_ & " And R.Orden in(select D.orden from ALM_OrdenesRepartoDet D "
                 SQL_ = SQL_ & " inner join facturas F on D.movimiento = F.movimiento "
                 SQL_ = SQL_ & " Where D.orden = R.orden"
@@ -56,8 +56,8 @@ Partial Public Class frmOrdenReparto
                 lParametrosSql.Add(New SqlParameter("@Id_Vendedor", CboVendedorC.SelectedValue))
             End If
 
-            If Trim(UCase(CboSucursalConsulta.Text)) = "TODOS" And Trim(UCase(CboSucursalConsulta.Text)) = "TODAS" And Trim(UCase(CboSucursalConsulta.Text)) <> "0" Then
-                SQL_ = SQL_ & "And  R.Id_Sucursal = @Id_Sucursal"
+            If Trim(UCase(CboSucursalConsulta.Text)) <> "TODOS" And Trim(UCase(CboSucursalConsulta.Text)) <> "TODAS" And Trim(UCase(CboSucursalConsulta.Text)) <> "0" Then
+                SQL_ = SQL_ & " And  R.Id_Sucursal = @Id_Sucursal"
                 lParametrosSql.Add(New SqlParameter("@Id_Sucursal", CboSucursalConsulta.Text))
             End If
 
@@ -174,6 +174,7 @@ Partial Public Class frmOrdenReparto
 L0:
 
         Cursor = Cursors.Default
+        If DtsAux IsNot Nothing Then DtsAux.Close()
         DtsAux = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGridGral )")
 
@@ -362,6 +363,7 @@ L0:
         Exit Function
 
 L0:
+        If DtsAux IsNot Nothing Then DtsAux.Close()
         DtsAux = Nothing
         TraerDatosOS = False
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( TraerDatosOS )")
