@@ -169,7 +169,7 @@ Err_Renamed:
         Reporte.Load(GlbRutaAccesoReportes & "\" & Glb_Modulo & "\" & lsRpt)
         ' The company name is wrapped in single quotes so the formula field receives it as a
         ' string literal.
-        Reporte.DataDefinition.FormulaFields.Item("NomEmpresa").Text = "'" & Trim(GLb_NombreEmpresa) & "'"
+        Reporte.DataDefinition.FormulaFields.Item("NomEmpresa").Text = "'" & Replace(Trim(GLb_NombreEmpresa), "'", "''") & "'"
         Reporte.SetDataSource(dtOrdenServicio)
         frmVisorNew.Visor.ReportSource = Reporte
         frmVisorNew.WindowState = FormWindowState.Maximized
@@ -213,7 +213,7 @@ Err_Renamed:
 
         RowTemDetalle = dtDetallePedidoMO.NewRow
         RowTemDetalle("Movimiento") = txtMovimiento.Text.Trim()
-        RowTemDetalle("Fecha") = Pub_Muestra_Fecha(DpFecha.Value, 1)
+        RowTemDetalle("Fecha") = Pub_Muestra_Fecha(If(IsDate(Trim(txtFechaFactura.Text)), CDate(Trim(txtFechaFactura.Text)), DpFecha.Value), 1)
         RowTemDetalle("Id_Cliente") = Trim(txt_Id_Cliente.Text)
         RowTemDetalle("Cliente") = Trim(txt_NomCliente.Text)
         RowTemDetalle("Serie") = Trim(txtSerieFactura.Text)
@@ -235,7 +235,7 @@ Err_Renamed:
     Private Sub RellenaGridGralBitacora()
         On Error GoTo Err_Renamed
         'VARIABLES LOCALES PARA EL PROCEDIMIENTO
-        Dim lrResultadoQry As SqlDataReader
+        Dim lrResultadoQry As SqlDataReader = Nothing
         Dim sSqlQry As String
         'INICIALIZA
         sSqlQry = "  Select D.Orden,D.Movimiento,F.fecha,F.id_cliente,F.nomfac as Cliente,F.SerieFiscal Serie,F.folio, "
@@ -272,6 +272,7 @@ Err_Renamed:
                 dtDetallePedidoMO.Rows.Add(RowTemDetalle)
             End While
         End If
+        lrResultadoQry.Close()
         Me.Cursor = Cursors.Default
         GridMO.DataSource = dtDetallePedidoMO
         ' With no rows, the count box keeps its previous text.
@@ -283,6 +284,7 @@ Err_Renamed:
         Exit Sub
 Err_Renamed:
         Me.Cursor = Cursors.Default
+        If lrResultadoQry IsNot Nothing AndAlso Not lrResultadoQry.IsClosed Then lrResultadoQry.Close()
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error (RellenaGridGral)")
     End Sub
 
@@ -292,7 +294,7 @@ Err_Renamed:
             MsgBox("Selecciona Una Celda Valida e Intenta de Nuevo La Funcion", MsgBoxStyle.Information, "Celda Invalida")
             Exit Sub
         End If
-        dtDetallePedidoMO.Rows(GridMO.CurrentRow.Index).Delete()
+        CType(GridMO.CurrentRow.DataBoundItem, DataRowView).Row.Delete()
         GridMO.DataSource = dtDetallePedidoMO
     End Sub
 
