@@ -106,7 +106,7 @@ Partial Public Class frmOrdenReparto
         iOpcEx1 = 0
         If iOpc = 1 Then
 
-            DpFecha.Value = Format(Date.Today, "dd/MM/yyyy")
+            DpFecha.Value = Date.Today
             cboRepartidor.Text = ""
             cboSucursal.Text = ""
             txtOrden.Text = ""
