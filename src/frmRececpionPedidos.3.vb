@@ -147,7 +147,7 @@ Partial Public Class frmRececpionPedidos
         ' scalar subquery may not return several rows. Example: details with A, A, B give a count
         ' of 2, so '...'.
         sSql = sSql & " Case When Coalesce((Select count(distinct(Poliza)) From movtosinventdet Det Where Det.MOVIMIENTO=M.MOVIMIENTO),0) >1 Then "
-        sSql = sSql & " '...' else Coalesce((Select distinct(Poliza) From movtosinventdet Det Where Det.MOVIMIENTO=M.MOVIMIENTO),'') end"
+        sSql = sSql & " '...' else Coalesce((Select distinct(Poliza) From movtosinventdet Det Where Det.MOVIMIENTO=M.MOVIMIENTO And Det.Poliza Is Not Null),'') end"
         sSql = sSql & " as Poliza"
 
         sSql = sSql & " From  movtosinvent M"
