@@ -93,6 +93,7 @@ Partial Public Class frmRececpionPedidos
 
 
 L0:
+        If dr IsNot Nothing Then dr.Close()
         dr = Nothing
         TraerDatosMovimientoInv = False
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( TraerDatosMovimientoInv )")
@@ -200,6 +201,7 @@ L0:
         Exit Sub
 L0:
         Me.Cursor = Cursors.Default
+        If dr IsNot Nothing Then dr.Close()
         dr = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGridDetalle )")
 
@@ -347,6 +349,7 @@ L0:
 
 L0:
         Me.Cursor = Cursors.Default
+        If dr IsNot Nothing Then dr.Close()
         dr = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGridDetalle )")
 
