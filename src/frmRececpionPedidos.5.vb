@@ -62,11 +62,11 @@ Partial Public Class frmRececpionPedidos
          DatosEmpresa(MdiPrincipal.CboEmpresas.Text.Trim)
          ' Crystal formula text is an expression, so each value is wrapped in single quotes to be
          ' read as a string literal.
-         Reporte.DataDefinition.FormulaFields("Empresa").Text = "'" & Trim(GLb_NombreEmpresa) & "'"
-         Reporte.DataDefinition.FormulaFields("CiudadEdoPaisEmpresa").Text = "'" & Trim(Glb_CiudadEdoPaisEmpresa) & "'"
-         Reporte.DataDefinition.FormulaFields("DireccionEmpresa").Text = "'" & Trim(Glb_DomicilioEmpresa) & "'"
-         Reporte.DataDefinition.FormulaFields("RFCEmpresa").Text = "'" & Trim(Glb_Rfc_Empresa) & "'"
-         Reporte.DataDefinition.FormulaFields("TelefonoEmpresa").Text = "'" & Trim(Glb_TelefonoEmpresa) & "'"
+         Reporte.DataDefinition.FormulaFields("Empresa").Text = TextoFormula(Trim(GLb_NombreEmpresa))
+         Reporte.DataDefinition.FormulaFields("CiudadEdoPaisEmpresa").Text = TextoFormula(Trim(Glb_CiudadEdoPaisEmpresa))
+         Reporte.DataDefinition.FormulaFields("DireccionEmpresa").Text = TextoFormula(Trim(Glb_DomicilioEmpresa))
+         Reporte.DataDefinition.FormulaFields("RFCEmpresa").Text = TextoFormula(Trim(Glb_Rfc_Empresa))
+         Reporte.DataDefinition.FormulaFields("TelefonoEmpresa").Text = TextoFormula(Trim(Glb_TelefonoEmpresa))
 
          sSQL = EstableceSqlReporteMovtosAlmacen(Trim(NoMovto), TipoMovto)
 
@@ -77,29 +77,29 @@ Partial Public Class frmRececpionPedidos
          ' report shows.
          If dr.HasRows Then
             While dr.Read
-               Reporte.DataDefinition.FormulaFields("Sucursal").Text = "'" & Trim(dr.Item("id_sucursal")) & "'"
-               Reporte.DataDefinition.FormulaFields("TipoMovto").Text = "'" & Trim(dr.Item("Tipo")) & "'"
-               Reporte.DataDefinition.FormulaFields("Movimiento").Text = "'" & Trim(NoMovto) & "'"
-               Reporte.DataDefinition.FormulaFields("FolioMovto").Text = "'" & Trim(dr.Item("Folio")) & "'"
+               Reporte.DataDefinition.FormulaFields("Sucursal").Text = TextoFormula(Trim(dr.Item("id_sucursal")))
+               Reporte.DataDefinition.FormulaFields("TipoMovto").Text = TextoFormula(Trim(dr.Item("Tipo")))
+               Reporte.DataDefinition.FormulaFields("Movimiento").Text = TextoFormula(Trim(NoMovto))
+               Reporte.DataDefinition.FormulaFields("FolioMovto").Text = TextoFormula(Trim(dr.Item("Folio")))
                Reporte.DataDefinition.FormulaFields("FechaMovto").Text = "'" & Format(dr.Item("Fecha"), "dd/MM/yyyy") & "'"
-               Reporte.DataDefinition.FormulaFields("Estatus").Text = "'" & Trim(dr.Item("Estatus")) & "'"
-               Reporte.DataDefinition.FormulaFields("Pedido").Text = "'" & Trim(dr.Item("OC")) & "'"
+               Reporte.DataDefinition.FormulaFields("Estatus").Text = TextoFormula(Trim(dr.Item("Estatus")))
+               Reporte.DataDefinition.FormulaFields("Pedido").Text = TextoFormula(Trim(dr.Item("OC")))
                Reporte.DataDefinition.FormulaFields("FechaPedido").Text = "'" & Format(dr.Item("FechaOC"), "dd/MM/yyyy") & "'"
-               Reporte.DataDefinition.FormulaFields("SolicitaPedido").Text = "'" & Trim(dr.Item("SolicitaPedido")) & "'"
-               Reporte.DataDefinition.FormulaFields("Comprador").Text = "'" & Trim(dr.Item("Comprador")) & "'"
-               Reporte.DataDefinition.FormulaFields("DoctoOrigen").Text = "'" & Trim(dr.Item("DoctoOrigen")) & "'"
-               Reporte.DataDefinition.FormulaFields("FolioDoctoOrigen").Text = "'" & Trim(dr.Item("FolioDoctoOrigen")) & "'"
-               Reporte.DataDefinition.FormulaFields("FechaDoctoOrigen").Text = "'" & Trim(dr.Item("FechaDoctoOrigen")) & "'"
-               Reporte.DataDefinition.FormulaFields("Proveedor").Text = "'" & Trim(dr.Item("Proveedor")) & "'"
-               Reporte.DataDefinition.FormulaFields("NombreProveedor").Text = "'" & Trim(dr.Item("NombreProveedor")) & "'"
-               Reporte.DataDefinition.FormulaFields("DireccionProveedor").Text = "'" & Trim(dr.Item("DireccionProveedor")) & "'"
-               Reporte.DataDefinition.FormulaFields("ColoniaProveedor").Text = "'" & Trim(dr.Item("ColoniaProveedor")) & "'"
-               Reporte.DataDefinition.FormulaFields("MunicipioProveedor").Text = "'" & Trim(dr.Item("CiudadProveedor")) & "'"
-               Reporte.DataDefinition.FormulaFields("EstadoProveedor").Text = "'" & Trim(dr.Item("EstadoProveedor")) & "'"
-               Reporte.DataDefinition.FormulaFields("PaisProveedor").Text = "'" & Trim(dr.Item("PaisProveedor")) & "'"
-               Reporte.DataDefinition.FormulaFields("ReferenciaMovto").Text = "'" & Trim(dr.Item("Referencia")) & "'"
-               Reporte.DataDefinition.FormulaFields("ConceptoMovto").Text = "'" & Trim(dr.Item("Coment1")) & "'"
-               Reporte.DataDefinition.FormulaFields("id_Usuario").Text = "'" & Trim(dr.Item("id_Usuario")) & "'"
+               Reporte.DataDefinition.FormulaFields("SolicitaPedido").Text = TextoFormula(Trim(dr.Item("SolicitaPedido")))
+               Reporte.DataDefinition.FormulaFields("Comprador").Text = TextoFormula(Trim(dr.Item("Comprador")))
+               Reporte.DataDefinition.FormulaFields("DoctoOrigen").Text = TextoFormula(Trim(dr.Item("DoctoOrigen")))
+               Reporte.DataDefinition.FormulaFields("FolioDoctoOrigen").Text = TextoFormula(Trim(dr.Item("FolioDoctoOrigen")))
+               Reporte.DataDefinition.FormulaFields("FechaDoctoOrigen").Text = TextoFormula(Trim(dr.Item("FechaDoctoOrigen")))
+               Reporte.DataDefinition.FormulaFields("Proveedor").Text = TextoFormula(Trim(dr.Item("Proveedor")))
+               Reporte.DataDefinition.FormulaFields("NombreProveedor").Text = TextoFormula(Trim(dr.Item("NombreProveedor")))
+               Reporte.DataDefinition.FormulaFields("DireccionProveedor").Text = TextoFormula(Trim(dr.Item("DireccionProveedor")))
+               Reporte.DataDefinition.FormulaFields("ColoniaProveedor").Text = TextoFormula(Trim(dr.Item("ColoniaProveedor")))
+               Reporte.DataDefinition.FormulaFields("MunicipioProveedor").Text = TextoFormula(Trim(dr.Item("CiudadProveedor")))
+               Reporte.DataDefinition.FormulaFields("EstadoProveedor").Text = TextoFormula(Trim(dr.Item("EstadoProveedor")))
+               Reporte.DataDefinition.FormulaFields("PaisProveedor").Text = TextoFormula(Trim(dr.Item("PaisProveedor")))
+               Reporte.DataDefinition.FormulaFields("ReferenciaMovto").Text = TextoFormula(Trim(dr.Item("Referencia")))
+               Reporte.DataDefinition.FormulaFields("ConceptoMovto").Text = TextoFormula(Trim(dr.Item("Coment1")))
+               Reporte.DataDefinition.FormulaFields("id_Usuario").Text = TextoFormula(Trim(dr.Item("id_Usuario")))
 
             End While
          End If
@@ -118,6 +118,9 @@ Partial Public Class frmRececpionPedidos
          Visor.Show()
       End If
    End Sub
+   Private Function TextoFormula(sValor As String) As String
+      Return "'" & sValor.Replace("'", "''") & "'"
+   End Function
    Function GeneraReporteMovtoAlmacen(Id_Empresa As String, sMovimiento As String) As DataTable
       ' On any error, the handler shows the message and returns the table with no rows. The report
       ' then prints without detail lines.
@@ -164,6 +167,7 @@ Partial Public Class frmRececpionPedidos
       ' This returns before the label, so a successful run never falls into the error handler.
       Return Dtt
 ErrStimacion:
+      If objrsDatos IsNot Nothing AndAlso Not objrsDatos.IsClosed Then objrsDatos.Close()
       objrsDatos = Nothing
       Dtt.Rows.Clear()
       MsgBox(Err.Description, vbOKOnly, "Error ( GeneraReporteMovtoAlmacen ) ")
@@ -253,12 +257,15 @@ ErrStimacion:
       objrsDatos = cmd.ExecuteReader
       Cursor = Cursors.WaitCursor
       If objrsDatos.HasRows Then
+         objrsDatos.Close()
          Return True
       Else
+         objrsDatos.Close()
          Return False
       End If
 
 ErrRecepcion:
+      If objrsDatos IsNot Nothing AndAlso Not objrsDatos.IsClosed Then objrsDatos.Close()
       ValidarOCxRecibir = False
       MsgBox(Err.Description, vbCritical, "Error ( ValidarOCxRecibir )")
    End Function
