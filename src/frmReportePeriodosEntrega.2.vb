@@ -100,7 +100,7 @@ Partial Public Class frmReportePeriodosEntrega
             Exit Sub
         End If
 
-        If dtZonas.Rows.Count < 0 Then
+        If dtZonas.Rows.Count = 0 Then
             MsgBox("Error: Verifique que haya al menos una zona seleccionada", MsgBoxStyle.Exclamation, "Error (Reporte reparto)")
             Exit Sub
         End If
