@@ -198,7 +198,11 @@ Public Class frmSalidasDetalle
     End Sub
     Public Sub OcurreSalida()
 
+        If _salida Is Nothing Then Exit Sub
+
         GuardaModelo()
+
+        If Not Decimal.TryParse(_utils.ObtenValor(Me.txtKmAntes), Nothing) OrElse Not Decimal.TryParse(_utils.ObtenValor(Me.txtKmFinal), Nothing) Then Exit Sub
 
         Dim resultado = False
         Dim msg As String = String.Empty
@@ -216,12 +220,16 @@ Public Class frmSalidasDetalle
     End Sub
     Public Sub OcurreRetorno()
 
+        If _salida Is Nothing Then Exit Sub
+
         ' Asks for confirmation before GuardaModelo, so answering No leaves the model untouched.
         If _utils.MsgDialogYesNo(RegistroReparto.Reparto.Helpers.Mensajes.ObtenerMensaje("PREGUNTA_RETORNO"), "Indicar retorno") = vbNo Then
             Exit Sub
         End If
 
         GuardaModelo()
+
+        If Not Decimal.TryParse(_utils.ObtenValor(Me.txtKmAntes), Nothing) OrElse Not Decimal.TryParse(_utils.ObtenValor(Me.txtKmFinal), Nothing) Then Exit Sub
 
         Dim resultado = False
         Dim msg As String = String.Empty
@@ -321,6 +329,7 @@ Public Class frmSalidasDetalle
         AddHandler frmBuscar.FiltroUnoCambio, AddressOf PedidosFiltroUnoCambio
 
         frmBuscar.ShowDialog()
+        frmBuscar.Dispose()
 
     End Sub
     Private Sub PedidosPersonalizaForma(ByRef grid As DataGridView, ByRef filtro1 As ComboBox, ByRef lblFiltro1 As Label, ByRef filtro2 As ComboBox, ByRef lblFiltro2 As Label, ByRef filtro3 As ComboBox, ByRef lblFiltro3 As Label, ByRef txtSugerencia As TextBox, ByRef lblSugerencia As Label)
@@ -424,6 +433,8 @@ Public Class frmSalidasDetalle
 
         AddHandler frmBusca.Seleccionado, AddressOf GastoSeleccionado
         frmBusca.ShowDialog()
+        RemoveHandler frmBusca.Seleccionado, AddressOf GastoSeleccionado
+        frmBusca.Dispose()
     End Sub
     Private Sub GastoSeleccionado(ByRef idGasto As String)
         Me.txtIdSolicitud.Text = idGasto
