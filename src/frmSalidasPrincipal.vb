@@ -40,7 +40,7 @@ Public Class frmSalidasPrincipal
         ' index tab are set here.
         Me.TabControl1_SelectedIndexChanged(Nothing, Nothing)
         Me.PersonalizarForma()
-        ' Permissions only change Visible and tab changes only change Enabled, so switching tabs
+        ' Permissions only change the buttons' Visible and tab changes only change Enabled, so switching tabs
         ' never brings back a hidden button.
         Me.VerificaPermisosAgregarSalidas()
     End Sub
@@ -55,7 +55,7 @@ Public Class frmSalidasPrincipal
         Me.btnModificar.Visible = False
         Me.btnNuevaSalida.Visible = False
         Me.btnReabrirSalida.Visible = False
-        Me.TabManual.Visible = False
+        Me.TabControl1.TabPages.Remove(Me.TabManual)
     End Sub
     Private Sub FormateoForma(ByRef frm As Form)
         ' A form that is still top-level cannot be added to another control's Controls collection.
@@ -82,7 +82,7 @@ Public Class frmSalidasPrincipal
         End If
         If Me.TabControl1.SelectedIndex = Me.TabManual.TabIndex Then
             Me.AccionesIndice(False)
-            Me.AccionesDetalle(True)
+            Me.AccionesDetalle(False)
         End If
     End Sub
 
@@ -114,8 +114,10 @@ Public Class frmSalidasPrincipal
         End If
         ' The detail buttons act on _frmDetalle, so it is replaced to point at the dispatch just
         ' opened.
+        Dim anterior As frmSalidasDetalle = _frmDetalle
         _frmDetalle = New frmSalidasDetalle(idSalida)
         TabDetalle.Controls.Clear()
+        If anterior IsNot Nothing Then anterior.Dispose()
         FormateoForma(_frmDetalle)
         TabDetalle.Controls.Add(_frmDetalle)
         _frmDetalle.Show()
@@ -149,6 +151,7 @@ Public Class frmSalidasPrincipal
         ' The new form replaces whatever was in the manual tab, including a form opened by
         ' Modificar.
         Me.TabManual.Controls.Clear()
+        If _frmSalidasNueva IsNot Nothing Then _frmSalidasNueva.Dispose()
         _frmSalidasNueva = New frmSalidasNueva
         FormateoForma(_frmSalidasNueva)
         Me.TabManual.Controls.Add(_frmSalidasNueva)
@@ -161,6 +164,7 @@ Public Class frmSalidasPrincipal
         ' With no row selected, nothing happens and no message is shown.
         If Not String.IsNullOrWhiteSpace(IdSalida) Then
             Me.TabManual.Controls.Clear()
+            If _frmSalidasNueva IsNot Nothing Then _frmSalidasNueva.Dispose()
             _frmSalidasNueva = New frmSalidasNueva(IdSalida)
             FormateoForma(_frmSalidasNueva)
             Me.TabManual.Controls.Add(_frmSalidasNueva)
