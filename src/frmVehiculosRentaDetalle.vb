@@ -331,13 +331,14 @@ Public Class frmVehiculosRentaDetalle
     End Sub
 
     Private Sub AbreProveedores()
-        Dim f As New frmBusquedaRegRep()
+        Using f As New frmBusquedaRegRep()
         AddHandler f.PersonalizaForma, AddressOf ProveedoresPersonalizaForma
         AddHandler f.Buscar, AddressOf ProveedoresBuscar
         AddHandler f.Aceptar, AddressOf ProveedoresAceptar
         AddHandler f.Cancelar, AddressOf ProveedoresCancelar
         AddHandler f.Cerrar, AddressOf ProveedoresCerrar
         f.ShowDialog()
+        End Using
     End Sub
 
     Private Sub ProveedoresPersonalizaForma(ByRef grid As DataGridView, ByRef filtro1 As ComboBox, ByRef lblFiltro1 As Label, ByRef filtro2 As ComboBox, ByRef lblFiltro2 As Label, ByRef filtro3 As ComboBox, ByRef lblFiltro3 As Label, ByRef txtSugerencia As TextBox, ByRef lblSugerencia As Label)
@@ -475,13 +476,14 @@ Public Class frmVehiculosRentaDetalle
     End Sub
 
     Private Sub AbrirEmpleado()
-        Dim f As New frmBusquedaRegRep()
+        Using f As New frmBusquedaRegRep()
         AddHandler f.PersonalizaForma, AddressOf EmpleadoPersonalizaForma
         AddHandler f.Buscar, AddressOf EmpleadoBuscar
         AddHandler f.Aceptar, AddressOf EmpleadoAceptar
         AddHandler f.Cancelar, AddressOf EmpleadoCancelar
         AddHandler f.Cerrar, AddressOf EmpleadoCerrar
         f.ShowDialog()
+        End Using
     End Sub
 
 
