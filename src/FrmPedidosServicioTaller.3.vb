@@ -67,7 +67,7 @@ Partial Public Class FrmPedidosServicioTaller
             Cmd.Parameters.AddWithValue("@Recibida", CantidadRecibida)
             Cmd.Parameters.AddWithValue("@Pendiente", CantidadPendiente)
             Cmd.Parameters.AddWithValue("@Devuelta", CantidadDevuelta)
-            Cmd.Parameters.AddWithValue("@Fum", Format(Date.Now, "yyyy/MM/dd hh:mm:ss"))
+            Cmd.Parameters.AddWithValue("@Fum", Format(Date.Now, "yyyy/MM/dd HH:mm:ss"))
             Cmd.Parameters.AddWithValue("@Id_Usuario", Trim(Glb_Usuario))
             Cmd.Parameters.AddWithValue("@Pedido", Trim(Pedido))
             Cmd.Parameters.AddWithValue("@Articulo", Row.Cells("ColArticulo").Value & "")
@@ -239,7 +239,7 @@ Errores:
                                              Trim(dw_Renglon.Item("Concepto")),
                                              Trim(dw_Renglon.Item("Mecanico")),
                                              Trim(dw_Renglon.Item("Solicita")),
-                                             Format(dw_Renglon.Item("fum"), "dd/MM/yyyy hh:mm:ss"),
+                                             Format(dw_Renglon.Item("fum"), "dd/MM/yyyy HH:mm:ss"),
                                              Trim(dw_Renglon.Item("Id_Usuario"))
                                              })
                 ' The first total sums Cantidad, not a subtotal amount.
@@ -305,6 +305,7 @@ Errores:
         dw_Renglon = Nothing
         Exit Sub
 Errores:
+        If dw_Renglon IsNot Nothing Then dw_Renglon.Close()
         dw_Renglon = Nothing
         Cursor = Cursors.Default
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGridPedidos )")
@@ -335,6 +336,7 @@ Errores:
         Dr.Close()
         Exit Function
 Errores:
+        If Dr IsNot Nothing Then Dr.Close()
         RevizarSiHayRecPed = False
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error (RevizarSiHayRecPed)")
     End Function
@@ -369,6 +371,7 @@ Errores:
 ' The return value is never assigned on this path, so after the message the function returns
 ' False.
 Errores:
+        If Dr IsNot Nothing Then Dr.Close()
         Dr = Nothing
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Error al Verificar articulos Entregados")
     End Function
@@ -402,6 +405,7 @@ Errores:
         Exit Function
 ' As with the pending check, an error leaves the result False after the message.
 Errores:
+        If Dr IsNot Nothing Then Dr.Close()
         Dr = Nothing
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Error al Verificar articulos Facturados")
     End Function
