@@ -489,8 +489,7 @@ Err_:
 
         End If
 
-        ' Deletes by the current grid row index, which relies on the same grid-to-table row order.
-        dtDetalleMovtosInv.Rows(GridArti.CurrentRow.Index).Delete()
+        CType(GridArti.CurrentRow.DataBoundItem, DataRowView).Row.Delete()
         GridArti.DataSource = dtDetalleMovtosInv
 
         TotalesCotizacion()
