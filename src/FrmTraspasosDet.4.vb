@@ -20,7 +20,7 @@ Partial Public Class FrmTraspasosDet
     ''' </summary>
     Private Sub FrmTraspasosDet_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         DpFecha.Format = DateTimePickerFormat.Custom
-        DpFecha.CustomFormat = "dd/MM/yyyy hh:mm:ss:mmm"
+        DpFecha.CustomFormat = "dd/MM/yyyy HH:mm:ss"
 
         If chkTodas.Checked Then
             pubRellenarCboSucursales(cboOrigen, False)
