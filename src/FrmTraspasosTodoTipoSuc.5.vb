@@ -9,7 +9,7 @@ Partial Public Class FrmTraspasosTodoTipoSuc
         ' Header clicks report RowIndex -1 and are ignored.
         If e.RowIndex >= 0 Then
             ' Only the policy button columns open the viewer. Clicks on other columns do nothing.
-            If GridRecibidos.Columns(e.ColumnIndex).Name.ToUpper().Trim() = "COLRPOLIZA" Or GridRecibidos.Columns(e.ColumnIndex).Name.ToUpper().Trim() = "COLCPOLIZA" Then
+            If GridRecibidos.Columns(e.ColumnIndex).Name.ToUpper().Trim() = "COLRPOLIZA" Or GridRecibidos.Columns(e.ColumnIndex).Name.ToUpper().Trim() = "COLRCPOLIZA" Then
                 If GridRecibidos.Columns(e.ColumnIndex).Name.ToUpper().Trim() = "COLRPOLIZA" Then
                     sPoliza = Trim(GridRecibidos.Rows(GridRecibidos.CurrentCell.RowIndex).Cells("ColRPoliza").Value.ToString())
                 Else
