@@ -86,6 +86,7 @@ Partial Public Class frmArticulos
         Exit Function
 L0:
         Cursor = Cursors.Default
+        If dtrArticulosDetalle IsNot Nothing Then dtrArticulosDetalle.Close()
         dtrArticulosDetalle = Nothing
         GeneraReporteArticulos = False
         MsgBox(Err.Description, vbOKOnly, "Error ( GeneraReporteArticulos )")
