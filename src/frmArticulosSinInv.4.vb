@@ -48,7 +48,7 @@ Partial Public Class frmArticulosSinInv
         sqlCmd.Parameters.AddWithValue("@Division", Trim(CmbDivision.SelectedValue))
         sqlCmd.Parameters.AddWithValue("@Depto", Trim(CmbDepartamento.SelectedValue))
         sqlCmd.Parameters.AddWithValue("@Familia", Trim(CmbFamilia.SelectedValue))
-        sqlCmd.Parameters.AddWithValue("@Marca", CmbMarca.SelectedValue)
+        sqlCmd.Parameters.AddWithValue("@Marca", Trim(CmbMarca.SelectedValue))
 
         sqlCmd.Parameters.AddWithValue("@Unidad_operacion", Trim(CmbUnidadUso.Text))
         ' A blank capacity is sent as the integer 0; any other entry is sent as the untrimmed
