@@ -170,7 +170,7 @@ L0:
         Cmd.Parameters.AddWithValue("@Id_Empresa", Trim(Glb_Id_Empresa))
         Cmd.Parameters.AddWithValue("@Id_Sucursal", Cbo_Id_Sucursal.Text.Trim)
         Cmd.Parameters.AddWithValue("@Articulo", Trim(txt_Articulo.Text))
-        Cmd.Parameters.AddWithValue("@Fecha", DpFechaIni.Value.Date)
+        Cmd.Parameters.AddWithValue("@Fecha", If(ChkMensual.Checked, New Date(CInt(CmbEjercicio.Value), NumMes(CmbPeriodo.Text), 1), DpFechaIni.Value.Date))
         DrA = Cmd.ExecuteReader
 
         If DrA.HasRows = False Then
