@@ -1,4 +1,4 @@
--- Issue 8: the CFDI of transfer of a posted transfer and its Carta Porte (FrmTraspasos,
+-- The CFDI of transfer of a posted transfer and its Carta Porte (FrmTraspasos,
 -- FrmTrasladoCartaPorte and the classes of src/CreacionCartaPorte). The XML is built from the
 -- stored data and kept; it is not stamped.
 

@@ -55,7 +55,7 @@ Public Class AbastoTests
         Return App.Workbooks.Open(Ruta, False, True).Worksheets(1)
     End Function
 
-    ' ---- stock against target (job 21) ----
+    ' ---- stock against target ----
 
     ''' <summary>The query of the screen for the week of Saturday 5 July 2025.</summary>
     Private Shared Function Niveles(ByVal A As String, ByVal B As String, ByVal Sucursal As String) As DataTable
@@ -107,7 +107,7 @@ Public Class AbastoTests
         Assert.Null(Libro.Cells(6, 1).Value)
     End Sub
 
-    ' ---- purchase-order tracking (job 22) ----
+    ' ---- purchase-order tracking ----
 
     Private Function Seguimiento() As FrmSeguimiento_Pedidos
         Dim F As FrmSeguimiento_Pedidos = Abrir(Of FrmSeguimiento_Pedidos)(Principal.MnuSeguimientoPedidos)
@@ -159,7 +159,7 @@ Public Class AbastoTests
         Assert.Equal(0, F.dgv_TPedidos.Rows.Count)
     End Sub
 
-    ' ---- sales orders in back order (job 23) ----
+    ' ---- sales orders in back order ----
 
     ''' <summary>Opens the comment of a grid row, writes Texto (when given) and saves; returns the comment it showed.</summary>
     Private Shared Function Comentario(ByVal F As frmPedidosVtaEnBackOrder, ByVal Renglon As Integer, ByVal Texto As String) As String

@@ -97,7 +97,7 @@ Public Class ConversionTests
         Return Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(Nombre).Value)).ToArray()
     End Function
 
-    ' ---- conversion (job 9) ----
+    ' ---- conversion ----
 
     ''' <summary>A new conversion of MTY with its header saved; the lines still to add.</summary>
     Private Function NuevaConversion() As FrmConversionProductos
@@ -151,7 +151,7 @@ Public Class ConversionTests
         F.Close()
     End Sub
 
-    ' ---- packaging (job 10) ----
+    ' ---- packaging ----
 
     ''' <summary>A new packaging (its number in Movimiento) from MTY to GDL saved with 3 of 100001 and 2 of 200001.</summary>
     Private Function NuevoEnvasado(ByRef Movimiento As String) As frmArticulosConv
@@ -218,7 +218,7 @@ Public Class ConversionTests
         F.Close()
     End Sub
 
-    ' ---- custody exit (job 11) ----
+    ' ---- custody exit ----
 
     ''' <summary>A new custody exit of MTY from employee Entrega to the one the dialog finds by Recibe ("" = none).</summary>
     Private Function NuevaSalida(ByVal Recibe As String, Optional ByVal Entrega As String = "9101") As Tuple(Of FrmSalidaCustodia, List(Of String))

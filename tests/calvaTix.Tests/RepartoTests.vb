@@ -108,7 +108,7 @@ Public Class RepartoTests
         Return Ctl(Of TextBox)(f, "txtOrden").Text
     End Function
 
-    ' ---- job 27: delivery orders ----
+    ' ---- delivery orders ----
 
     <Fact>
     Public Sub UnaOrdenConDosFacturasCambiaDeEstatusCapturaKmYSeImprime()
@@ -240,7 +240,7 @@ Public Class RepartoTests
         f.Close()
     End Sub
 
-    ' ---- job 33: the delivery-period report ----
+    ' ---- the delivery-period report ----
 
     Private Shared ReadOnly MesAnterior As Date = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(-1)
 

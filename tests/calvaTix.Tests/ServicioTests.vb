@@ -80,7 +80,7 @@ Public Class ServicioTests
                End Sub
     End Function
 
-    ' ---- CRM activities (jobs 35 and 36) ----
+    ' ---- CRM activities ----
 
     <Fact>
     Public Sub SusActividadesListadasUnEncargoComentadoYOtroFinalizado()
@@ -181,7 +181,7 @@ Public Class ServicioTests
         Assert.DoesNotContain(Application.OpenForms.OfType(Of frmResponderActividadCRM), Function(f) f.Visible)
     End Sub
 
-    ' ---- gift-article deliveries (job 24) ----
+    ' ---- gift-article deliveries ----
 
     <Fact>
     Public Sub UnaEntregaDeRegaloSeCambiaYPasaAEntregados()
@@ -252,7 +252,7 @@ Public Class ServicioTests
         F.Close()
     End Sub
 
-    ' ---- workshop service orders (job 25) ----
+    ' ---- workshop service orders ----
 
     Private Function Taller() As FrmPedidosServicioTaller
         Dim F As FrmPedidosServicioTaller = Abrir(Of FrmPedidosServicioTaller)(Principal.MnuPedidosServicioTaller)
