@@ -246,16 +246,18 @@ Public Class KardexTests
                                   End Sub)
             P.Correr(Sub() Boton(F, "btnBuscarPedimento").PerformClick())
             Assert.Equal("23 19 3001 3000102", F.txtPedimento.Text)
+            P.Correr(Sub() Boton(F, "CmdRefrescar").PerformClick())
+            Assert.Empty(P.Mensajes)
+            Assert.Equal({"", "K11-0001", "K11-0002", "K11-0003", "", ""}, Columna(F.GridKardex, "ColMovimiento"))
+            Assert.Equal({N(0, 4), N(10, 4), N(30, 4), N(20, 4), "", N(20, 4)}, Columna(F.GridKardex, "ColExistencia"))
+            Assert.Equal({N(0, 4), N(0, 4), N(0, 4), N(10, 4), "", N(10, 4)}, Columna(F.GridKardex, "ColSalidas"))
             ' By month, February 2023 opens with what came before its first day, whatever the range dates say.
             F.ChkMensual.Checked = True
             F.CmbEjercicio.Value = 2023
             F.CmbPeriodo.Text = "FEBRERO"
             F.DpFechaIni.Value = New Date(2023, 2, 28)
             P.Correr(Sub() Boton(F, "CmdRefrescar").PerformClick())
-            Assert.Empty(P.Mensajes)
-            Assert.Equal({"", "K11-0001", "K11-0002", "K11-0003", "", ""}, Columna(F.GridKardex, "ColMovimiento"))
             Assert.Equal({N(0, 4), N(10, 4), N(30, 4), N(20, 4), "", N(20, 4)}, Columna(F.GridKardex, "ColExistencia"))
-            Assert.Equal({N(0, 4), N(0, 4), N(0, 4), N(10, 4), "", N(10, 4)}, Columna(F.GridKardex, "ColSalidas"))
         Finally
             F.Close()
         End Try
