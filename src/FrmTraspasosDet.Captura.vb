@@ -296,6 +296,7 @@ Partial Public Class FrmTraspasosDet
         ' A first field of "0" means the article was not found.
         If results(0).Trim = "0" Then
             MsgBox("El Articulo no ha sido localizado")
+            cmdAgregaaArt.Enabled = False
         Else
 
             TxtNombreArticulo.Text = results(1)

@@ -65,7 +65,7 @@ Partial Public Class frmArticulos
                 Exit Sub
             End If
 
-            If Trim(CmbMarca.Text) <= "" Then
+            If Trim(CmbMarca.Text) <> "" Then
                 If ExisteMarca(Trim(CmbMarca.Text)) <= 0 Then
                     MsgBox("La Marca Especificada para el Articulo no Existe" & vbCr & "Si no Conoces la Marca del Articulo Puedes Omitirla.", MsgBoxStyle.Information, "Falta Marca de Articulo")
                     CmbMarca.SelectedIndex = -1
@@ -404,7 +404,7 @@ fallo:
         vSql = vSql & " capacidad_empaque     =@capacidad_empaque ,"
         vSql = vSql & " unidad_operacion      = @unidad_operacion ,"
         vSql = vSql & " capacidad_operacion     =@capacidad_operacion ,"
-        vSql = vSql & " c_ClaveProdServ     = Coalesce((Select f.c_ClaveProdServ From alm.familias f where f.familia = A.familia ),'') ,"
+        vSql = vSql & " c_ClaveProdServ     = Coalesce((Select f.c_ClaveProdServ From alm.familias f where f.familia = @Familia ),'') ,"
         vSql = vSql & " Inventariable     =@Inventariable , "
         vSql = vSql & " Iva            =@Iva ,"
         vSql = vSql & " IvaFron        =@IvaFron ,"

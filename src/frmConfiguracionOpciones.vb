@@ -277,10 +277,14 @@ Public Class frmConfiguracionOpciones
         dgvUrgentes.DataSource = bind
     End Sub
     ''' <summary>
-    ''' This expects a selected row in dgvUrgentes. Activo is changed on the in-memory object before
-    ''' saving, so on failure the grid keeps the new value until the next reload.
+    ''' Without a selected row in dgvUrgentes it asks for one. Activo is changed on the in-memory
+    ''' object before saving, so on failure the grid keeps the new value until the next reload.
     ''' </summary>
     Private Sub ActivarDesactivarMotivoEntrega(activo As Boolean)
+        If dgvUrgentes.SelectedRows.Count = 0 Then
+            _utils.MuestraMensajeAdvertencia(Mensajes.ObtenerMensaje("RENGLON_NO_SEL"), "Error (Activar/desactivar motivo entrega urgente)")
+            Exit Sub
+        End If
         Dim motivoId As Integer = dgvUrgentes.SelectedRows(0).Cells("DgvMotivosId").Value
         Dim motivo As MotivoEntregaUrgente = _motivosEntregaUrgente.FirstOrDefault(Function(x) x.Id = motivoId)
         motivo.Activo = activo

@@ -251,6 +251,8 @@ L0:
         Exit Sub
 L0:
         Cursor = Cursors.Default
+        If DrA IsNot Nothing AndAlso Not DrA.IsClosed Then DrA.Close()
+        If Dr IsNot Nothing AndAlso Not Dr.IsClosed Then Dr.Close()
 
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGridKardex )")
 
@@ -453,15 +455,16 @@ L0:
         Dim Mes, Año As String
         Dim Fecha As String
 
-        Mes = NumMes(CmbPeriodo.Text)
+        Mes = NumMes(CmbPeriodo.Text) - 1
         Año = CmbEjercicio.Value
 
-        If Mes = 1 Then
+        If Mes = 0 Then
             Año = Año - 1
+            Mes = 12
         End If
 
         If ChkMensual.Checked Then
-            Fecha = Año & "/" & Mes - 1 & "/" & (UltimoDiaMes(Año, NombreMes(Mes - 1)))
+            Fecha = Año & "/" & Mes & "/" & (UltimoDiaMes(Año, NombreMes(Mes)))
         Else
             Fecha = Format(DateAdd(DateInterval.Day, -1, DpFechaIni.Value), "dd/MM/yyyy")
         End If
@@ -474,7 +477,7 @@ L0:
         Cmd1.Parameters.AddWithValue("@Id_Empresa", Trim(Glb_Id_Empresa))
         Cmd1.Parameters.AddWithValue("@Id_Sucursal", Cbo_Id_Sucursal.Text.Trim)
         Cmd1.Parameters.AddWithValue("@Articulo", Trim(txt_Articulo.Text))
-        Cmd1.Parameters.AddWithValue("@Fecha", DpFechaIni.Value.Date)
+        Cmd1.Parameters.AddWithValue("@Fecha", If(ChkMensual.Checked, New Date(CInt(CmbEjercicio.Value), NumMes(CmbPeriodo.Text), 1), DpFechaIni.Value.Date))
         Dr1 = Cmd1.ExecuteReader
 
         If Dr1.HasRows = False Then
@@ -506,18 +509,18 @@ L0:
             Dr1.Read()
 
             If ChkMensual.Checked Then
-                Fecha = Año & "/" & Mes - 1 & "/" & (UltimoDiaMes(Año, NombreMes(Mes - 1)))
+                Fecha = Año & "/" & Mes & "/" & (UltimoDiaMes(Año, NombreMes(Mes)))
                 dExAnterior = ExistenciaArticulo(Trim(txt_Articulo.Text), Trim(Cbo_Id_Empresa.Text), Trim(Cbo_Id_Sucursal.Text), Fecha, "", "", Nothing)
             Else
                 dExAnterior = ExistenciaArticulo(Trim(txt_Articulo.Text), Trim(Cbo_Id_Empresa.Text), Trim(Cbo_Id_Sucursal.Text), Format(DateAdd(DateInterval.Day, -1, DpFechaIni.Value), "yyyy/MM/dd"), "", "", Nothing)
             End If
 
             dExistAct = dExAnterior
-            dCostoP = Dr1("ImpCtoProm_ant")
+            dCostoP = Dr1("CostoProm")
             dCostoT = dExAnterior * dCostoP
-            dTotales = Dr1("ImpTot_ant")
+            dTotales = dCostoT
 
-            dUnidades = Dr1("UniExi_ant")
+            dUnidades = Dr1("Ex_Ant")
 
             RowTemp = DtKardex.NewRow
             RowTemp.Item("Id_Empresa") = Trim(Cbo_Id_Empresa.Text)
@@ -591,6 +594,8 @@ L0:
         Exit Function
 L0:
         Cursor = Cursors.Default
+        If Dr1 IsNot Nothing AndAlso Not Dr1.IsClosed Then Dr1.Close()
+        If Dr IsNot Nothing AndAlso Not Dr.IsClosed Then Dr.Close()
         GeneraReporteKardex = False
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( GeneraReporteKardex )")
 

@@ -314,6 +314,7 @@ Public Class frmMovtosDiariosAlmacen
         Exit Sub
 L0:
         Me.Cursor = Cursors.Default
+        If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         dr = Nothing
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( RellenaGrid )")
 
@@ -484,6 +485,7 @@ L0:
         dr = Nothing
         Exit Function
 L0:
+        If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         dr = Nothing
         GeneraReporteMovtoAlmacen.Rows.Clear()
         MsgBox(Err.Description, MsgBoxStyle.OkOnly, "Error ( GeneraReporteMovtoAlmacen ) ")

@@ -509,6 +509,7 @@ Public Class frmPedidosVtaEnBackOrder
                 CosTotales += Readerl("Cantidad")
             Loop
         End If
+        Readerl.Close()
 
         ' A totals row is always appended, even with no results, so the grid and the Excel export
         ' contain one more row than iCta.

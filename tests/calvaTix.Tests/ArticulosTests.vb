@@ -84,13 +84,13 @@ Public Class ArticulosTests
     End Sub
 
     ''' <summary>Captures a new article of the family FAI (FILTROS, AUTOMOTRIZ) and accepts it; its code.</summary>
-    Private Shared Function NuevoArticulo(ByVal F As frmArticulos, ByVal P As Pantalla, ByVal Nombre As String) As String
+    Private Shared Function NuevoArticulo(ByVal F As frmArticulos, ByVal P As Pantalla, ByVal Nombre As String, Optional ByVal Marca As String = "1") As String
         Clic(F, "cmdNuevo")
         F.TxtNombreArticulo.Text = Nombre
         F.CmbDivision.SelectedValue = "FIL"
         F.CmbDepartamento.SelectedValue = "AUT"
         F.CmbFamilia.SelectedValue = "FAI"
-        F.CmbMarca.SelectedValue = "1"
+        If Marca Is Nothing Then F.CmbMarca.SelectedIndex = -1 Else F.CmbMarca.SelectedValue = Marca
         F.CmbUnidadVta.SelectedValue = "H87"
         F.CmbUnidadCompra.SelectedValue = "XBX"
         F.txtCapacidadCompra.Text = "12"
@@ -105,7 +105,7 @@ Public Class ArticulosTests
         Dim F = Abrir(Of frmArticulos)(Principal.MnuArticulos)
         Dim P As New Pantalla()
         Dim A = NuevoArticulo(F, P, "FILTRO PRUEBA ALTA UNO")
-        Dim B = NuevoArticulo(F, P, "FILTRO PRUEBA ALTA DOS")
+        Dim B = NuevoArticulo(F, P, "FILTRO PRUEBA ALTA DOS", Nothing)
         Assert.Equal({"El Articulo : FILTRO PRUEBA ALTA UNO" & vbCr & "Se Registro Correctamente en el Sistema",
                       "El Articulo : FILTRO PRUEBA ALTA DOS" & vbCr & "Se Registro Correctamente en el Sistema"}, P.Mensajes)
         Assert.Equal(CInt(A) + 1, CInt(B))
@@ -121,6 +121,7 @@ Public Class ArticulosTests
         Dim F = Abrir(Of frmArticulos)(Principal.MnuArticulos)
         Dim P As New Pantalla()
         Dim A = NuevoArticulo(F, P, "FILTRO PRUEBA CAMBIO")
+        Valor("Insert Into alm.Familias (Familia, Division, Depto, Nombre, c_ClaveProdServ) Values ('FPC', 'FIL', 'AUT', 'FILTRO DE COMBUSTIBLE', '40161505')")
         Buscar(F, F.Grid, "PRUEBA CAMBIO", A)
         Clic(F, "cmdModificar")
         Assert.Equal("FILTRO PRUEBA CAMBIO", F.TxtNombreArticulo.Text)
@@ -128,11 +129,14 @@ Public Class ArticulosTests
         F.TxtNombreArticulo.Text = "FILTRO PRUEBA CAMBIADO"
         F.CmbIva.Value = 8
         F.cmbIvaFron.Value = 0
+        F.CmbFamilia.SelectedValue = "FPC"
         P.Correr(Sub() Clic(F, "CmdAceptar"))
+        Valor("Delete From alm.Familias Where Familia = 'FPC'")
         Assert.Contains("Se Modifico Correctamente", P.Mensajes.Last())
-        Dim R = Fila("Select Nombre, Iva, IvaFron, c_TasaoCuota From alm.Articulos Where Articulo = @p0", A)
+        Dim R = Fila("Select Nombre, Iva, IvaFron, c_TasaoCuota, c_ClaveProdServ From alm.Articulos Where Articulo = @p0", A)
         Assert.Equal("FILTRO PRUEBA CAMBIADO", R(0))
         Assert.Equal({8D, 0D, 0.08D}, {CDec(R(1)), CDec(R(2)), CDec(R(3))})
+        Assert.Equal("40161505", R(4))
     End Sub
 
     <Fact>
@@ -183,7 +187,7 @@ Public Class ArticulosTests
         Assert.StartsWith("El Nombre del Articulo Es Obligatorio", P.Mensajes(0))
         Assert.StartsWith("El articulo con el codigo : 100001, ya existe", P.Mensajes(1))
         Assert.StartsWith("El Departamento Especificado para el Articulo no Existe", P.Mensajes(2))
-        Assert.StartsWith("La Marca Especificada para el Articulo no Existe", P.Mensajes(3))
+        Assert.StartsWith("Debes especificar la unidad de Compra", P.Mensajes(3))
         Assert.Equal(0, Valor("Select Count(*) From alm.Articulos Where Nombre = 'FILTRO PRUEBA INCOMPLETO'"))
     End Sub
 

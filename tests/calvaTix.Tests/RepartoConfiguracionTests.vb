@@ -116,6 +116,21 @@ Public Class RepartoConfiguracionTests
     End Sub
 
     <Fact>
+    Public Sub UnMotivoUrgenteSinRenglonSeleccionadoNoSeActiva()
+        Dim Mdi = Principal()
+        Dim P As New Pantalla()
+        P.Correr(Sub()
+                     Mdi.MnuConfiguracionReparto.PerformClick()
+                     Dim F = Mdi.MdiChildren.OfType(Of frmConfiguracionOpciones)().Single()
+                     F.TabMedidasSkill.SelectedTab = F.TabMotivosEntregaUrgente
+                     F.dgvUrgentes.ClearSelection()
+                     F.btnActivar.PerformClick()
+                 End Sub)
+        Assert.Equal({"Seleccione un renglón."}, P.Mensajes)
+        Mdi.Close()
+    End Sub
+
+    <Fact>
     Public Sub UnaMedidaSinNombreOConNombreRepetidoNoSeGuarda()
         Dim Mdi = Principal()
         Dim Vacio = Sub(f As Form)

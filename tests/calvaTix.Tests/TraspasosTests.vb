@@ -123,10 +123,18 @@ Public Class TraspasosTests
                                       Pantalla.Control(Of ComboBox)(d, "CmbCantidad").Text = If(Art = "100001", "5", "3")
                                       Clic(d, "cmdAgregaaArt")
                                   Next
+                                  ' An unknown code leaves Agregar off, so the last article's data are not added under it.
+                                  Dim Codigo As TextBox = Pantalla.Control(Of TextBox)(d, "TxtCodigoArticulo")
+                                  Codigo.Focus()
+                                  Codigo.Text = "999999"
+                                  Pantalla.Control(Of ComboBox)(d, "CmbCantidad").Focus()
+                                  Clic(d, "cmdAgregaaArt")
                                   Clic(d, "CmdAceptar")
                               End Sub), Elegir("100001"), Elegir("200001"))
         Clic(F, "btnTabSolTra")
         P.Correr(Sub() Clic(F, "cmdNuevo"))
+        Assert.Contains("El Articulo no ha sido localizado", P.Mensajes)
+        Assert.DoesNotContain(P.Mensajes, Function(m) m.StartsWith("No hay cantidad disponible"))
         Assert.Equal("CAPTURA", Estatus(Movimiento))
         Assert.Equal(8D, CDec(Valor("Select Sum(Pedida) From MovtosInventDet Where Movimiento = @M", Movimiento)))
 
